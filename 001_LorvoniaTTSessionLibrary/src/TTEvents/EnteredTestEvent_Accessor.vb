@@ -1,0 +1,70 @@
+Option Strict Off
+Imports Microsoft.VisualStudio.TestTools.UnitTesting
+
+Namespace TTEvents
+''' <summary>
+''' Accessor for EnteredTestEvent. It has the base members plus direct access to the private
+''' _versionCode field.
+''' </summary>
+<Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("Lorvonia.TTSessionLibrary.TTEvents.EnteredTestEvent")>  _
+Public Class EnteredTestEvent_Accessor
+    Inherits TTParticipantEvent_Accessor
+    
+    ''' <summary>
+    ''' Shadows keeps this PrivateType apart from the base class's, so each accessor resolves
+    ''' against its own event type.
+    ''' </summary>
+    Protected Shared Shadows m_privateType As PrivateType
+    
+    Shared Sub New()
+        ' Must name the exact subclass for lookups through AttachShadow to find its members.
+        m_privateType = New PrivateType("TTSessionLibrary, Version=8.9.2.12, Culture=neutral, PublicKeyToken=null", "Lorvonia.TTSessionLibrary.TTEvents.EnteredTestEvent")
+    End Sub
+    
+    Public Sub New(ByVal o As PrivateObject)
+        MyBase.New(o)
+    End Sub
+    
+    Public Shared Shadows ReadOnly Property ShadowedType() As PrivateType
+        Get
+            Return EnteredTestEvent_Accessor.m_privateType
+        End Get
+    End Property
+    
+    Public Shared Shadows Function AttachShadow(ByVal o As Object) As EnteredTestEvent_Accessor
+        Return New EnteredTestEvent_Accessor(New PrivateObject(o, EnteredTestEvent_Accessor.m_privateType))
+    End Function
+    
+    ''' <summary>
+    ''' Reads and writes the field directly, so none of the event's own code runs. A test can set it
+    ''' without going through Create.
+    ''' </summary>
+    <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("_versionCode")>  _
+    Public Property _versionCode() As String
+        Get
+            Return CType(Me.m_privateObject.GetField("_versionCode"),String)
+        End Get
+        Set
+            Me.m_privateObject.SetField("_versionCode", value)
+        End Set
+    End Property
+    
+    <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("GetDescription@0")>  _
+    Public Overrides Overloads Function GetDescription() As String
+        Dim args As Type() = New Type(-1) {}
+        Dim objects As Object() = New Object(-1) {}
+        Return CType(Me.m_privateObject.Invoke("GetDescription", CType(args,Type()), CType(objects,Object())),String)
+    End Function
+    
+    <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("Save@1")>  _
+    Public Overrides Overloads Sub Save(ByRef xWriter As System.Xml.XmlWriter)
+        Dim args As Type() = New Type(0) {}
+        Dim objects As Object() = New Object(0) {}
+        args(0) = MakeByRefType(GetType(System.Xml.XmlWriter))
+        objects(0) = xWriter
+        Me.m_privateObject.Invoke("Save", CType(args,Type()), CType(objects,Object()))
+        ' Copy the writer back in case Save replaced it.
+        xWriter = CType(objects(0),System.Xml.XmlWriter)
+    End Sub
+End Class
+End Namespace
