@@ -40,5 +40,10 @@ Partial Public Interface ITTQuestionList
     Sub MoveQuestion(ByVal originalIndex As Integer, ByVal newIndex As Integer)
     Sub MakeDirty()
 
+    Enum TTQuestionListType
+        Unknown
+        Session
+        Version
+    End Enum
 
 End Interface

@@ -317,7 +317,7 @@ Public Class ITTQuestion_Impl
   ''' </summary>
   <System.Runtime.CompilerServices.SpecialName()> _
   <Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("get_ResponseHistoryEntries@1")> _
-  Public Overridable Function get_ResponseHistoryEntries(ByVal sDeviceID As String) As System.Collections.Generic.IEnumerable(Of ResponseEntry) Implements ITTQuestion_Accessor.get_ResponseHistoryEntries
+  Public Overridable Function get_ResponseHistoryEntries(ByVal sDeviceID As String) As System.Collections.Generic.IEnumerable(Of ResponseEntry)
     Dim o As System.Type() = New System.Type(0) {}
     Dim x As Object() = New Object(0) {}
     o(0) = GetType(System.String)
@@ -326,6 +326,11 @@ Public Class ITTQuestion_Impl
     ' sDeviceID is Nothing.
     Return DirectCast(m_privateObject.Invoke("get_ResponseHistoryEntries", CType(o, System.Type()), x), System.Collections.Generic.IEnumerable(Of ResponseEntry))
   End Function
+  Private ReadOnly Property ResponseHistoryEntriesByDevice(ByVal sDeviceID As String) As System.Collections.Generic.IEnumerable(Of ResponseEntry) Implements ITTQuestion_Accessor.ResponseHistoryEntries
+    Get
+      Return get_ResponseHistoryEntries(sDeviceID)
+    End Get
+  End Property
 
 
   ''' <summary>

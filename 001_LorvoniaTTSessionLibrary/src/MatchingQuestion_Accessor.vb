@@ -137,7 +137,7 @@ Public Class MatchingQuestion_Accessor
     ''' makes the lookup miss SetMatch even if the argument values still fit.
     ''' </summary>
     <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("SetMatch@4")> _
-    Public Function SetMatch(ByVal matchIndex As Integer, ByVal sText As String, ByVal sHTML As String, ByVal oAnswer As Lorvonia.LorvoniaSDK.TTAnswer) As Boolean
+    Public Function SetMatch(ByVal matchIndex As Integer, ByVal sText As String, ByVal sHTML As String, ByVal oAnswer As Lorvonia.TTSessionLibrary.TTAnswer) As Boolean
         Dim arguments() As Object = New Object(3) {}
         arguments(0) = matchIndex
         arguments(1) = sText
@@ -147,7 +147,7 @@ Public Class MatchingQuestion_Accessor
         parameterTypes(0) = GetType(Integer)
         parameterTypes(1) = GetType(String)
         parameterTypes(2) = GetType(String)
-        parameterTypes(3) = GetType(Lorvonia.LorvoniaSDK.TTAnswer)
+        parameterTypes(3) = GetType(Lorvonia.TTSessionLibrary.TTAnswer)
         Return CType(Me.m_privateObject.Invoke("SetMatch", parameterTypes, arguments), Boolean)
     End Function
 
@@ -178,12 +178,12 @@ Public Class MatchingQuestion_Accessor
     End Property
 
     <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("TPQuestionType")> _
-    Public Overrides ReadOnly Property TPQuestionType() As Lorvonia.LorvoniaSDK.TTQuestionType
+    Public Overrides ReadOnly Property TPQuestionType() As Lorvonia.TTSessionLibrary.TTQuestionType
         <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("get_TPQuestionType@0")> _
         Get
             Dim arguments() As Object = New Object(-1) {}
             Dim parameterTypes() As Type = New Type(-1) {}
-            Return CType(Me.m_privateObject.Invoke("get_TPQuestionType", parameterTypes, arguments), Lorvonia.LorvoniaSDK.TTQuestionType)
+            Return CType(Me.m_privateObject.Invoke("get_TPQuestionType", parameterTypes, arguments), Lorvonia.TTSessionLibrary.TTQuestionType)
         End Get
     End Property
 
@@ -289,23 +289,23 @@ Public Class MatchingQuestion_Accessor
     ''' reverse order, and each parameterTypes list mirrors its own target.
     ''' </summary>
     <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("GenerateQuestionHTML@2")> _
-    Public Overrides Function GenerateQuestionHTML(ByVal showCorrectAnswer As Boolean, ByVal displayAnswers() As Lorvonia.LorvoniaSDK.TTAnswer) As String
+    Public Overrides Function GenerateQuestionHTML(ByVal showCorrectAnswer As Boolean, ByVal displayAnswers() As Lorvonia.TTSessionLibrary.TTAnswer) As String
         Dim arguments() As Object = New Object(1) {}
         arguments(0) = showCorrectAnswer
         arguments(1) = displayAnswers
         Dim parameterTypes() As Type = New Type(1) {}
         parameterTypes(0) = GetType(Boolean)
-        parameterTypes(1) = GetType(Lorvonia.LorvoniaSDK.TTAnswer())
+        parameterTypes(1) = GetType(Lorvonia.TTSessionLibrary.TTAnswer())
         Return CType(Me.m_privateObject.Invoke("GenerateQuestionHTML", parameterTypes, arguments), String)
     End Function
 
     <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("GenerateResponseWareQuestionHTML@2")> _
-    Public Overrides Function GenerateResponseWareQuestionHTML(ByVal displayAnswers() As Lorvonia.LorvoniaSDK.TTAnswer, ByVal showCorrectAnswer As Boolean) As String
+    Public Overrides Function GenerateResponseWareQuestionHTML(ByVal displayAnswers() As Lorvonia.TTSessionLibrary.TTAnswer, ByVal showCorrectAnswer As Boolean) As String
         Dim arguments() As Object = New Object(1) {}
         arguments(0) = displayAnswers
         arguments(1) = showCorrectAnswer
         Dim parameterTypes() As Type = New Type(1) {}
-        parameterTypes(0) = GetType(Lorvonia.LorvoniaSDK.TTAnswer())
+        parameterTypes(0) = GetType(Lorvonia.TTSessionLibrary.TTAnswer())
         parameterTypes(1) = GetType(Boolean)
         Return CType(Me.m_privateObject.Invoke("GenerateResponseWareQuestionHTML", parameterTypes, arguments), String)
     End Function
@@ -494,19 +494,19 @@ Public Class MatchingQuestion_Accessor
         End Property
 
         <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("Answer")> _
-        Public Property Answer() As Lorvonia.LorvoniaSDK.TTAnswer
+        Public Property Answer() As Lorvonia.TTSessionLibrary.TTAnswer
             <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("get_Answer@0")> _
             Get
                 Dim arguments() As Object = New Object(-1) {}
                 Dim parameterTypes() As Type = New Type(-1) {}
-                Return CType(Me.m_privateObject.Invoke("get_Answer", parameterTypes, arguments), Lorvonia.LorvoniaSDK.TTAnswer)
+                Return CType(Me.m_privateObject.Invoke("get_Answer", parameterTypes, arguments), Lorvonia.TTSessionLibrary.TTAnswer)
             End Get
             <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("set_Answer@1")> _
-            Set(ByVal value As Lorvonia.LorvoniaSDK.TTAnswer)
+            Set(ByVal value As Lorvonia.TTSessionLibrary.TTAnswer)
                 Dim arguments() As Object = New Object(0) {}
                 arguments(0) = value
                 Dim parameterTypes() As Type = New Type(0) {}
-                parameterTypes(0) = GetType(Lorvonia.LorvoniaSDK.TTAnswer)
+                parameterTypes(0) = GetType(Lorvonia.TTSessionLibrary.TTAnswer)
                 Me.m_privateObject.Invoke("set_Answer", parameterTypes, arguments)
             End Set
         End Property
@@ -618,11 +618,11 @@ Public Class MatchingQuestion_Accessor
         End Property
 
         <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("_answer")> _
-        Public Property _answer() As Lorvonia.LorvoniaSDK.TTAnswer
+        Public Property _answer() As Lorvonia.TTSessionLibrary.TTAnswer
             Get
-                Return CType(Me.m_privateObject.GetField("_answer"), Lorvonia.LorvoniaSDK.TTAnswer)
+                Return CType(Me.m_privateObject.GetField("_answer"), Lorvonia.TTSessionLibrary.TTAnswer)
             End Get
-            Set(ByVal value As Lorvonia.LorvoniaSDK.TTAnswer)
+            Set(ByVal value As Lorvonia.TTSessionLibrary.TTAnswer)
                 Me.m_privateObject.SetField("_answer", value)
             End Set
         End Property

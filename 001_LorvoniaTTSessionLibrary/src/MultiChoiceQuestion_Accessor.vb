@@ -72,7 +72,7 @@ Public Class MultiChoiceQuestion_Accessor
     '''Save is a shadow for Save
     '''</summary>
     <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("Save@2")> _
-    Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter, <System.Runtime.InteropServices.Optional()> ByVal bQuestionList As Boolean)
+    Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter, Optional ByVal bQuestionList As Boolean = False)
         Dim paramTypes(1) As System.Type
         paramTypes(0) = GetType(System.Xml.XmlWriter)
         ' The shadowed Save takes the writer ByRef, so the lookup needs the by-reference form of
@@ -189,7 +189,7 @@ Public Class MultiChoiceQuestion_Accessor
     '''Answers.get is a shadow for Answers.get
     '''</summary>
     <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("Answers")> _
-    Default Public ReadOnly Property Answers(ByVal answerIndex As Integer) As TTAnswer
+    Public ReadOnly Property Answers(ByVal answerIndex As Integer) As TTAnswer
         <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("get_Answers@1")> _
         Get
             Dim paramTypes(0) As System.Type
@@ -825,7 +825,7 @@ Public Class MultiChoiceQuestion_Accessor
     '''GetQuestionHTML is a shadow for GetQuestionHTML
     '''</summary>
     <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("GetQuestionHTML@1")> _
-    Public Overrides Function GetQuestionHTML(<System.Runtime.InteropServices.Optional()> ByVal showCorrectAnswer As Boolean) As String
+    Public Overrides Function GetQuestionHTML(Optional ByVal showCorrectAnswer As Boolean = False) As String
         Dim paramTypes(0) As System.Type
         paramTypes(0) = GetType(Boolean)
         Dim paramValues(0) As Object
@@ -897,7 +897,7 @@ Public Class MultiChoiceQuestion_Accessor
     '''GetResponseWareQuestionHTML is a shadow for GetResponseWareQuestionHTML
     '''</summary>
     <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("GetResponseWareQuestionHTML@1")> _
-    Public Overrides Function GetResponseWareQuestionHTML(<System.Runtime.InteropServices.Optional()> ByVal showCorrectAnswer As Boolean) As String
+    Public Overrides Function GetResponseWareQuestionHTML(Optional ByVal showCorrectAnswer As Boolean = False) As String
         Dim paramTypes(0) As System.Type
         paramTypes(0) = GetType(Boolean)
         Dim paramValues(0) As Object

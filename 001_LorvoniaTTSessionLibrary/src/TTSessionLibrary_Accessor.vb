@@ -739,7 +739,7 @@ Public Class EssayQuestion_Accessor
     End Function
 
     <Global.Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("Save@2")> _
-    Public Overrides Sub Save(ByRef xWriter As Global.System.Xml.XmlWriter, <Global.System.Runtime.InteropServices.Optional()> ByVal bQuestionList As Boolean)
+    Public Overrides Sub Save(ByRef xWriter As Global.System.Xml.XmlWriter, Optional ByVal bQuestionList As Boolean = False)
         Dim args(1) As Object
         Dim paramTypes(1) As Global.System.Type
         ' The parameter type must be the ByRef form of XmlWriter. Otherwise reflection looks for a

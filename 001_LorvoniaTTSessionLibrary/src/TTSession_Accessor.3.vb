@@ -530,14 +530,14 @@ Public Sub GetDemographicsFromParticipantList(ByRef oList As List(Of TTDemograph
     End Function
 
     <ShadowingAttribute("SaveQuestionList@0")> _
-    Public Function SaveQuestionList() As MemoryStream
+    Public Overloads Function SaveQuestionList() As MemoryStream
         Dim argumentTypes() As Type = New Type((0) - 1) {}
         Dim arguments() As Object = New Object((0) - 1) {}
         Return CType(MyBase.m_privateObject.Invoke("SaveQuestionList", argumentTypes, arguments), MemoryStream)
     End Function
 
     <ShadowingAttribute("LoadQuestionList@3")> _
-    Public Function LoadQuestionList(dataStream As Stream, Optional counts As QuestionTypeCounts = Nothing, Optional allowAnonymousQuestions As Boolean = False) As Boolean
+    Public Overloads Function LoadQuestionList(dataStream As Stream, Optional counts As QuestionTypeCounts = Nothing, Optional allowAnonymousQuestions As Boolean = False) As Boolean
         Dim argumentTypes() As Type = New Type((3) - 1) {}
         Dim arguments() As Object = New Object((3) - 1) {}
         ' This is declared as Stream, so any stream subclass a test passes still matches the

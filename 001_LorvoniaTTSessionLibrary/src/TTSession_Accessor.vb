@@ -44,7 +44,7 @@ Partial Public Class TTSession_Accessor
     ''' only the Integer in privateParams picks this one.
     ''' </summary>
     <Shadowing("TTQuestion")>
-    Private ReadOnly Property TTQuestion(ByVal index As Integer) As ITTQuestion Implements ITTQuestionList_Accessor.TTQuestion
+    Private ReadOnly Property TTQuestion(ByVal index As Integer) As ITTQuestion Implements ITTQuestionList_Accessor.Item
         <Shadowing("get_TTQuestion@1")>
         Get
             Dim privateParams(0) As System.Type
@@ -58,7 +58,7 @@ Partial Public Class TTSession_Accessor
     End Property
 
     <Shadowing("TTQuestion")>
-    Private ReadOnly Property TTQuestion(ByVal key As String) As ITTQuestion Implements ITTQuestionList_Accessor.TTQuestion
+    Private ReadOnly Property TTQuestion(ByVal key As String) As ITTQuestion Implements ITTQuestionList_Accessor.Item
         <Shadowing("get_TTQuestion@1")>
         Get
             Dim privateParams(0) As System.Type

@@ -94,7 +94,7 @@ Public Class UnknownQuestion_Accessor
     End Sub
     
     <Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("Save@2")>  _
-    Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter, <System.Runtime.InteropServices.OptionalAttribute()> ByVal bQuestionList As Boolean)
+    Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter, Optional ByVal bQuestionList As Boolean = False)
         Dim o() As System.Type = New System.Type(1) {}
         Dim x() As Object = New Object(1) {}
         ' The writer is ByRef in the target, so its signature entry must be the by-reference

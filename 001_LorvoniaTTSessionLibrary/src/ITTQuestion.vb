@@ -1,0 +1,38 @@
+Imports System.Xml
+Imports System.Drawing
+Imports System.Text
+Imports System.Threading
+Imports System.IO
+
+Public Interface ITTQuestion
+    Inherits System.ComponentModel.INotifyPropertyChanged
+    ReadOnly Property Base() As TTQuestion
+    Property HTML() As String
+    Property HTMLRationale() As String
+    ReadOnly Property HTMLRationaleWithFullImagePaths() As String
+    ReadOnly Property HTMLWithFullImagePaths() As String
+    Property IsPictureQuestion() As Boolean
+    ReadOnly Property IsVersion() As Boolean
+    Property Key() As String
+    Property NarrativeGUID() As System.Guid
+    ReadOnly Property Parent() As ITTQuestionList
+    ReadOnly Property ResponseCount() As Integer
+    ReadOnly Property ResponseHistoryEntries(ByVal p0 As System.String) As System.Collections.Generic.IEnumerable(Of ResponseEntry)
+    ReadOnly Property Responses() As System.Collections.Generic.IEnumerable(Of TTResponse)
+    ReadOnly Property Responses(ByVal p0 As Integer) As TTResponse
+    ReadOnly Property Responses(ByVal p0 As System.String) As TTResponse
+    ReadOnly Property ScoringInfo() As TTScoringInfo
+    Property Text() As String
+    ReadOnly Property TPQuestionType() As TTQuestionType
+    Function AddResponse(ByVal p0 As String, ByVal p1 As String, ByVal p2 As System.DateTime) As TTResponse
+    Function GetPresentationHTML(ByVal p0 As Boolean) As String
+    Function GetQuestionHTML(ByVal p0 As Boolean) As String
+    Function GetResponseWareQuestionHTML(ByVal p0 As Boolean) As String
+    Function GetResults() As TTResults
+    Function GetResults(ByVal p0 As System.Collections.Generic.ICollection(Of TTParticipant)) As TTResults
+    Function PercentCorrect() As Double
+    Sub Remove()
+    Sub Score()
+    Sub Score(ByVal p0 As TTResponse)
+    Function TotalCorrect() As Integer
+End Interface

@@ -1,0 +1,19 @@
+Imports System.Xml
+Imports System.Drawing
+Imports System.Text
+Imports System.Threading
+Imports System.IO
+
+Public Enum TTQuestionType
+    Unknown
+    SingleResponse
+    MultiResponse
+    M2M
+    ShortAnswer
+    Essay
+    Matching
+    Numeric
+    PriorityRanking
+    HotSpot
+    M2MLegacy
+End Enum

@@ -1,0 +1,23 @@
+Imports System.Xml
+Imports System.Drawing
+Imports System.Text
+Imports System.Threading
+Imports System.IO
+
+Public Enum TTSessionCode
+    Success
+    Unknown
+    LoadingSessionFile
+    LoadingParticipantList
+    LoadingQuestions
+    OnQuestion
+    OnParticipant
+    Scoring
+    CalculatingResults
+    LoadingResponses
+    NotSessionFile
+    UnsupportedVersion
+    UnknownQuestionType
+    InvalidQuestionStructure
+    UnknownXMLNode
+End Enum

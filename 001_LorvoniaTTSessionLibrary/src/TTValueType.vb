@@ -1,0 +1,11 @@
+Imports System.Xml
+Imports System.Drawing
+Imports System.Text
+Imports System.Threading
+Imports System.IO
+
+Public Enum TTValueType
+    Incorrect
+    NoValue
+    Correct
+End Enum
