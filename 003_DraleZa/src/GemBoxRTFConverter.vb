@@ -292,7 +292,7 @@ Public Module GemBoxRTFConverter
             NewSection()
 
             ''//MultiChoice
-            MultiChoiceToRTF(questionList.Questions.Where(Function(s) s.TPQuestionType = TTQuestionType.MultipleChoice Or s.TPQuestionType = TTQuestionType.TrueFalse), url, pathFile)
+            MultiChoiceToRTF(questionList.Questions.Where(Function(s) s.TPQuestionType = TTQuestionType.SingleResponse Or s.TPQuestionType = TTQuestionType.MultiResponse), url, pathFile)
 
             '//All narratives written
             NewSection()
@@ -307,7 +307,7 @@ Public Module GemBoxRTFConverter
             '//All narratives written
             NewSection()
             '     //NumericResponse
-            NumericResponseToRTF(questionList.Questions.Where(Function(s) s.TPQuestionType = TTQuestionType.NumericResponse), url, pathFile)
+            NumericResponseToRTF(questionList.Questions.Where(Function(s) s.TPQuestionType = TTQuestionType.Numeric), url, pathFile)
 
             AppendRemainderToRTF(pathFile)
 
@@ -342,7 +342,7 @@ Public Module GemBoxRTFConverter
                 HtmlShredder(matchingQuest.HTMLWithFullImagePaths, url, pathFile)
 
                 ' Add answer in HTML
-                Dim answerBullets As List(Of String) = bullletInput(TTBulletStyle.Lowercase)
+                Dim answerBullets As List(Of String) = bullletInput(TTBulletStyle.ALPHA_LOWER)
                 Dim index2 As Integer = 0
 
 
@@ -835,13 +835,13 @@ Public Module GemBoxRTFConverter
     Private Function bullletInput(bulletStyle As TTBulletStyle) As List(Of String)
         Dim input As String() = Nothing
         Select Case bulletStyle
-            Case TTBulletStyle.NumericBaseOne
+            Case TTBulletStyle.NUMERIC
                 input = [Enum].GetValues(GetType(NumericBaseOne)).Cast(Of Integer)().Select(Function(v) v.ToString()).ToArray()
-            Case TTBulletStyle.NumericBaseZero
+            Case TTBulletStyle.NUMERIC_ZERO
                 input = [Enum].GetValues(GetType(NumericBaseZero)).Cast(Of Integer)().Select(Function(v) v.ToString()).ToArray()
-            Case TTBulletStyle.Uppercase
+            Case TTBulletStyle.ALPHA_UPPER
                 input = [Enum].GetNames(GetType(UppercaseAlpha))
-            Case TTBulletStyle.Lowercase
+            Case TTBulletStyle.ALPHA_LOWER
                 input = [Enum].GetNames(GetType(LowercaseAlpha))
         End Select
         Return New List(Of String)(input)
