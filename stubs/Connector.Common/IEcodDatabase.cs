@@ -1,0 +1,8 @@
+// Stand-in for the EDI platform's contract (Connector.Common): the platform is not in this repository.
+namespace Connector.Common
+{
+  /// <summary>A module's document database.</summary>
+  public interface IEcodDatabase
+  {
+  }
+}
