@@ -1,22 +1,17 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
 Imports Newtonsoft.Json.Linq
 
+''' <summary>
+''' A session's history: the events that happened to it, each with its named parameters.
+''' </summary>
 Public Class History
-    Public Function Add(ByVal p0 As History.EventType) As History.HistoryEvent
-        Throw New NotImplementedException()
+    Public events As New List(Of History.HistoryEvent)
+
+    Public Function Add(ByVal eventType As History.EventType) As History.HistoryEvent
+        Dim ev As New HistoryEvent() With {.eventType = eventType, .timeStamp = Date.UtcNow}
+        events.Add(ev)
+        Return ev
     End Function
-    Public events As System.Collections.Generic.List(Of History.HistoryEvent)
-    Public Class EventParameter
-        Public internalValue As String
-        Public name As String
-        Public Shared NEW_VALUE As String
-        Public schemalessData As System.Collections.Generic.Dictionary(Of String, JToken)
-        Public value As String
-    End Class
+
     Public Enum EventType
         Unknown
         CREATED
@@ -24,14 +19,25 @@ Public Class History
         ROSTER_CHANGED
         OWNER_CHANGED
     End Enum
+
     Public Class HistoryEvent
-        Public Sub Add(ByVal p0 As String, ByVal p1 As String, ByVal p2 As String)
-            Throw New NotImplementedException()
-        End Sub
         Public eventType As History.EventType
-        Public parameters As System.Collections.Generic.List(Of History.EventParameter)
-        Public schemalessData As System.Collections.Generic.Dictionary(Of String, JToken)
+        Public parameters As New List(Of History.EventParameter)
+        Public schemalessData As New Dictionary(Of String, JToken)
         Public timeStamp As Date
-        Public version As String
+        Public version As String = GetType(History).Assembly.GetName().Version.ToString()
+
+        Public Sub Add(ByVal name As String, ByVal value As String, ByVal internalValue As String)
+            parameters.Add(New EventParameter() With {.name = name, .value = value, .internalValue = internalValue})
+        End Sub
+    End Class
+
+    Public Class EventParameter
+        ''' <summary>The parameter name under which an event records a changed value.</summary>
+        Public Shared NEW_VALUE As String = "newValue"
+        Public internalValue As String
+        Public name As String
+        Public schemalessData As New Dictionary(Of String, JToken)
+        Public value As String
     End Class
 End Class

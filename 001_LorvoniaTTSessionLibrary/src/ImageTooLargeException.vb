@@ -1,15 +1,19 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
-
+''' <summary>
+''' Raised when an image is over the size a question may hold; HTML is the content that held it.
+''' </summary>
 Public Class ImageTooLargeException
     Inherits System.Exception
+
+    Private _html As String
+
+    Public Sub New(ByVal message As String, ByVal html As String)
+        MyBase.New(message)
+        _html = html
+    End Sub
+
     Public ReadOnly Property HTML() As String
         Get
-            Throw New NotImplementedException()
+            Return _html
         End Get
     End Property
-    Private _html As String
 End Class
