@@ -5,52 +5,76 @@ Imports System.Threading
 Imports System.IO
 
 Public Class TTResult
+    Private _name As String = ""
+    Private _key As String = ""
+    Private _bullet As String = ""
+    Private _secondaryName As String = ""
+    Private _valueType As TTValueType = TTValueType.NoValue
+
+    Public Sub New()
+        PointResponses = New List(Of PointResponse)
+    End Sub
+
+    Public Sub New(ByVal sName As String, ByVal dCount As Double)
+        Me.New()
+        Name = sName
+        Key = sName
+        Count = dCount
+    End Sub
+
     Public Property Bullet() As String
         Get
-            Throw New NotImplementedException()
+            Return _bullet
         End Get
         Set(ByVal value As String)
-            Throw New NotImplementedException()
+            _bullet = value
         End Set
     End Property
     Public Property Key() As String
         Get
-            Throw New NotImplementedException()
+            Return _key
         End Get
         Set(ByVal value As String)
-            Throw New NotImplementedException()
+            _key = value
         End Set
     End Property
     Public Property Name() As String
         Get
-            Throw New NotImplementedException()
+            Return _name
         End Get
         Set(ByVal value As String)
-            Throw New NotImplementedException()
+            _name = value
         End Set
     End Property
     Public Property SecondaryName() As String
         Get
-            Throw New NotImplementedException()
+            Return _secondaryName
         End Get
         Set(ByVal value As String)
-            Throw New NotImplementedException()
+            _secondaryName = value
         End Set
     End Property
     Public Property ValueType() As TTValueType
         Get
-            Throw New NotImplementedException()
+            Return _valueType
         End Get
         Set(ByVal value As TTValueType)
-            Throw New NotImplementedException()
+            _valueType = value
         End Set
     End Property
     Public Count As Double
     Public PointResponses As List(Of PointResponse)
+
+    ''' <summary>Orders results by count, lowest first; equal counts by name.</summary>
     Public Class TTResultComparer
         Implements IComparer(Of TTResult)
-        Public Function Compare(ByVal p0 As TTResult, ByVal p1 As TTResult) As Integer Implements IComparer(Of TTResult).Compare
-            Throw New NotImplementedException()
+        Public Function Compare(ByVal x As TTResult, ByVal y As TTResult) As Integer Implements IComparer(Of TTResult).Compare
+            If x Is y Then Return 0
+            If x Is Nothing Then Return -1
+            If y Is Nothing Then Return 1
+            Dim c As Integer = x.Count.CompareTo(y.Count)
+            If c <> 0 Then Return c
+            Return String.Compare(x.Name, y.Name, StringComparison.CurrentCulture)
         End Function
     End Class
 End Class

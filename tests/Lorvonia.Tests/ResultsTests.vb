@@ -1,0 +1,87 @@
+Public Class ResultsTests
+    Private Shared Function Sample() As TTResults_Accessor
+        Dim a As TTResults_Accessor = TTResults_Accessor.AttachShadow(New TTResults())
+        a.AddResult("A", New TTResult("A", 2))
+        a.AddResult("b", New TTResult("b", 5))
+        a.AddResult("C", New TTResult("C", 1))
+        a.AddResult("d", New TTResult("d", 5))
+        a.Responses = 13
+        Return a
+    End Function
+
+    <Fact>
+    Public Sub GeneratesResultsForAnswersWithAndWithoutOthers()
+        Dim a As TTResults_Accessor = Sample()
+        Dim g As TTResults = a.GenerateResultsFor(New String() {"a", "d", "Z"}, False)
+        Assert.Equal(New String() {"a", "d", "Z"}, g.GetAnswers())
+        Assert.Equal(New Double() {2, 5, 0}, g.GetCounts())
+        Assert.Equal(13, g.Responses)
+        Dim o As TTResults_Accessor = TTResults_Accessor.AttachShadow(a.GenerateResultsFor(New String() {"b"}, True))
+        Assert.Equal(New String() {"b", TTResults.OthersName}, o.GetAnswers())
+        Assert.Equal(New Double() {5, 8}, o.GetCounts())
+        ' case sensitive: "a" no longer finds "A", so its count goes to Others
+        a.IsCaseSensitive = True
+        Assert.Null(a.ResultByName("a"))
+        Assert.Equal(New Double() {0, 13}, a.GenerateResultsFor(New String() {"a"}, True).GetCounts())
+    End Sub
+
+    <Fact>
+    Public Sub SortsByCountAndByName()
+        Dim a As TTResults_Accessor = Sample()
+        a.SortByCount()
+        Assert.Equal(New String() {"b", "d", "A", "C"}, a.GetAnswers())
+        a.SortByName()
+        Assert.Equal(New String() {"A", "b", "C", "d"}, a.GetAnswers())
+        Assert.Equal(5.0, a.Highest.Count)
+        Assert.Equal("C", a.Lowest.Name)
+        Dim cmp As New TTResult.TTResultComparer()
+        Assert.True(TTResult_Accessor.TTResultComparer.AttachShadow(cmp).Compare(a(2), a(0)) < 0)
+        Assert.True(TTResults_Accessor.CountSorter.AttachShadow(New TTResults.CountSorter()).Compare(a(2), Nothing) < 0)
+        Assert.True(TTResults_Accessor.NameSorter.AttachShadow(New TTResults.NameSorter()).Compare(a(3), a(1)) > 0)
+        Dim empty As TTResults_Accessor = TTResults_Accessor.AttachShadow(New TTResults())
+        Assert.Same(TTResults_Accessor.EmptyResult, empty.Highest)
+        Assert.Same(TTResults_Accessor.EmptyResult, empty.Lowest)
+    End Sub
+
+    <Fact>
+    Public Sub CutsByOffsetAndTopResults()
+        Dim a As TTResults_Accessor = Sample()
+        Dim page As TTResults = a.FromOffset(1, 2)
+        Assert.Equal(New String() {"b", "C"}, page.GetAnswers())
+        Assert.Equal(1, page.Offset)
+        Assert.Equal(2, page.PageSize)
+        Assert.Empty(a.FromOffset(9, 2).Results)
+        Dim top As TTResults = a.ShowTopResults(2, True)
+        Assert.Equal(New String() {"b", "d", TTResults.OthersName}, top.GetAnswers())
+        Assert.Equal(3.0, top.Result(2).Count)
+        Assert.Equal(4, a.ShowTopResults(9, True).Results.Count)
+        Assert.Equal(2, a.ShowTopResults(2, False).Results.Count)
+        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() a.FromOffset(-1, 2))
+        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() a.InsertResult("X", New TTResult(), 7))
+        a.InsertResult("X", New TTResult(), 0)
+        Assert.Equal("X", a(0).Name)
+    End Sub
+
+    <Fact>
+    Public Sub SavesAndLoadsResults()
+        Dim a As TTResults_Accessor = Sample()
+        a.Title = "Q1"
+        a.Mean = 2.5
+        a(1).ValueType = TTValueType.Correct
+        Dim loaded As TTResults = TTResults_Accessor.Load(a.Save())
+        Assert.Equal("Q1", loaded.Title)
+        Assert.Equal(2.5, loaded.Mean)
+        Assert.Equal(13, loaded.Responses)
+        Assert.Equal(a.GetAnswers(), loaded.GetAnswers())
+        Assert.Equal(a.GetCounts(), loaded.GetCounts())
+        Assert.Equal(TTValueType.Correct, loaded.Result(1).ValueType)
+        Dim old As TTResults_Accessor = TTResults_Accessor.AttachShadow(TTResults_Accessor.Load("Yes" & vbTab & "3" & vbLf & "No" & vbTab & "1.5"))
+        Assert.Equal(New Double() {3, 1.5}, old.GetCounts())
+        Assert.Empty(TTResults_Accessor.Load("").Results)
+        Assert.Throws(Of FormatException)(Sub() old.InternalLoadOldFormat("no count"))
+        Dim copy As New TTResults()
+        a.CopyTo(copy)
+        Assert.Equal("Q1", copy.Title)
+        Assert.NotSame(a(0), copy.Result(0))
+    End Sub
+End Class
