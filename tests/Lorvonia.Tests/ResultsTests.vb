@@ -84,4 +84,107 @@ Public Class ResultsTests
         Assert.Equal("Q1", copy.Title)
         Assert.NotSame(a(0), copy.Result(0))
     End Sub
+
+    ''' <summary>A metadata worth 10 points (+2 for answering half of 4 questions) with one entry that scored 6 on 2 responses.</summary>
+    Private Shared Function Graded(ByRef md As TTSessionMetaData) As TTGradeEntry_Accessor
+        md = New TTSessionMetaData()
+        Dim m As TTSessionMetaData_Accessor = TTSessionMetaData_Accessor.AttachShadow(md)
+        m.QuestionCount = 4
+        m.PerformancePoints = 10
+        m.ParticipationPoints = 2
+        m.ParticipationThreshold = 50
+        Dim g As New TTGradeEntry()
+        g.ParticipantID = "p1"
+        m.AddGradeEntry(g)
+        Dim a As TTGradeEntry_Accessor = TTGradeEntry_Accessor.AttachShadow(g)
+        a._calculatedScore = 6
+        a._responseCount = 2
+        Return a
+    End Function
+
+    <Fact>
+    Public Sub GradeEntryAppliesOverridesAndRaisesGradeChanged()
+        Dim md As TTSessionMetaData = Nothing
+        Dim a As TTGradeEntry_Accessor = Graded(md)
+        md.RepositoryGUID = Guid.NewGuid()
+        Dim raised As New List(Of Guid)
+        AddHandler CType(a.Target, TTGradeEntry).GradeChanged, Sub(id, e) raised.Add(id)
+        Assert.Equal(2.0, a.ParticipationPoints)
+        Assert.Equal(8.0, a.Total)
+        a.SetPointOverride(9)
+        Assert.True(a.IsOverriden)
+        Assert.Equal(9.0, a.Score)
+        Assert.Equal(6.0, a.CalculatedScore)
+        a.OverrideParticipationPoints(0.5)
+        Assert.Equal(9.5, a.Total)
+        a.UnsetPointOverride()
+        a.UnsetOverrideParticipationPoints()
+        Assert.False(a.IsOverriden Or a.IsParticipationOverriden)
+        Assert.Equal(8.0, a.Total)
+        Assert.Equal(4, raised.Count)
+        Assert.All(raised, Sub(id) Assert.Equal(md.RepositoryGUID, id))
+        ' below the threshold (1 of 4 answered = 25 %) no participation points
+        a._responseCount = 1
+        Assert.Equal(0.0, a.CalculatedParticipationPoints)
+        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() md.ParticipationThreshold = 101)
+    End Sub
+
+    <Fact>
+    Public Sub GradeIsShownAndUploadedOnlyWithASeat()
+        Dim md As TTSessionMetaData = Nothing
+        Dim a As TTGradeEntry_Accessor = Graded(md)
+        Dim m As TTSessionMetaData_Accessor = TTSessionMetaData_Accessor.AttachShadow(md)
+        Assert.True(a.HasScore)
+        Assert.False(a.IsLicensedInSession)
+        Assert.False(a.DoShowGrade)
+        Assert.False(a.NeedsUploaded)
+        ' no seats: asking for the instructor's licence is refused
+        a.UseInstructorLicense = True
+        Assert.False(a.UseInstructorLicense)
+        m.InstructorSeatCount = 1
+        a.UseInstructorLicense = True
+        Assert.True(a.DoShowGrade)
+        Assert.True(a.NeedsUploaded)
+        a.UploadedScore = 8
+        Assert.False(a.NeedsUploaded)
+        Dim second As New TTGradeEntry()
+        second.ParticipantID = "p2"
+        m.AddGradeEntry(second)
+        Dim b As TTGradeEntry_Accessor = TTGradeEntry_Accessor.AttachShadow(second)
+        b.UseInstructorLicense = True
+        Assert.False(b.IsLicensedInSession)
+        ' the seat comes free when its entry is removed, and goes to the next one asking
+        m.RemoveGradeEntry(CType(a.Target, TTGradeEntry))
+        Assert.False(a.UseInstructorLicense)
+        b.UseInstructorLicense = True
+        Assert.True(b.IsLicensedInSession)
+        ' lowering the seat count takes the seat back
+        m.InstructorSeatCount = 0
+        Assert.False(b.IsLicensedInSession)
+    End Sub
+
+    <Fact>
+    Public Sub GradeEntrySavesAndLoads()
+        Dim md As TTSessionMetaData = Nothing
+        Dim a As TTGradeEntry_Accessor = Graded(md)
+        a.AssignedDevice = "D1"
+        a.DeviceFirstName = "Ann"
+        a.SetPointOverride(7)
+        a.UploadedScore = 3
+        Dim sb As New System.Text.StringBuilder()
+        Dim w As System.Xml.XmlWriter = System.Xml.XmlWriter.Create(sb)
+        a.Save(w)
+        w.Flush()
+        Dim loaded As TTGradeEntry_Accessor = TTGradeEntry_Accessor.AttachShadow(New TTGradeEntry())
+        loaded.Load(System.Xml.XmlReader.Create(New IO.StringReader(sb.ToString())))
+        Assert.Equal("p1", loaded.ParticipantID)
+        Assert.Equal("D1", loaded.AssignedDevice)
+        Assert.Equal("Ann", loaded.DeviceFirstName)
+        Assert.Equal(6.0, loaded.CalculatedScore)
+        Assert.Equal(7.0, loaded.Score)
+        Assert.Equal(2, loaded.ResponseCount)
+        Assert.Equal(3.0, loaded.UploadedScore.Value)
+        Assert.False(loaded.IsParticipationOverriden)
+        Assert.False(loaded.IsLicensedInSession)
+    End Sub
 End Class
