@@ -1,80 +1,174 @@
 Imports System.Xml
+Imports System.Xml.Linq
 Imports System.Drawing
 Imports System.Text
 Imports System.Threading
 Imports System.IO
 
+''' <summary>
+''' A group of the session's questions that share a content file, a message and files. Saved as
+''' QuestionGroup (attribute GUID) with Name, Message, ContentFile, Files/File and
+''' Questions/Question (attribute GUID: the questions are found again in the session on load).
+''' </summary>
 Public Class TTQuestionGroup
+    Private _id As Guid = Guid.NewGuid()
+    Private _name As String = ""
+    Private _message As String = ""
+    Private _contentFile As String = ""
+
+    Public Sub New()
+        Me.New(Nothing)
+    End Sub
+
+    Public Sub New(ByVal session As TTSession)
+        _Session = session
+        _files = New List(Of String)
+        _questions = New List(Of TTQuestion)
+    End Sub
+
     Public Property ContentFile() As String
         Get
-            Throw New NotImplementedException()
+            Return _contentFile
         End Get
         Set(ByVal value As String)
-            Throw New NotImplementedException()
+            _contentFile = If(value, "")
         End Set
     End Property
     Public ReadOnly Property Files() As System.Collections.Generic.IEnumerable(Of String)
         Get
-            Throw New NotImplementedException()
+            Return _files
         End Get
     End Property
     Public Property ID() As System.Guid
         Get
-            Throw New NotImplementedException()
+            Return _id
         End Get
         Set(ByVal value As System.Guid)
-            Throw New NotImplementedException()
+            _id = value
         End Set
     End Property
     Public Property Message() As String
         Get
-            Throw New NotImplementedException()
+            Return _message
         End Get
         Set(ByVal value As String)
-            Throw New NotImplementedException()
+            _message = If(value, "")
         End Set
     End Property
     Public Property Name() As String
         Get
-            Throw New NotImplementedException()
+            Return _name
         End Get
         Set(ByVal value As String)
-            Throw New NotImplementedException()
+            _name = If(value, "")
         End Set
     End Property
     Public ReadOnly Property QuestionCount() As Integer
         Get
-            Throw New NotImplementedException()
+            Return _questions.Count
         End Get
     End Property
     Private _files As System.Collections.Generic.List(Of String)
     Private _questions As System.Collections.Generic.List(Of TTQuestion)
     Private _Session As TTSession
-    Public Sub AddFile(ByVal p0 As String)
-        Throw New NotImplementedException()
+
+    ''' <summary>Adds a file once (paths compared without case).</summary>
+    Public Sub AddFile(ByVal path As String)
+        If String.IsNullOrEmpty(path) Then Throw New ArgumentException("No file path given.", "path")
+        If Not _files.Contains(path, StringComparer.OrdinalIgnoreCase) Then _files.Add(path)
     End Sub
-    Public Sub Load(ByVal p0 As System.Xml.XmlReader)
-        Throw New NotImplementedException()
+
+    ''' <summary>Adds a question to the group once (the question's own Group is left to the question).</summary>
+    Friend Sub AddQuestion(ByVal question As TTQuestion)
+        If question IsNot Nothing AndAlso Not _questions.Contains(question) Then _questions.Add(question)
     End Sub
-    Public Function LoadChild(ByVal p0 As System.Xml.XmlReader) As Boolean
-        Throw New NotImplementedException()
+
+    Friend Sub RemoveQuestion(ByVal question As TTQuestion)
+        _questions.Remove(question)
+    End Sub
+
+    ''' <summary>Reads a QuestionGroup element (reader on its start tag, left after its end tag).</summary>
+    Public Sub Load(ByVal reader As System.Xml.XmlReader)
+        reader.MoveToContent()
+        Dim g As String = reader.GetAttribute(XMLTags.kGUID)
+        If Not String.IsNullOrEmpty(g) Then _id = New Guid(g)
+        If reader.IsEmptyElement Then
+            reader.Read()
+            Return
+        End If
+        reader.Read()
+        Do While reader.MoveToContent() <> XmlNodeType.EndElement
+            If reader.NodeType = XmlNodeType.Element Then
+                If Not LoadChild(reader) Then reader.Skip()
+            Else
+                reader.Read()
+            End If
+        Loop
+        reader.ReadEndElement()
+    End Sub
+
+    ''' <summary>Reads one child of the group (reader on its start tag); False when it is not the group's.</summary>
+    Public Function LoadChild(ByVal reader As System.Xml.XmlReader) As Boolean
+        Select Case reader.LocalName
+            Case XMLTags.kName : _name = reader.ReadElementContentAsString()
+            Case XMLTags.kMessage : _message = reader.ReadElementContentAsString()
+            Case XMLTags.kContentFile : _contentFile = reader.ReadElementContentAsString()
+            Case XMLTags.kFiles : LoadFiles(reader)
+            Case XMLTags.kQuestions : LoadQuestions(reader)
+            Case Else : Return False
+        End Select
+        Return True
     End Function
-    Public Sub LoadFiles(ByVal p0 As System.Xml.XmlReader)
-        Throw New NotImplementedException()
+
+    Public Sub LoadFiles(ByVal reader As System.Xml.XmlReader)
+        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        _files.Clear()
+        For Each f As XElement In x.Elements(XMLTags.kFile)
+            AddFile(f.Value)
+        Next
     End Sub
-    Public Sub LoadQuestions(ByVal p0 As System.Xml.XmlReader)
-        Throw New NotImplementedException()
+
+    ''' <summary>Reads the group's question references and takes those questions from the session.</summary>
+    Public Sub LoadQuestions(ByVal reader As System.Xml.XmlReader)
+        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        _questions.Clear()
+        For Each q As XElement In x.Elements(XMLTags.kQuestion)
+            If _Session Is Nothing Then Throw New InvalidOperationException("The group's questions are found in its session, and the group has none.")
+            AddQuestion(_Session.FindQuestionByID(New Guid(CStr(q.Attribute(XMLTags.kGUID)))))
+        Next
     End Sub
-    Public Sub Save(ByRef p0 As System.Xml.XmlWriter, ByVal p1 As Boolean)
-        Throw New NotImplementedException()
+
+    Public Sub Save(ByRef xWriter As System.Xml.XmlWriter, Optional ByVal bQuestionList As Boolean = False)
+        xWriter.WriteStartElement(XMLTags.kQuestionGroup)
+        xWriter.WriteAttributeString(XMLTags.kGUID, _id.ToString())
+        SaveChildren(xWriter, bQuestionList)
+        xWriter.WriteEndElement()
     End Sub
-    Public Sub SaveChildren(ByRef p0 As System.Xml.XmlWriter, ByVal p1 As Boolean)
-        Throw New NotImplementedException()
+
+    ''' <summary>Writes the group's children (the same for a session and a question list).</summary>
+    Public Sub SaveChildren(ByRef xWriter As System.Xml.XmlWriter, ByVal bQuestionList As Boolean)
+        xWriter.WriteElementString(XMLTags.kName, _name)
+        xWriter.WriteElementString(XMLTags.kMessage, _message)
+        xWriter.WriteElementString(XMLTags.kContentFile, _contentFile)
+        SaveFiles(xWriter)
+        SaveQuestions(xWriter)
     End Sub
-    Public Sub SaveFiles(ByVal p0 As System.Xml.XmlWriter)
-        Throw New NotImplementedException()
+
+    Public Sub SaveFiles(ByVal xWriter As System.Xml.XmlWriter)
+        xWriter.WriteStartElement(XMLTags.kFiles)
+        For Each f As String In _files
+            xWriter.WriteElementString(XMLTags.kFile, f)
+        Next
+        xWriter.WriteEndElement()
     End Sub
-    Public Sub SaveQuestions(ByVal p0 As System.Xml.XmlWriter)
-        Throw New NotImplementedException()
+
+    Public Sub SaveQuestions(ByVal xWriter As System.Xml.XmlWriter)
+        xWriter.WriteStartElement(XMLTags.kQuestions)
+        For Each q As TTQuestion In _questions
+            xWriter.WriteStartElement(XMLTags.kQuestion)
+            xWriter.WriteAttributeString(XMLTags.kGUID, q.GUID.ToString())
+            xWriter.WriteEndElement()
+        Next
+        xWriter.WriteEndElement()
     End Sub
 End Class

@@ -1,213 +1,416 @@
 Imports System.Xml
+Imports System.Xml.Linq
 Imports System.Drawing
 Imports System.Text
 Imports System.Threading
 Imports System.IO
 
+''' <summary>
+''' A version of a session (a test form such as "A"): the session's questions in its own order,
+''' multiple-choice ones with their own answer order, and the responders who took it. Saved as
+''' Version with Code and Questions/Question (attribute ID: the session question's GUID; child
+''' AnswerMap for a multiple-choice question: the base answer index at each place).
+''' </summary>
 Public Class TTVersion
     Implements ITTQuestionList
+
+    Private _code As String = ""
+    Private ReadOnly _baseOf As New Dictionary(Of TTVersionedQuestion, TTQuestion)
+
+    Public Sub New()
+        Me.New(Nothing, "")
+    End Sub
+
+    Public Sub New(ByVal session As TTSession, ByVal code As String)
+        _Session = session
+        _code = If(code, "")
+        _questions = New List(Of TTVersionedQuestion)
+        _responders = New List(Of TTResponder)
+    End Sub
+
+    ''' <summary>The participants of the responders who took this version.</summary>
     Public ReadOnly Property ActiveParticipants() As IEnumerable(Of TTParticipant) Implements ITTQuestionList.ActiveParticipants
         Get
-            Throw New NotImplementedException()
+            Return _responders.Where(Function(r) r.ResponseCount > 0 AndAlso r.Participant IsNot Nothing).Select(Function(r) r.Participant).ToList()
         End Get
     End Property
     Public ReadOnly Property ActiveParticipantsCount() As Integer Implements ITTQuestionList.ActiveParticipantsCount
         Get
-            Throw New NotImplementedException()
+            Return ActiveParticipants.Count()
         End Get
     End Property
+    ''' <summary>Mean of the responders' points on this version (0 without responders).</summary>
     Public ReadOnly Property AverageCalculatedScore() As Double
         Get
-            Throw New NotImplementedException()
+            If _responders.Count = 0 Then Return 0
+            Return _responders.Average(Function(r) PointsOf(r))
         End Get
     End Property
+    ''' <summary>AverageCalculatedScore as a percent of PerformancePoints.</summary>
     Public ReadOnly Property AveragePerformanceScore() As Double
         Get
-            Throw New NotImplementedException()
+            Dim p As Double = PerformancePoints
+            Return If(p > 0, AverageCalculatedScore * 100.0 / p, 0)
         End Get
     End Property
     Public ReadOnly Property AverageResponseCountPerResponder() As Double
         Get
-            Throw New NotImplementedException()
+            If _responders.Count = 0 Then Return 0
+            Return _responders.Average(Function(r) CDbl(r.ResponseCount))
         End Get
     End Property
+    ''' <summary>AverageCalculatedScore as a percent of CalculatedPoints.</summary>
     Public ReadOnly Property AverageScore() As Double Implements ITTQuestionList.AverageScore
         Get
-            Throw New NotImplementedException()
+            Dim p As Double = CalculatedPoints
+            Return If(p > 0, AverageCalculatedScore * 100.0 / p, 0)
         End Get
     End Property
     Public ReadOnly Property BaseSession() As TTSession Implements ITTQuestionList.BaseSession
         Get
-            Throw New NotImplementedException()
+            Return _Session
         End Get
     End Property
+    ''' <summary>What the version's questions are worth together.</summary>
     Public ReadOnly Property CalculatedPoints() As Double
         Get
-            Throw New NotImplementedException()
+            Return BaseQuestions().Sum(Function(q) q.MaxPoints)
         End Get
     End Property
     Public Property Code() As String
         Get
-            Throw New NotImplementedException()
+            Return _code
         End Get
         Set(ByVal value As String)
-            Throw New NotImplementedException()
+            If String.IsNullOrEmpty(value) Then Throw New ArgumentException("A version needs a code.")
+            _code = value
+            MakeDirty()
         End Set
     End Property
     Public ReadOnly Property HasResponses() As Boolean Implements ITTQuestionList.HasResponses
         Get
-            Throw New NotImplementedException()
+            Return _responders.Any(Function(r) r.ResponseCount > 0)
         End Get
     End Property
     Public ReadOnly Property HighestResponseCount() As Double
         Get
-            Throw New NotImplementedException()
+            Return If(_responders.Count = 0, 0, _responders.Max(Function(r) CDbl(r.ResponseCount)))
         End Get
     End Property
     Public ReadOnly Property IsMasterList() As Boolean Implements ITTQuestionList.IsMasterList
         Get
-            Throw New NotImplementedException()
+            Return False
         End Get
     End Property
+    ''' <summary>A version shares its session's narratives.</summary>
     Public ReadOnly Property Narratives() As List(Of TTNarrative) Implements ITTQuestionList.Narratives
         Get
-            Throw New NotImplementedException()
+            Return If(_Session Is Nothing, New List(Of TTNarrative), _Session.Narratives)
         End Get
     End Property
-    Public ReadOnly Property Narratives(ByVal p0 As Integer) As TTNarrative Implements ITTQuestionList.Narratives
+    Public ReadOnly Property Narratives(ByVal index As Integer) As TTNarrative Implements ITTQuestionList.Narratives
         Get
-            Throw New NotImplementedException()
+            Return Narratives()(index)
         End Get
     End Property
     Public ReadOnly Property ParticipantCount() As Integer Implements ITTQuestionList.ParticipantCount
         Get
-            Throw New NotImplementedException()
+            Return Participants.Count()
         End Get
     End Property
+    ''' <summary>The participants of the version's responders.</summary>
     Public ReadOnly Property Participants() As IEnumerable(Of TTParticipant) Implements ITTQuestionList.Participants
         Get
-            Throw New NotImplementedException()
+            Return _responders.Where(Function(r) r.Participant IsNot Nothing).Select(Function(r) r.Participant).ToList()
         End Get
     End Property
-    Public ReadOnly Property Participants(ByVal p0 As Integer) As TTParticipant Implements ITTQuestionList.Participant
+    Public ReadOnly Property Participants(ByVal index As Integer) As TTParticipant Implements ITTQuestionList.Participant
         Get
-            Throw New NotImplementedException()
+            Return Participants().ElementAt(index)
         End Get
     End Property
-    Public ReadOnly Property Participants(ByVal p0 As String) As TTParticipant Implements ITTQuestionList.Participant
+    ''' <summary>The participant of the version's responder with this device ID (Nothing if none).</summary>
+    Public ReadOnly Property Participants(ByVal deviceID As String) As TTParticipant Implements ITTQuestionList.Participant
         Get
-            Throw New NotImplementedException()
+            Dim r As TTResponder = _responders.FirstOrDefault(Function(x) x.DeviceID = deviceID)
+            Return If(r Is Nothing, Nothing, r.Participant)
         End Get
     End Property
+    ''' <summary>The points the session's metadata overrides, else CalculatedPoints.</summary>
     Public ReadOnly Property PerformancePoints() As Double
         Get
-            Throw New NotImplementedException()
+            If _Session IsNot Nothing AndAlso _Session.MetaData IsNot Nothing AndAlso _Session.MetaData.IsOverriden Then Return _Session.MetaData.Points
+            Return CalculatedPoints
         End Get
     End Property
     Public ReadOnly Property QuestionCount() As Integer Implements ITTQuestionList.QuestionCount
         Get
-            Throw New NotImplementedException()
+            Return _questions.Count
         End Get
     End Property
-    Public ReadOnly Property QuestionCount(ByVal p0 As TTQuestionType) As Integer Implements ITTQuestionList.QuestionCount
+    Public ReadOnly Property QuestionCount(ByVal questionType As TTQuestionType) As Integer Implements ITTQuestionList.QuestionCount
         Get
-            Throw New NotImplementedException()
+            Return QuestionCountByType(questionType)
         End Get
     End Property
-    Public ReadOnly Property QuestionCountByType(ByVal p0 As TTQuestionType) As Integer
+    Public ReadOnly Property QuestionCountByType(ByVal questionType As TTQuestionType) As Integer
         Get
-            Throw New NotImplementedException()
+            Return BaseQuestions().Where(Function(q) q.TPQuestionType = questionType).Count()
         End Get
     End Property
     Public ReadOnly Property QuestionListType() As ITTQuestionList.TTQuestionListType Implements ITTQuestionList.QuestionListType
         Get
-            Throw New NotImplementedException()
+            Return ITTQuestionList.TTQuestionListType.Version
         End Get
     End Property
     Public ReadOnly Property Questions() As IEnumerable(Of TTVersionedQuestion)
         Get
-            Throw New NotImplementedException()
+            Return _questions
         End Get
     End Property
-    Public ReadOnly Property Questions(ByVal p0 As Integer) As TTVersionedQuestion
+    Public ReadOnly Property Questions(ByVal index As Integer) As TTVersionedQuestion
         Get
-            Throw New NotImplementedException()
+            Return _questions(index)
         End Get
     End Property
     Public ReadOnly Property Responders() As IEnumerable(Of TTResponder)
         Get
-            Throw New NotImplementedException()
+            Return _responders
         End Get
     End Property
     Public ReadOnly Property TTQuestion() As IEnumerable(Of ITTQuestion) Implements ITTQuestionList.Questions
         Get
-            Throw New NotImplementedException()
+            Return _questions.Select(Function(q) DirectCast(CObj(q), ITTQuestion)).ToList()
         End Get
     End Property
-    Public ReadOnly Property TTQuestion(ByVal p0 As Integer) As ITTQuestion Implements ITTQuestionList.Question
+    Public ReadOnly Property TTQuestion(ByVal index As Integer) As ITTQuestion Implements ITTQuestionList.Question
         Get
-            Throw New NotImplementedException()
+            Return DirectCast(CObj(_questions(index)), ITTQuestion)
         End Get
     End Property
-    Public ReadOnly Property TTQuestion(ByVal p0 As String) As ITTQuestion Implements ITTQuestionList.Question
+    ''' <summary>The versioned question whose session question has this GUID (Nothing if none).</summary>
+    Public ReadOnly Property TTQuestion(ByVal key As String) As ITTQuestion Implements ITTQuestionList.Question
         Get
-            Throw New NotImplementedException()
+            Dim vq As TTVersionedQuestion = _questions.FirstOrDefault(Function(q) BaseOf(q) IsNot Nothing AndAlso String.Equals(BaseOf(q).GUID.ToString(), key, StringComparison.OrdinalIgnoreCase))
+            Return If(vq Is Nothing, Nothing, DirectCast(CObj(vq), ITTQuestion))
         End Get
     End Property
     Public ReadOnly Property VersionName() As String Implements ITTQuestionList.Text
         Get
-            Throw New NotImplementedException()
+            Return _code
         End Get
     End Property
     Private _questions As List(Of TTVersionedQuestion)
     Private _responders As List(Of TTResponder)
     Private _Session As TTSession
-    Public Function AddQuestion(ByVal p0 As TTQuestion) As TTVersionedQuestion
-        Throw New NotImplementedException()
+
+    ''' <summary>Adds a session question to the version (once); a multiple-choice one keeps its answer order.</summary>
+    Public Function AddQuestion(ByVal question As TTQuestion) As TTVersionedQuestion
+        If question Is Nothing Then Throw New ArgumentNullException("question")
+        Dim existing As Integer = IndexOf(question)
+        If existing >= 0 Then Return _questions(existing)
+        Dim vq As TTVersionedQuestion
+        If TypeOf question Is MultiChoiceQuestion Then
+            Dim mc As New TTVersionedMultiChoiceQuestion()
+            mc.multichoiceBase = DirectCast(question, MultiChoiceQuestion)
+            vq = mc
+        Else
+            vq = New TTVersionedQuestion()
+        End If
+        _baseOf(vq) = question
+        _questions.Add(vq)
+        MakeDirty()
+        Return vq
     End Function
-    Public Function AddQuestion(ByVal p0 As TTVersionedQuestion) As TTVersionedQuestion
-        Throw New NotImplementedException()
+
+    Public Function AddQuestion(ByVal question As TTVersionedQuestion) As TTVersionedQuestion
+        If question Is Nothing Then Throw New ArgumentNullException("question")
+        If Not _questions.Contains(question) Then
+            _questions.Add(question)
+            MakeDirty()
+        End If
+        Return question
     End Function
-    Public Function AddQuestionLimited(ByVal p0 As TTQuestion, ByVal p1 As Integer, ByVal p2 As TTSession) As TTVersionedQuestion
-        Throw New NotImplementedException()
+
+    ''' <summary>Adds the question only while the version has fewer than maxQuestions; Nothing when full.</summary>
+    Public Function AddQuestionLimited(ByVal question As TTQuestion, ByVal maxQuestions As Integer, ByVal session As TTSession) As TTVersionedQuestion
+        If _Session Is Nothing Then _Session = session
+        If IndexOf(question) < 0 AndAlso _questions.Count >= maxQuestions Then Return Nothing
+        Return AddQuestion(question)
     End Function
+
     Public Function BuildDemographics() As List(Of TTDemographic) Implements ITTQuestionList.BuildDemographics
-        Throw New NotImplementedException()
+        Dim list As New List(Of TTDemographic)
+        GetDemographicsFromParticipantList(list)
+        GetDemographicsFromQuestions(list)
+        Return list
     End Function
-    Public Function ContainsQuestion(ByVal p0 As ITTQuestion) As Boolean Implements ITTQuestionList.ContainsQuestion
-        Throw New NotImplementedException()
+
+    Public Function ContainsQuestion(ByVal question As ITTQuestion) As Boolean Implements ITTQuestionList.ContainsQuestion
+        If question Is Nothing Then Return False
+        Return _questions.Any(Function(q) CObj(q) Is question OrElse CObj(BaseOf(q)) Is question)
     End Function
-    Public Sub GetDemographicsFromParticipantList(ByRef p0 As List(Of TTDemographic))
-        Throw New NotImplementedException()
+
+    ''' <summary>The session's participant-list demographics (the version has the same participants).</summary>
+    Public Sub GetDemographicsFromParticipantList(ByRef list As List(Of TTDemographic))
+        If _Session IsNot Nothing Then _Session.GetDemographicsFromParticipantList(list)
     End Sub
-    Public Sub GetDemographicsFromQuestions(ByRef p0 As List(Of TTDemographic))
-        Throw New NotImplementedException()
+
+    ''' <summary>The session's question demographics (the version has the same questions).</summary>
+    Public Sub GetDemographicsFromQuestions(ByRef list As List(Of TTDemographic))
+        If _Session IsNot Nothing Then _Session.GetDemographicsFromQuestions(list)
     End Sub
-    Public Function IndexOf(ByVal p0 As TTQuestion) As Integer
-        Throw New NotImplementedException()
+
+    ''' <summary>Place of a session question in this version (-1 if not in it).</summary>
+    Public Function IndexOf(ByVal question As TTQuestion) As Integer
+        For i As Integer = 0 To _questions.Count - 1
+            If BaseOf(_questions(i)) Is question Then Return i
+        Next
+        Return -1
     End Function
-    Public Sub Load(ByVal p0 As XmlReader)
-        Throw New NotImplementedException()
+
+    ''' <summary>Reads a Version element (reader on its start tag, left after its end tag).</summary>
+    Public Sub Load(ByVal reader As XmlReader)
+        reader.MoveToContent()
+        If reader.IsEmptyElement Then
+            reader.Read()
+            Return
+        End If
+        reader.Read()
+        Do While reader.MoveToContent() <> XmlNodeType.EndElement
+            If reader.NodeType <> XmlNodeType.Element Then
+                reader.Read()
+            ElseIf reader.LocalName = XMLTags.kVersionCode Then
+                _code = reader.ReadElementContentAsString()
+            ElseIf reader.LocalName = XMLTags.kQuestions Then
+                LoadQuestionList(reader)
+            ElseIf reader.LocalName = XMLTags.kVersionQuestion Then
+                LoadQuestion(reader)
+            Else
+                reader.Skip()
+            End If
+        Loop
+        reader.ReadEndElement()
     End Sub
-    Public Sub LoadQuestion(ByVal p0 As XmlReader)
-        Throw New NotImplementedException()
+
+    ''' <summary>Reads one Question reference and adds that session question (with its answer map).</summary>
+    Public Sub LoadQuestion(ByVal reader As XmlReader)
+        reader.MoveToContent()
+        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        If _Session Is Nothing Then Throw New InvalidOperationException("A version finds its questions in its session, and it has none.")
+        Dim id As String = CStr(x.Attribute(XMLTags.kQuestionID))
+        If String.IsNullOrEmpty(id) Then Throw New XmlException("A version question without ID.")
+        Dim q As TTQuestion = _Session.FindQuestionByID(New Guid(id))
+        If q Is Nothing Then Return
+        Dim vq As TTVersionedQuestion = AddQuestion(q)
+        Dim map As XElement = x.Element(XMLTags.kAnswerMap)
+        If map IsNot Nothing AndAlso TypeOf vq Is TTVersionedMultiChoiceQuestion AndAlso map.Value <> "" Then
+            DirectCast(vq, TTVersionedMultiChoiceQuestion).MapAnswers(map.Value.Split(","c).Select(Function(s) XmlConvert.ToInt32(s)).ToArray())
+        End If
     End Sub
-    Public Sub LoadQuestionList(ByVal p0 As XmlReader)
-        Throw New NotImplementedException()
+
+    ''' <summary>Reads a Questions element of Question references.</summary>
+    Public Sub LoadQuestionList(ByVal reader As XmlReader)
+        reader.MoveToContent()
+        If reader.IsEmptyElement Then
+            reader.Read()
+            Return
+        End If
+        reader.Read()
+        Do While reader.MoveToContent() <> XmlNodeType.EndElement
+            If reader.NodeType = XmlNodeType.Element AndAlso reader.LocalName = XMLTags.kVersionQuestion Then
+                LoadQuestion(reader)
+            ElseIf reader.NodeType = XmlNodeType.Element Then
+                reader.Skip()
+            Else
+                reader.Read()
+            End If
+        Loop
+        reader.ReadEndElement()
     End Sub
+
     Public Sub MakeDirty() Implements ITTQuestionList.MakeDirty
-        Throw New NotImplementedException()
+        If _Session IsNot Nothing Then _Session.MakeDirty()
     End Sub
-    Public Sub MoveQuestion(ByVal p0 As Integer, ByVal p1 As Integer) Implements ITTQuestionList.MoveQuestion
-        Throw New NotImplementedException()
+
+    Public Sub MoveQuestion(ByVal originalIndex As Integer, ByVal newIndex As Integer) Implements ITTQuestionList.MoveQuestion
+        If originalIndex < 0 OrElse originalIndex >= _questions.Count Then Throw New ArgumentOutOfRangeException("originalIndex")
+        If newIndex < 0 OrElse newIndex >= _questions.Count Then Throw New ArgumentOutOfRangeException("newIndex")
+        Dim q As TTVersionedQuestion = _questions(originalIndex)
+        _questions.RemoveAt(originalIndex)
+        _questions.Insert(newIndex, q)
+        MakeDirty()
     End Sub
-    Public Function Randomize(ByVal p0 As Boolean, ByVal p1 As Boolean) As Boolean
-        Throw New NotImplementedException()
+
+    ''' <summary>
+    ''' Shuffles the question order and/or each multiple-choice question's answer order. A version
+    ''' that has responses is left as it is (False).
+    ''' </summary>
+    Public Function Randomize(ByVal doQuestions As Boolean, ByVal doAnswers As Boolean) As Boolean
+        If HasResponses Then Return False
+        Dim rnd As New Random()
+        If doQuestions Then
+            Dim shuffled As List(Of TTVersionedQuestion) = _questions.OrderBy(Function(q) rnd.Next()).ToList()
+            _questions.Clear()
+            _questions.AddRange(shuffled)
+        End If
+        If doAnswers Then
+            For Each mc As TTVersionedMultiChoiceQuestion In _questions.OfType(Of TTVersionedMultiChoiceQuestion)()
+                mc.MapAnswers(Enumerable.Range(0, mc.multichoiceBase.AnswerCount).OrderBy(Function(i) rnd.Next()).ToArray())
+            Next
+        End If
+        MakeDirty()
+        Return doQuestions OrElse doAnswers
     End Function
-    Public Sub Save(ByRef p0 As XmlWriter)
-        Throw New NotImplementedException()
+
+    Public Sub Save(ByRef xWriter As XmlWriter)
+        xWriter.WriteStartElement(XMLTags.kVersion)
+        xWriter.WriteElementString(XMLTags.kVersionCode, _code)
+        SaveQuestions(xWriter)
+        xWriter.WriteEndElement()
     End Sub
-    Public Sub SaveQuestions(ByRef p0 As XmlWriter)
-        Throw New NotImplementedException()
+
+    Public Sub SaveQuestions(ByRef xWriter As XmlWriter)
+        xWriter.WriteStartElement(XMLTags.kQuestions)
+        For Each vq As TTVersionedQuestion In _questions
+            Dim q As TTQuestion = BaseOf(vq)
+            If q Is Nothing Then Continue For
+            xWriter.WriteStartElement(XMLTags.kVersionQuestion)
+            xWriter.WriteAttributeString(XMLTags.kQuestionID, q.GUID.ToString())
+            Dim mc As TTVersionedMultiChoiceQuestion = TryCast(vq, TTVersionedMultiChoiceQuestion)
+            If mc IsNot Nothing AndAlso mc.AnswerMap IsNot Nothing Then
+                xWriter.WriteElementString(XMLTags.kAnswerMap, String.Join(",", mc.AnswerMap.Select(Function(i) XmlConvert.ToString(i))))
+            End If
+            xWriter.WriteEndElement()
+        Next
+        xWriter.WriteEndElement()
     End Sub
+
+    ''' <summary>Records a responder who takes this version (for TTResponder.SetVersion).</summary>
+    Friend Sub AddResponder(ByVal responder As TTResponder)
+        If responder IsNot Nothing AndAlso Not _responders.Contains(responder) Then _responders.Add(responder)
+    End Sub
+
+    ''' <summary>Forgets a responder (for TTResponder.ClearVersion).</summary>
+    Friend Sub RemoveResponder(ByVal responder As TTResponder)
+        _responders.Remove(responder)
+    End Sub
+
+    ''' <summary>The session question a versioned question stands for.</summary>
+    Friend Function BaseOf(ByVal vq As TTVersionedQuestion) As TTQuestion
+        Dim q As TTQuestion = Nothing
+        If _baseOf.TryGetValue(vq, q) Then Return q
+        Dim mc As TTVersionedMultiChoiceQuestion = TryCast(vq, TTVersionedMultiChoiceQuestion)
+        Return If(mc Is Nothing, Nothing, mc.multichoiceBase)
+    End Function
+
+    Private Function BaseQuestions() As IEnumerable(Of TTQuestion)
+        Return _questions.Select(Function(q) BaseOf(q)).Where(Function(q) q IsNot Nothing)
+    End Function
+
+    ''' <summary>A responder's points on the questions of this version.</summary>
+    Private Function PointsOf(ByVal r As TTResponder) As Double
+        Dim mine As List(Of TTQuestion) = BaseQuestions().ToList()
+        Return r.Responses.Where(Function(x) x.Question IsNot Nothing AndAlso mine.Contains(x.Question)).Sum(Function(x) x.Points)
+    End Function
 End Class
