@@ -146,7 +146,7 @@ Public Class TTQuestionGroup
     End Sub
 
     ''' <summary>Writes the group's children (the same for a session and a question list).</summary>
-    Public Sub SaveChildren(ByRef xWriter As System.Xml.XmlWriter, ByVal bQuestionList As Boolean)
+    Public Sub SaveChildren(ByRef xWriter As System.Xml.XmlWriter, Optional ByVal bQuestionList As Boolean = False)
         xWriter.WriteElementString(XMLTags.kName, _name)
         xWriter.WriteElementString(XMLTags.kMessage, _message)
         xWriter.WriteElementString(XMLTags.kContentFile, _contentFile)
