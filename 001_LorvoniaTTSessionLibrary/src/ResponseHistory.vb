@@ -4,25 +4,34 @@ Imports System.Text
 Imports System.Threading
 Imports System.IO
 
+''' <summary>Every response one device gave to one question, oldest first.</summary>
 Public Class ResponseHistory
+    Public Sub New(Optional ByVal deviceID As String = Nothing)
+        _deviceID = deviceID
+    End Sub
     Public ReadOnly Property DeviceID() As String
         Get
-            Throw New NotImplementedException()
+            Return _deviceID
         End Get
     End Property
+    ''' <summary>The latest entry, Nothing when there is none.</summary>
     Public ReadOnly Property Last() As ResponseEntry
         Get
-            Throw New NotImplementedException()
+            If _responseHistory.Count = 0 Then Return Nothing
+            Return _responseHistory(_responseHistory.Count - 1)
         End Get
     End Property
     Public ReadOnly Property ResponseHistory() As System.Collections.Generic.IEnumerable(Of ResponseEntry)
         Get
-            Throw New NotImplementedException()
+            Return _responseHistory
         End Get
     End Property
     Private _deviceID As String
-    Private _responseHistory As System.Collections.Generic.List(Of ResponseEntry)
-    Public Sub AddResponseEntry(ByVal p0 As String, ByVal p1 As Date)
-        Throw New NotImplementedException()
+    Private _responseHistory As New System.Collections.Generic.List(Of ResponseEntry)
+    Public Sub AddResponseEntry(ByVal response As String, ByVal timeStamp As Date)
+        _responseHistory.Add(New ResponseEntry(response, timeStamp))
+    End Sub
+    Friend Sub Clear()
+        _responseHistory.Clear()
     End Sub
 End Class
