@@ -515,6 +515,7 @@ Public Class TTQuestion
         r.Question = Me
         r.Response = response
         r.Time = timeStamp
+        r.State = TTValueType.NoValue
         Return r
     End Function
 
@@ -573,7 +574,7 @@ Public Class TTQuestion
         r.State = TTValueType.NoValue
         r.Responder = AddResponder(deviceID)
         _responses(deviceID) = r
-        r.SetPoints(0)
+        r.SetScore(0)
         Return r
     End Function
 
@@ -588,7 +589,7 @@ Public Class TTQuestion
     Public Sub AddResponseEntry(ByVal sDeviceID As String, ByVal sResponse As String, ByVal dTime As DateTime)
         Dim h As ResponseHistory = Nothing
         If Not _responseHistory.TryGetValue(sDeviceID, h) Then
-            h = New ResponseHistory()
+            h = New ResponseHistory(sDeviceID)
             _responseHistory.Add(sDeviceID, h)
         End If
         h.AddResponseEntry(sResponse, dTime)
@@ -680,8 +681,7 @@ Public Class TTQuestion
     Public Sub Score(ByVal oResponse As TTResponse) Implements ITTQuestion.Score
         If oResponse Is Nothing OrElse oResponse.Invalid Then Return
         Dim points As Double = If(_wager IsNot Nothing, _wager.Score(oResponse), InternalScore(oResponse))
-        oResponse.SetPoints(points)
-        oResponse.AlreadyScored = True
+        oResponse.SetScore(points)
     End Sub
 
     ''' <summary>
@@ -758,9 +758,7 @@ Public Class TTQuestion
             Dim value As String = If(r.Response, "")
             Dim res As TTResult = Nothing
             If Not counts.TryGetValue(value, res) Then
-                res = New TTResult()
-                res.Key = value
-                res.Name = value
+                res = New TTResult(value, 0)
                 res.ValueType = r.State
                 counts.Add(value, res)
                 order.Add(value)
@@ -792,11 +790,7 @@ Public Class TTQuestion
         Dim n As Integer = 0
         For Each row As KeyValuePair(Of String, Double) In rows
             If top > 0 AndAlso n >= top Then Exit For
-            Dim res As New TTResult()
-            res.Key = row.Key
-            res.Name = row.Key
-            res.Count = row.Value
-            results.AddResult(row.Key, res)
+            results.AddResult(row.Key, New TTResult(row.Key, row.Value))
             n += 1
         Next
         Return results
@@ -1046,7 +1040,7 @@ Public Class TTQuestion
     End Sub
 
     ''' <summary>
-    ''' &lt;Responses&gt; with &lt;Response DeviceID Time Points ValueType [Invalid]&gt; holding
+    ''' &lt;Responses&gt; with &lt;Response DeviceID Time Points ValueType [Invalid ManualValue]&gt; holding
     ''' &lt;ResponseString&gt;.
     ''' </summary>
     Public Sub SaveResponses(ByRef xWriter As XmlWriter)
@@ -1059,6 +1053,7 @@ Public Class TTQuestion
             xWriter.WriteAttributeString(XMLTags.kPoints, XmlConvert.ToString(r.Points))
             xWriter.WriteAttributeString(XMLTags.kValueType, r.State.ToString())
             If r.Invalid Then xWriter.WriteAttributeString("Invalid", Bool(True))
+            If r.ManualPoints Then xWriter.WriteAttributeString(XMLTags.kManualValue, Bool(True))
             xWriter.WriteElementString(XMLTags.kResponseString, If(r.Response, ""))
             xWriter.WriteEndElement()
         Next
@@ -1074,7 +1069,9 @@ Public Class TTQuestion
             If e.Attribute("Invalid") IsNot Nothing Then r.Invalid = XmlConvert.ToBoolean(CStr(e.Attribute("Invalid")))
             If Not _anonymous Then r.Responder = AddResponder(device)
             Dim points As String = CStr(e.Attribute(XMLTags.kPoints))
-            If points IsNot Nothing Then r.SetPoints(XmlConvert.ToDouble(points))
+            If points IsNot Nothing Then
+                If e.Attribute(XMLTags.kManualValue) IsNot Nothing Then r.SetPoints(XmlConvert.ToDouble(points)) Else r.SetScore(XmlConvert.ToDouble(points))
+            End If
             _responses(device) = r
         Next
     End Sub
@@ -1088,10 +1085,10 @@ Public Class TTQuestion
         For Each kv As KeyValuePair(Of String, ResponseHistory) In _responseHistory
             xWriter.WriteStartElement(XMLTags.kDevice)
             xWriter.WriteAttributeString(XMLTags.kDeviceID, kv.Key)
-            For Each entry As Object In kv.Value.ResponseHistory
+            For Each entry As ResponseEntry In kv.Value.ResponseHistory
                 xWriter.WriteStartElement(XMLTags.kEntry)
-                xWriter.WriteAttributeString(XMLTags.kTime, XmlConvert.ToString(CDate(entry.Time), XmlDateTimeSerializationMode.RoundtripKind))
-                xWriter.WriteString(If(CStr(entry.Response), ""))
+                xWriter.WriteAttributeString(XMLTags.kTime, XmlConvert.ToString(entry.Time, XmlDateTimeSerializationMode.RoundtripKind))
+                xWriter.WriteString(If(entry.Response, ""))
                 xWriter.WriteEndElement()
             Next
             xWriter.WriteEndElement()
