@@ -4,106 +4,175 @@ Imports System.Text
 Imports System.Threading
 Imports System.IO
 
+''' <summary>
+''' One answer of a multiple-choice question: its text and HTML, whether it is correct, and its
+''' points (from the question's scoring unless set by hand), with attached files and properties.
+''' </summary>
 Public Class TTAnswer
     Implements System.ComponentModel.INotifyPropertyChanged
+
+    Public Sub New()
+        _files = New List(Of String)
+        _properties = New SortedList(Of String, String)
+        _id = System.Guid.NewGuid()
+        _valueType = TTValueType.Incorrect
+    End Sub
+
+    Friend Sub New(ByVal oQuestion As MultiChoiceQuestion, ByVal sText As String, ByVal valueType As TTValueType)
+        Me.New()
+        _question = oQuestion
+        _text = sText
+        _valueType = valueType
+    End Sub
+
     Public ReadOnly Property Files() As System.Collections.Generic.IEnumerable(Of String)
         Get
-            Throw New NotImplementedException()
+            Return _files
         End Get
     End Property
+    ''' <summary>The answer's HTML; an answer that only has plain text gives it HTML-encoded.</summary>
     Public Property HTML() As String
         Get
-            Throw New NotImplementedException()
+            If String.IsNullOrEmpty(_html) Then Return System.Net.WebUtility.HtmlEncode(If(_text, ""))
+            Return _html
         End Get
         Set(ByVal value As String)
-            Throw New NotImplementedException()
+            _html = value
+            NotifyPropertyChanged("HTML")
         End Set
     End Property
+    ''' <summary>HTML with relative image sources made full with the session's working directory.</summary>
     Public ReadOnly Property HTMLWithFullImagePaths() As String
         Get
-            Throw New NotImplementedException()
+            If _question Is Nothing OrElse _question.Parent Is Nothing OrElse String.IsNullOrEmpty(_question.Parent.WorkingDirectory) Then Return HTML
+            Return Common.ConvertImagePathsToFull(HTML, _question.Parent.WorkingDirectory, False)
         End Get
     End Property
     Public Property ID() As System.Guid
         Get
-            Throw New NotImplementedException()
+            Return _id
         End Get
         Set(ByVal value As System.Guid)
-            Throw New NotImplementedException()
+            _id = value
         End Set
     End Property
     Public ReadOnly Property IsCorrect() As Boolean
         Get
-            Throw New NotImplementedException()
+            Return _valueType = TTValueType.Correct
         End Get
     End Property
+    ''' <summary>True while the points are set by hand (SetPoints) rather than taken from the question.</summary>
     Public ReadOnly Property IsOverriden() As Boolean
         Get
-            Throw New NotImplementedException()
+            Return _isOverridden
         End Get
     End Property
+    ''' <summary>
+    ''' Hand-set points, else the question's ScoringInfo.Correct for a correct answer,
+    ''' ScoringInfo.Incorrect for an incorrect one; an answer without value (or question) gives 0.
+    ''' </summary>
     Public ReadOnly Property Points() As Double
         Get
-            Throw New NotImplementedException()
+            If _isOverridden Then Return _points
+            If _question Is Nothing Then Return 0
+            Select Case _valueType
+                Case TTValueType.Correct : Return _question.ScoringInfo.Correct
+                Case TTValueType.Incorrect : Return _question.ScoringInfo.Incorrect
+                Case Else : Return 0
+            End Select
         End Get
     End Property
     Public ReadOnly Property Question() As MultiChoiceQuestion
         Get
-            Throw New NotImplementedException()
+            Return _question
         End Get
     End Property
     Public Property Text() As String
         Get
-            Throw New NotImplementedException()
+            Return _text
         End Get
         Set(ByVal value As String)
-            Throw New NotImplementedException()
+            _text = value
+            NotifyPropertyChanged("Text")
         End Set
     End Property
-    Public Property TTProperty(ByVal p0 As String) As String
+    ''' <summary>A named property of the answer; Nothing when unset. Setting Nothing removes it.</summary>
+    Public Property TTProperty(ByVal key As String) As String
         Get
-            Throw New NotImplementedException()
+            Dim value As String = Nothing
+            _properties.TryGetValue(key, value)
+            Return value
         End Get
         Set(ByVal value As String)
-            Throw New NotImplementedException()
+            If value Is Nothing Then _properties.Remove(key) Else _properties(key) = value
         End Set
     End Property
     Public Property ValueType() As TTValueType
         Get
-            Throw New NotImplementedException()
+            Return _valueType
         End Get
         Set(ByVal value As TTValueType)
-            Throw New NotImplementedException()
+            _valueType = value
+            NotifyPropertyChanged("ValueType")
         End Set
     End Property
     Private _files As System.Collections.Generic.List(Of String)
     Private _html As String
+    Private _id As System.Guid
     Private _isOverridden As Boolean
     Private _points As Double
     Private _properties As System.Collections.Generic.SortedList(Of String, String)
     Private _question As MultiChoiceQuestion
     Private _text As String
     Private _valueType As TTValueType
-    Public Sub AddFile(ByVal p0 As String)
-        Throw New NotImplementedException()
+
+    Friend Sub SetQuestion(ByVal oQuestion As MultiChoiceQuestion)
+        _question = oQuestion
+    End Sub
+    Friend ReadOnly Property Properties() As SortedList(Of String, String)
+        Get
+            Return _properties
+        End Get
+    End Property
+    Friend ReadOnly Property RawHTML() As String
+        Get
+            Return _html
+        End Get
+    End Property
+
+    Public Sub AddFile(ByVal sFile As String)
+        If Not _files.Contains(sFile) Then _files.Add(sFile)
     End Sub
     Public Sub ClearFiles()
-        Throw New NotImplementedException()
+        _files.Clear()
     End Sub
-    Public Sub CopyAnswer(ByVal p0 As TTAnswer)
-        Throw New NotImplementedException()
+    ''' <summary>Takes over the source's text, HTML, value, points, files and properties (not its question or ID).</summary>
+    Public Sub CopyAnswer(ByVal oSource As TTAnswer)
+        _text = oSource._text
+        _html = oSource._html
+        _valueType = oSource._valueType
+        _points = oSource._points
+        _isOverridden = oSource._isOverridden
+        _files = New List(Of String)(oSource._files)
+        _properties = New SortedList(Of String, String)(oSource._properties)
+        NotifyPropertyChanged("Text")
     End Sub
-    Public Sub DeleteFile(ByVal p0 As String)
-        Throw New NotImplementedException()
+    Public Sub DeleteFile(ByVal sFile As String)
+        _files.Remove(sFile)
     End Sub
-    Public Sub NotifyPropertyChanged(ByVal p0 As String)
-        Throw New NotImplementedException()
+    Public Sub NotifyPropertyChanged(ByVal info As String)
+        RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(info))
     End Sub
     Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
-    Public Sub SetPoints(ByVal p0 As Double)
-        Throw New NotImplementedException()
+    ''' <summary>Sets the answer's points by hand; they stay until UnsetPoints.</summary>
+    Public Sub SetPoints(ByVal newPoints As Double)
+        _points = newPoints
+        _isOverridden = True
+        NotifyPropertyChanged("Points")
     End Sub
     Public Sub UnsetPoints()
-        Throw New NotImplementedException()
+        _points = 0
+        _isOverridden = False
+        NotifyPropertyChanged("Points")
     End Sub
 End Class
