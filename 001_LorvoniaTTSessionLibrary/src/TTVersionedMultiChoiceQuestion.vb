@@ -4,103 +4,217 @@ Imports System.Text
 Imports System.Threading
 Imports System.IO
 
+''' <summary>
+''' A multiple-choice question as one version shows it: the base question's answers in the
+''' version's own order. Responses come in with the version's keys and are stored on the base
+''' question with the base's keys; results, bullets and HTML follow the version's order.
+''' </summary>
 Public Class TTVersionedMultiChoiceQuestion
     Inherits TTVersionedQuestion
+
+    ''' <summary>The base question's answers in their own order (until MapAnswers or MoveAnswer reorders them).</summary>
+    Public Sub New(ByVal oBase As MultiChoiceQuestion, ByVal oVersion As TTVersion)
+        MyBase.New(oBase, oVersion)
+        multichoiceBase = oBase
+        _answers = New List(Of TTAnswer)(oBase.Answers)
+        Remap()
+    End Sub
+
     Public ReadOnly Property AnswerCount() As Integer
         Get
-            Throw New NotImplementedException()
+            Return _answers.Count
         End Get
     End Property
+    ''' <summary>For every version position, the (0-based) position of that answer in the base question (-1 when gone there).</summary>
     Public ReadOnly Property AnswerMap() As Integer()
         Get
-            Throw New NotImplementedException()
+            Remap()
+            Return CType(_answerMap.Clone(), Integer())
         End Get
     End Property
     Public ReadOnly Property Answers() As System.Collections.Generic.IEnumerable(Of TTAnswer)
         Get
-            Throw New NotImplementedException()
+            Return _answers
         End Get
     End Property
-    Public ReadOnly Property Answers(ByVal p0 As Integer) As TTAnswer
+    ''' <summary>The answer at the (0-based) version position.</summary>
+    Public ReadOnly Property Answers(ByVal answerIndex As Integer) As TTAnswer
         Get
-            Throw New NotImplementedException()
+            Return _answers(answerIndex)
         End Get
     End Property
     Public ReadOnly Property HasAdvancedPoints() As Boolean
         Get
-            Throw New NotImplementedException()
+            Return multichoiceBase.HasAdvancedPoints
         End Get
     End Property
-    Public ReadOnly Property IsGraded() As Boolean
+    Public Overrides ReadOnly Property IsGraded() As Boolean
         Get
-            Throw New NotImplementedException()
+            Return multichoiceBase.IsGraded
         End Get
     End Property
+    ''' <summary>True when the version shows the answers in another order than the base question.</summary>
     Public ReadOnly Property IsRandomized() As Boolean
         Get
-            Throw New NotImplementedException()
+            Remap()
+            For i As Integer = 0 To _answerMap.Length - 1
+                If _answerMap(i) <> i Then Return True
+            Next
+            Return False
         End Get
     End Property
     Public ReadOnly Property MCBase() As MultiChoiceQuestion
         Get
-            Throw New NotImplementedException()
+            Return multichoiceBase
         End Get
     End Property
-    Public ReadOnly Property ResponseHistoryEntries(ByVal p0 As String) As System.Collections.Generic.IEnumerable(Of ResponseEntry)
+    ''' <summary>The device's earlier responses, given with the version's keys.</summary>
+    Public Overrides ReadOnly Property ResponseHistoryEntries(ByVal sDeviceID As String) As System.Collections.Generic.IEnumerable(Of ResponseEntry)
         Get
-            Throw New NotImplementedException()
+            Return MyBase.ResponseHistoryEntries(sDeviceID).Select(Function(e) New ResponseEntry(ConvertResponseForVersion(e.Response), e.Time)).ToList()
         End Get
     End Property
     Private _answerMap As Integer()
     Private _answers As System.Collections.Generic.List(Of TTAnswer)
     Private _reverseAnswerMap As Integer()
-    Public Sub AddAnswer(ByVal p0 As TTAnswer)
-        Throw New NotImplementedException()
+
+    ''' <summary>Rebuilds both maps from the version's answer order and the base question's.</summary>
+    Private Sub Remap()
+        Dim baseAnswers As List(Of TTAnswer) = multichoiceBase.Answers.ToList()
+        _answerMap = _answers.Select(Function(a) baseAnswers.IndexOf(a)).ToArray()
+        _reverseAnswerMap = baseAnswers.Select(Function(a) _answers.IndexOf(a)).ToArray()
     End Sub
-    Public Function AddResponse(ByVal p0 As String, ByVal p1 As String, ByVal p2 As Date) As TTResponse
-        Throw New NotImplementedException()
-    End Function
-    Public Function AnswerLookup(ByVal p0 As Integer) As TTAnswer
-        Throw New NotImplementedException()
-    End Function
-    Public Function ConvertAnswer(ByVal p0 As String, ByVal p1 As Boolean) As String
-        Throw New NotImplementedException()
-    End Function
-    Public Function ConvertResponseForVersion(ByVal p0 As String) As String
-        Throw New NotImplementedException()
-    End Function
-    Public Function FindBaseAnswerIndex(ByVal p0 As TTAnswer) As Integer
-        Throw New NotImplementedException()
-    End Function
-    Public Function GetBullet(ByVal p0 As TTAnswer) As String
-        Throw New NotImplementedException()
-    End Function
-    Public Function GetQuestionHTML(ByVal p0 As Boolean) As String
-        Throw New NotImplementedException()
-    End Function
-    Public Function GetResponseWareQuestionHTML(ByVal p0 As Boolean) As String
-        Throw New NotImplementedException()
-    End Function
-    Public Function GetResults() As TTResults
-        Throw New NotImplementedException()
-    End Function
-    Public Function GetResults(ByVal p0 As System.Collections.Generic.ICollection(Of TTParticipant)) As TTResults
-        Throw New NotImplementedException()
-    End Function
-    Public Function HasCorrectAnswer(ByVal p0 As Integer) As Boolean
-        Throw New NotImplementedException()
-    End Function
-    Public Sub MapAnswers(ByVal p0 As Integer())
-        Throw New NotImplementedException()
+
+    ''' <summary>Shows the answer at the end of the version; an answer not on the base question is added there first.</summary>
+    Public Sub AddAnswer(ByVal oAnswer As TTAnswer)
+        If Not multichoiceBase.Answers.Contains(oAnswer) Then multichoiceBase.AddAnswer(oAnswer)
+        If Not _answers.Contains(oAnswer) Then _answers.Add(oAnswer)
+        Remap()
     End Sub
-    Public Sub MoveAnswer(ByVal p0 As Integer, ByVal p1 As Integer)
-        Throw New NotImplementedException()
+
+    ''' <summary>A response with the version's keys: stored on the base question with the base's keys.</summary>
+    Public Overrides Function AddResponse(ByVal deviceID As String, ByVal response As String, ByVal timeStamp As Date) As TTResponse
+        Return multichoiceBase.AddResponse(deviceID, ConvertAnswer(response, False), timeStamp)
+    End Function
+
+    ''' <summary>The answer for a version key number (1..10; 0 stands for 10); Nothing when there is none.</summary>
+    Public Function AnswerLookup(ByVal response As Integer) As TTAnswer
+        If response = 0 Then response = 10
+        If response < 1 OrElse response > _answers.Count Then Return Nothing
+        Return _answers(response - 1)
+    End Function
+
+    ''' <summary>
+    ''' Rewrites every answer key of the response: version keys to base keys, or with bReverse base
+    ''' keys to version keys. Characters that are no answer key stay as they are.
+    ''' </summary>
+    Public Function ConvertAnswer(ByVal sResponse As String, Optional ByVal bReverse As Boolean = False) As String
+        If String.IsNullOrEmpty(sResponse) Then Return sResponse
+        Remap()
+        Dim map As Integer() = If(bReverse, _reverseAnswerMap, _answerMap)
+        Dim sb As New StringBuilder()
+        For Each c As Char In sResponse
+            Dim n As Integer = MultiChoiceQuestion.KeyNumber(c)
+            If n >= 1 AndAlso n <= map.Length AndAlso map(n - 1) >= 0 Then
+                sb.Append(MultiChoiceQuestion.KeyOf(map(n - 1)))
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString()
+    End Function
+
+    ''' <summary>A stored (base) response as this version's participants keyed it.</summary>
+    Public Function ConvertResponseForVersion(ByVal sResponse As String) As String
+        Return ConvertAnswer(sResponse, True)
+    End Function
+
+    ''' <summary>The answer's (0-based) position in the base question; -1 when it is not there.</summary>
+    Public Function FindBaseAnswerIndex(ByVal oAnswer As TTAnswer) As Integer
+        Return multichoiceBase.Answers.ToList().IndexOf(oAnswer)
+    End Function
+
+    ''' <summary>The answer's bullet at its version position.</summary>
+    Public Function GetBullet(ByVal oAnswer As TTAnswer) As String
+        Return multichoiceBase.GetBullet(_answers.IndexOf(oAnswer))
+    End Function
+
+    Public Overrides Function GetQuestionHTML(ByVal showCorrectAnswer As Boolean) As String
+        Return multichoiceBase.GenerateQuestionHTML(showCorrectAnswer, _answers.ToArray())
+    End Function
+    Public Overrides Function GetResponseWareQuestionHTML(ByVal showCorrectAnswer As Boolean) As String
+        Return multichoiceBase.GenerateResponseWareQuestionHTML(_answers.ToArray(), showCorrectAnswer)
+    End Function
+    Public Overrides Function GetResults() As TTResults
+        Return MyBase.GetResults()
+    End Function
+    ''' <summary>The base question's results, one an answer in the version's order with the version's keys and bullets.</summary>
+    Public Overrides Function GetResults(ByVal oList As System.Collections.Generic.ICollection(Of TTParticipant)) As TTResults
+        Dim results As TTResults = multichoiceBase.GetResults(oList)
+        If TypeOf multichoiceBase Is MatchingQuestion Then Return results
+        Remap()
+        Dim byBase As List(Of TTResult) = results.Results.ToList()
+        results.Results.Clear()
+        For i As Integer = 0 To _answers.Count - 1
+            If _answerMap(i) < 0 OrElse _answerMap(i) >= byBase.Count Then Continue For
+            Dim r As TTResult = byBase(_answerMap(i))
+            r.Key = MultiChoiceQuestion.KeyOf(i)
+            r.Bullet = multichoiceBase.GetBullet(i)
+            results.Results.Add(r)
+        Next
+        results.CorrectValues = String.Join(",", Enumerable.Range(0, _answers.Count).Where(Function(i) _answers(i).IsCorrect).Select(Function(i) MultiChoiceQuestion.KeyOf(i)))
+        Return results
+    End Function
+
+    ''' <summary>With answerNumber 0: whether any answer is correct; else whether the answer with that version number is.</summary>
+    Public Function HasCorrectAnswer(Optional ByVal answerNumber As Integer = 0) As Boolean
+        If answerNumber = 0 Then Return multichoiceBase.HasCorrectAnswer(0)
+        Dim a As TTAnswer = AnswerLookup(answerNumber)
+        Return a IsNot Nothing AndAlso a.IsCorrect
+    End Function
+
+    ''' <summary>
+    ''' Sets the version's order: oMap(i) is the (0-based) base position of the answer shown at
+    ''' position i. The map must name every base answer once.
+    ''' </summary>
+    Public Sub MapAnswers(ByVal oMap As Integer())
+        Dim baseAnswers As List(Of TTAnswer) = multichoiceBase.Answers.ToList()
+        If oMap Is Nothing OrElse oMap.Length <> baseAnswers.Count OrElse oMap.Distinct().Count() <> oMap.Length OrElse oMap.Any(Function(i) i < 0 OrElse i >= baseAnswers.Count) Then
+            Throw New ArgumentException("The map must name every answer of the question once.", "oMap")
+        End If
+        _answers = oMap.Select(Function(i) baseAnswers(i)).ToList()
+        Remap()
     End Sub
+
+    ''' <summary>Moves the answer at version position oldIndex to newIndex.</summary>
+    Public Sub MoveAnswer(ByVal oldIndex As Integer, ByVal newIndex As Integer)
+        If oldIndex < 0 OrElse oldIndex >= _answers.Count Then Throw New ArgumentOutOfRangeException("oldIndex")
+        If newIndex < 0 OrElse newIndex >= _answers.Count Then Throw New ArgumentOutOfRangeException("newIndex")
+        Dim a As TTAnswer = _answers(oldIndex)
+        _answers.RemoveAt(oldIndex)
+        _answers.Insert(newIndex, a)
+        Remap()
+    End Sub
+
+    ''' <summary>The base question this version shows.</summary>
     Public multichoiceBase As MultiChoiceQuestion
-    Public Sub RemoveAnswer(ByVal p0 As TTAnswer)
-        Throw New NotImplementedException()
+
+    ''' <summary>Takes the answer out of the version's order.</summary>
+    Public Sub RemoveAnswer(ByVal oAnswer As TTAnswer)
+        _answers.Remove(oAnswer)
+        Remap()
     End Sub
-    Public Sub Save(ByRef p0 As XmlWriter)
-        Throw New NotImplementedException()
+
+    ''' <summary>&lt;Question GUID&gt; holding the &lt;AnswerMap&gt;: one &lt;Answer&gt; (base position) a version position.</summary>
+    Public Overrides Sub Save(ByRef xWriter As XmlWriter)
+        Remap()
+        xWriter.WriteStartElement(XMLTags.kVersionQuestion)
+        xWriter.WriteAttributeString(XMLTags.kGUID, multichoiceBase.GUID.ToString())
+        xWriter.WriteStartElement(XMLTags.kAnswerMap)
+        For Each i As Integer In _answerMap
+            xWriter.WriteElementString(XMLTags.kAnswer, XmlConvert.ToString(i))
+        Next
+        xWriter.WriteEndElement()
+        xWriter.WriteEndElement()
     End Sub
 End Class
