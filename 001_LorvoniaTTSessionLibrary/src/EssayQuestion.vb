@@ -4,43 +4,63 @@ Imports System.Text
 Imports System.Threading
 Imports System.IO
 
+''' <summary>
+''' A question answered with an essay. Any essay that is not blank earns CorrectValue points; the
+''' instructor may then set points by hand (TTResponse.SetPoints).
+''' </summary>
 Public Class EssayQuestion
     Inherits TTQuestion
     Public Overrides ReadOnly Property BaseQuestionType() As TTQuestionType
         Get
-            Throw New NotImplementedException()
+            Return TTQuestionType.Essay
         End Get
     End Property
+    ''' <summary>The points an answered essay earns.</summary>
     Public Property CorrectValue() As Double
         Get
-            Throw New NotImplementedException()
+            Return _correctValue
         End Get
         Set(ByVal value As Double)
-            Throw New NotImplementedException()
+            _correctValue = value
         End Set
     End Property
     Public Overrides ReadOnly Property TPQuestionType() As TTQuestionType
         Get
-            Throw New NotImplementedException()
+            Return TTQuestionType.Essay
         End Get
     End Property
     Private _correctValue As Double
-    Public Function AddResponse(ByVal p0 As String, ByVal p1 As String, ByVal p2 As Date) As TTResponse
-        Throw New NotImplementedException()
+    Public Overrides Function AddResponse(ByVal deviceID As String, ByVal response As String, ByVal timeStamp As Date) As TTResponse
+        Return MyBase.AddResponse(deviceID, If(response, "").Trim(), timeStamp)
     End Function
     Public Overrides Function GetResults() As TTResults
-        Throw New NotImplementedException()
+        Return GetResults(Nothing)
     End Function
-    Public Overrides Function GetResults(ByVal p0 As System.Collections.Generic.ICollection(Of TTParticipant)) As TTResults
-        Throw New NotImplementedException()
+    ''' <summary>One result per distinct essay text; blank essays count as not answered.</summary>
+    Public Overrides Function GetResults(ByVal participants As System.Collections.Generic.ICollection(Of TTParticipant)) As TTResults
+        Return ShortAnswerQuestion.TextResults(Me, participants, True, Function(s) s.Length > 0)
     End Function
-    Public Overrides Function InternalScore(ByVal p0 As TTResponse) As Double
-        Throw New NotImplementedException()
+    Public Overrides Function InternalScore(ByVal response As TTResponse) As Double
+        Dim answered As Boolean = Not String.IsNullOrWhiteSpace(response.Response)
+        response.State = If(answered, TTValueType.Correct, TTValueType.Incorrect)
+        Return If(answered, _correctValue, 0.0)
     End Function
-    Public Overrides Sub Load(ByVal p0 As System.Xml.XmlReader)
-        Throw New NotImplementedException()
+    Public Overrides Sub Load(ByVal reader As System.Xml.XmlReader)
+        MyBase.Load(reader)
     End Sub
-    Public Overrides Sub Save(ByRef p0 As System.Xml.XmlWriter, ByVal p1 As Boolean)
-        Throw New NotImplementedException()
+    Public Overrides Function LoadChild(ByVal reader As XmlReader) As Boolean
+        If reader.LocalName <> XMLTags.kEssay Then Return MyBase.LoadChild(reader)
+        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        _correctValue = XmlConvert.ToDouble(If(CStr(x.Attribute(XMLTags.kCorrectValue)), "0"))
+        Return True
+    End Function
+    Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter, ByVal bQuestionList As Boolean)
+        MyBase.Save(xWriter, bQuestionList)
+    End Sub
+    Public Overrides Sub SaveChildren(ByRef xWriter As XmlWriter, ByVal bQuestionList As Boolean)
+        MyBase.SaveChildren(xWriter, bQuestionList)
+        xWriter.WriteStartElement(XMLTags.kEssay)
+        xWriter.WriteAttributeString(XMLTags.kCorrectValue, XmlConvert.ToString(_correctValue))
+        xWriter.WriteEndElement()
     End Sub
 End Class

@@ -3,56 +3,84 @@ Imports System.Drawing
 Imports System.Text
 Imports System.Threading
 Imports System.IO
+Imports System.Globalization
 
+''' <summary>
+''' A point picked on a hot-spot image, sent as "x,y" (decimal points) or "x;y" (decimal commas).
+''' Text that is no point is kept as is and marks the response invalid. Group is the region the
+''' point fell in when it was scored (Nothing: none).
+''' </summary>
 Public Class HotSpotResponse
     Inherits TTResponse
     Public ReadOnly Property PointResponse() As PointResponse
         Get
-            Throw New NotImplementedException()
+            Return New PointResponse(Point, DeviceID)
         End Get
     End Property
+    ''' <summary>The point as reports show it (responseDisplay), or the invalid text.</summary>
     Public Overrides ReadOnly Property ReportResponse() As String
         Get
-            Throw New NotImplementedException()
+            If _invalidResponse IsNot Nothing Then Return _invalidResponse
+            Return String.Format(CultureInfo.CurrentCulture, responseDisplay, Point.X, Point.Y)
         End Get
     End Property
     Public Overrides Property Response() As String
         Get
-            Throw New NotImplementedException()
+            Return StoredResponse
         End Get
         Set(ByVal value As String)
-            Throw New NotImplementedException()
+            SetPointResponse(value)
         End Set
     End Property
+    ''' <summary>"x,y" with invariant numbers, or the invalid text.</summary>
     Public Overrides ReadOnly Property StoredResponse() As String
         Get
-            Throw New NotImplementedException()
+            If _invalidResponse IsNot Nothing Then Return _invalidResponse
+            Return Point.X.ToString("R", _DefaultCulture) & "," & Point.Y.ToString("R", _DefaultCulture)
         End Get
     End Property
     Public Property X() As Single
         Get
-            Throw New NotImplementedException()
+            Return Point.X
         End Get
         Set(ByVal value As Single)
-            Throw New NotImplementedException()
+            Point.X = value
+            _invalidResponse = Nothing
         End Set
     End Property
     Public Property Y() As Single
         Get
-            Throw New NotImplementedException()
+            Return Point.Y
         End Get
         Set(ByVal value As Single)
-            Throw New NotImplementedException()
+            Point.Y = value
+            _invalidResponse = Nothing
         End Set
     End Property
-    Private Shared _CommaCulture As System.Globalization.CultureInfo
-    Private Shared _DefaultCulture As System.Globalization.CultureInfo
+    Private Shared _CommaCulture As System.Globalization.CultureInfo = NumericResponse.CommaCulture()
+    Private Shared _DefaultCulture As System.Globalization.CultureInfo = CultureInfo.InvariantCulture
     Private _invalidResponse As String
-    Private _NumericStyle As System.Globalization.NumberStyles
+    Private _NumericStyle As System.Globalization.NumberStyles = NumberStyles.Float
     Public Group As HotSpotGroup
     Public Point As System.Drawing.PointF
-    Public Shared responseDisplay As String
-    Public Sub SetPointResponse(ByVal p0 As String)
-        Throw New NotImplementedException()
+    ''' <summary>How ReportResponse shows a point ({0} = X, {1} = Y).</summary>
+    Public Shared responseDisplay As String = "({0}, {1})"
+    ''' <summary>Reads "x,y" (decimal points) or "x;y" (decimal commas) into Point.</summary>
+    Public Sub SetPointResponse(ByVal response As String)
+        MyBase.Response = response
+        Dim text As String = If(response, "").Trim()
+        Dim semi As Boolean = text.Contains(";")
+        Dim parts As String() = text.Split(If(semi, ";"c, ","c))
+        Dim culture As CultureInfo = If(semi, _CommaCulture, _DefaultCulture)
+        Dim x, y As Single
+        If parts.Length = 2 AndAlso Single.TryParse(parts(0).Trim(), _NumericStyle, culture, x) AndAlso Single.TryParse(parts(1).Trim(), _NumericStyle, culture, y) Then
+            Point = New PointF(x, y)
+            _invalidResponse = Nothing
+            Invalid = False
+        Else
+            Point = PointF.Empty
+            _invalidResponse = text
+            Invalid = True
+        End If
     End Sub
 End Class

@@ -4,47 +4,80 @@ Imports System.Text
 Imports System.Threading
 Imports System.IO
 
+''' <summary>
+''' A question's wagering: participants stake points on their answer. The session file keeps it as
+''' a Wagering element named after its kind. This base class stands for a kind this library does
+''' not know: it keeps the element as read, writes it back unchanged, holds no stakes and scores
+''' nothing. OriginalWager is the kind the library plays.
+''' </summary>
 Public Class TTWager
+    Private _name As String = UNKNOWN_WAGER_NAME
+    Private _text As String
     Public Overridable ReadOnly Property Name() As String
         Get
-            Throw New NotImplementedException()
+            Return _name
         End Get
     End Property
+    ''' <summary>The wager's text shown to participants.</summary>
     Public Property Text() As String
         Get
-            Throw New NotImplementedException()
+            Return _text
         End Get
         Set(ByVal value As String)
-            Throw New NotImplementedException()
+            _text = value
         End Set
     End Property
-    Public Overridable Property Wager(ByVal p0 As String) As Double
+    ''' <summary>The points a device staked (0 when none).</summary>
+    Public Overridable Property Wager(ByVal deviceID As String) As Double
         Get
-            Throw New NotImplementedException()
+            Return 0.0
         End Get
         Set(ByVal value As Double)
-            Throw New NotImplementedException()
+            Throw New NotSupportedException("A wager of kind " & Name & " is kept as read and takes no stakes.")
         End Set
+    End Property
+    Protected Friend ReadOnly Property WagerQuestion() As TTQuestion
+        Get
+            Return _question
+        End Get
     End Property
     Private _question As TTQuestion
     Private _wagerXML As String
-    Public Overridable Sub DeleteWager(ByVal p0 As String)
-        Throw New NotImplementedException()
+    Public Overridable Sub DeleteWager(ByVal deviceID As String)
+        Throw New NotSupportedException("A wager of kind " & Name & " is kept as read and takes no stakes.")
     End Sub
-    Public Overridable Sub Load(ByVal p0 As System.Xml.XmlReader)
-        Throw New NotImplementedException()
+    ''' <summary>Reads a Wagering element (reader on its start tag) and keeps it whole.</summary>
+    Public Overridable Sub Load(ByVal reader As System.Xml.XmlReader)
+        reader.MoveToContent()
+        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        _wagerXML = x.ToString(SaveOptions.DisableFormatting)
+        _name = If(CStr(x.Attribute(XMLTags.kName)), UNKNOWN_WAGER_NAME)
+        _text = CStr(x.Attribute(XMLTags.kText))
     End Sub
-    Public Shared Function LoadWager(ByVal p0 As System.Xml.XmlReader) As TTWager
-        Throw New NotImplementedException()
+    ''' <summary>Reads a Wagering element into a wager of its kind.</summary>
+    Public Shared Function LoadWager(ByVal reader As System.Xml.XmlReader) As TTWager
+        reader.MoveToContent()
+        Dim w As TTWager = If(reader.GetAttribute(XMLTags.kName) = OriginalWager.ORIGINAL_WAGER_NAME, New OriginalWager(), New TTWager())
+        w.Load(reader)
+        Return w
     End Function
-    Public Overridable Sub Save(ByVal p0 As System.Xml.XmlWriter)
-        Throw New NotImplementedException()
+    ''' <summary>Writes the element back as it was read.</summary>
+    Public Overridable Sub Save(ByVal xWriter As System.Xml.XmlWriter)
+        If _wagerXML Is Nothing Then
+            xWriter.WriteStartElement(XMLTags.kWagering)
+            xWriter.WriteAttributeString(XMLTags.kName, Name)
+            If _text IsNot Nothing Then xWriter.WriteAttributeString(XMLTags.kText, _text)
+            xWriter.WriteEndElement()
+        Else
+            XElement.Parse(_wagerXML).WriteTo(xWriter)
+        End If
     End Sub
-    Public Overridable Function Score(ByVal p0 As TTResponse) As Double
-        Throw New NotImplementedException()
+    ''' <summary>The points a response wins or loses by its stake: none for an unknown kind.</summary>
+    Public Overridable Function Score(ByVal response As TTResponse) As Double
+        Return 0.0
     End Function
-    Public Sub SetQuestion(ByVal p0 As TTQuestion)
-        Throw New NotImplementedException()
+    Public Sub SetQuestion(ByVal question As TTQuestion)
+        _question = question
     End Sub
-    Public Shared UNKNOWN_WAGER_NAME As String
+    Public Shared UNKNOWN_WAGER_NAME As String = "Unknown"
 End Class

@@ -4,36 +4,54 @@ Imports System.Text
 Imports System.Threading
 Imports System.IO
 
+''' <summary>
+''' A question of a type this library does not know. It keeps the type name it was read under,
+''' takes responses as plain text and scores none of them.
+''' </summary>
 Public Class UnknownQuestion
     Inherits TTQuestion
     Public Overrides ReadOnly Property BaseQuestionType() As TTQuestionType
         Get
-            Throw New NotImplementedException()
+            Return TTQuestionType.Unknown
         End Get
     End Property
     Public Overrides ReadOnly Property TPQuestionType() As TTQuestionType
         Get
-            Throw New NotImplementedException()
+            Return TTQuestionType.Unknown
         End Get
     End Property
-    Private _nodeName As String
-    Public Overrides Function AddResponse(ByVal p0 As String, ByVal p1 As String, ByVal p2 As DateTime) As TTResponse
-        Throw New NotImplementedException()
+    ''' <summary>The question type the file gave (UNKNOWN until one is read).</summary>
+    Friend ReadOnly Property NodeName() As String
+        Get
+            Return _nodeName
+        End Get
+    End Property
+    Private _nodeName As String = UNKNOWN
+    Public Overrides Function AddResponse(ByVal deviceID As String, ByVal response As String, ByVal timeStamp As DateTime) As TTResponse
+        Dim r As TTResponse = MyBase.AddResponse(deviceID, response, timeStamp)
+        r.State = TTValueType.NoValue
+        Return r
     End Function
     Public Overrides Function GetResults() As TTResults
-        Throw New NotImplementedException()
+        Return GetResults(Nothing)
     End Function
-    Public Overrides Function GetResults(ByVal p0 As System.Collections.Generic.ICollection(Of TTParticipant)) As TTResults
-        Throw New NotImplementedException()
+    ''' <summary>One result per distinct response text, none of them graded.</summary>
+    Public Overrides Function GetResults(ByVal participants As System.Collections.Generic.ICollection(Of TTParticipant)) As TTResults
+        Return ShortAnswerQuestion.TextResults(Me, participants, True, Nothing)
     End Function
-    Public Overrides Function InternalScore(ByVal p0 As TTResponse) As Double
-        Throw New NotImplementedException()
+    ''' <summary>An unknown question is not graded: every response is worth nothing.</summary>
+    Public Overrides Function InternalScore(ByVal response As TTResponse) As Double
+        response.State = TTValueType.NoValue
+        Return 0.0
     End Function
-    Public Overrides Sub Load(ByVal p0 As System.Xml.XmlReader)
-        Throw New NotImplementedException()
+    ''' <summary>Reads the question, remembering the type name it was stored under.</summary>
+    Public Overrides Sub Load(ByVal reader As System.Xml.XmlReader)
+        reader.MoveToContent()
+        _nodeName = If(reader.GetAttribute(XMLTags.kQuestionType), UNKNOWN)
+        MyBase.Load(reader)
     End Sub
-    Public Overrides Sub Save(ByRef p0 As System.Xml.XmlWriter, ByVal p1 As Boolean)
-        Throw New NotImplementedException()
+    Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter, ByVal bQuestionList As Boolean)
+        MyBase.Save(xWriter, bQuestionList)
     End Sub
-    Public Shared UNKNOWN As String
+    Public Shared UNKNOWN As String = "Unknown"
 End Class
