@@ -211,11 +211,9 @@ Public Class TTVersion
         If existing >= 0 Then Return _questions(existing)
         Dim vq As TTVersionedQuestion
         If TypeOf question Is MultiChoiceQuestion Then
-            Dim mc As New TTVersionedMultiChoiceQuestion()
-            mc.multichoiceBase = DirectCast(question, MultiChoiceQuestion)
-            vq = mc
+            vq = New TTVersionedMultiChoiceQuestion(DirectCast(question, MultiChoiceQuestion), Me)
         Else
-            vq = New TTVersionedQuestion()
+            vq = New TTVersionedQuestion(question, Me)
         End If
         _baseOf(vq) = question
         _questions.Add(vq)
