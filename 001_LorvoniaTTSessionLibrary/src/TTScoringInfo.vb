@@ -4,51 +4,58 @@ Imports System.Text
 Imports System.Threading
 Imports System.IO
 
+''' <summary>
+''' The points of one question: Correct for a correct answer, Incorrect otherwise, whether speed
+''' counts, and the value of keywords (short answer) with the kind of value they carry.
+''' </summary>
 Public Class TTScoringInfo
+    Public Sub New(ByVal question As TTQuestion)
+        _question = question
+    End Sub
     Public Property Correct() As System.Double
         Get
-            Throw New NotImplementedException()
+            Return _correct
         End Get
         Set(ByVal value As System.Double)
-            Throw New NotImplementedException()
+            _correct = value
         End Set
     End Property
     Public Property Incorrect() As System.Double
         Get
-            Throw New NotImplementedException()
+            Return _incorrect
         End Get
         Set(ByVal value As System.Double)
-            Throw New NotImplementedException()
+            _incorrect = value
         End Set
     End Property
     Public Property KeywordValue() As System.Double
         Get
-            Throw New NotImplementedException()
+            Return _keywordValue
         End Get
         Set(ByVal value As System.Double)
-            Throw New NotImplementedException()
+            _keywordValue = value
         End Set
     End Property
     Public Property KeywordValueType() As TTValueType
         Get
-            Throw New NotImplementedException()
+            Return _keywordValueType
         End Get
         Set(ByVal value As TTValueType)
-            Throw New NotImplementedException()
+            _keywordValueType = value
         End Set
     End Property
     Public Property SpeedScoring() As System.Boolean
         Get
-            Throw New NotImplementedException()
+            Return _speedscoring
         End Get
         Set(ByVal value As System.Boolean)
-            Throw New NotImplementedException()
+            _speedscoring = value
         End Set
     End Property
-    Private _correct As Double
+    Private _correct As Double = 1
     Private _incorrect As Double
-    Private _keywordValue As Double
-    Private _keywordValueType As TTValueType
+    Private _keywordValue As Double = 1
+    Private _keywordValueType As TTValueType = TTValueType.Correct
     Private _question As TTQuestion
     Private _speedscoring As Boolean
 End Class
