@@ -5,6 +5,51 @@ Imports System.Threading
 Imports System.IO
 
 Public Class TTParticipantList
+    Public Sub New()
+    End Sub
+
+    Public Sub New(ByVal session As TTSession)
+        _session = session
+    End Sub
+
+    ''' <summary>The session this list belongs to (Nothing for a stand-alone list).</summary>
+    Public Property Session() As TTSession
+        Get
+            Return _session
+        End Get
+        Set(ByVal value As TTSession)
+            _session = value
+        End Set
+    End Property
+
+    ''' <summary>Called by a participant of this list when its ID, values or devices change.</summary>
+    Friend Sub OnParticipantChanged(ByVal participant As TTParticipant)
+        Reindex()
+        RaiseEventParticipantInfoChanged(participant)
+    End Sub
+
+    ''' <summary>Rebuilds the ID, device and user ID lookups from the participants.</summary>
+    Private Sub Reindex()
+        _participantIDLookup.Clear()
+        _participantDeviceLookup.Clear()
+        _multiParticipantLookup.Clear()
+        _existingDeviceIDCounts.Clear()
+        _userIdLookup.Clear()
+        For Each p As TTParticipant In _participants
+            _participantIDLookup(p.ID) = p
+            For Each d As String In p.DeviceIDs
+                If Not _participantDeviceLookup.ContainsKey(d) Then _participantDeviceLookup(d) = p
+                If Not _multiParticipantLookup.ContainsKey(d) Then _multiParticipantLookup(d) = New List(Of TTParticipant)
+                _multiParticipantLookup(d).Add(p)
+                _existingDeviceIDCounts(d) = _multiParticipantLookup(d).Count
+            Next
+            If p.UserID <> "" Then
+                If Not _userIdLookup.ContainsKey(p.UserID) Then _userIdLookup(p.UserID) = New List(Of TTParticipant)
+                _userIdLookup(p.UserID).Add(p)
+            End If
+        Next
+    End Sub
+
     Public ReadOnly Property Count() As Integer
         Get
             Throw New NotImplementedException()
@@ -71,7 +116,7 @@ Public Class TTParticipantList
     End Property
     Public ReadOnly Property Headers() As System.Collections.Generic.IEnumerable(Of TTParticipantHeader)
         Get
-            Throw New NotImplementedException()
+            Return _headers
         End Get
     End Property
     Public ReadOnly Property Headers(ByVal p0 As Integer) As TTParticipantHeader
@@ -159,18 +204,18 @@ Public Class TTParticipantList
     End Property
     Private _anonymousList As Boolean
     Private _autoList As Boolean
-    Private _demographics As System.Collections.Generic.List(Of TTDemographic)
-    Private _existingDeviceIDCounts As System.Collections.Generic.Dictionary(Of String, Integer)
-    Private _headers As System.Collections.Generic.List(Of TTParticipantHeader)
+    Private _demographics As New System.Collections.Generic.List(Of TTDemographic)
+    Private _existingDeviceIDCounts As New System.Collections.Generic.Dictionary(Of String, Integer)
+    Private _headers As New System.Collections.Generic.List(Of TTParticipantHeader)
     Private _lmsurl As String
-    Private _multiParticipantLookup As System.Collections.Generic.Dictionary(Of String, System.Collections.Generic.List(Of TTParticipant))
+    Private _multiParticipantLookup As New System.Collections.Generic.Dictionary(Of String, System.Collections.Generic.List(Of TTParticipant))
     Private _onThefly As Boolean
-    Private _participantDeviceLookup As System.Collections.Generic.Dictionary(Of String, TTParticipant)
-    Private _participantIDLookup As System.Collections.Generic.Dictionary(Of String, TTParticipant)
-    Private _participants As System.Collections.Generic.List(Of TTParticipant)
+    Private _participantDeviceLookup As New System.Collections.Generic.Dictionary(Of String, TTParticipant)
+    Private _participantIDLookup As New System.Collections.Generic.Dictionary(Of String, TTParticipant)
+    Private _participants As New System.Collections.Generic.List(Of TTParticipant)
     Private _session As TTSession
-    Private _userIdLookup As System.Collections.Generic.SortedList(Of String, System.Collections.Generic.List(Of TTParticipant))
-    Public Shared ACTIVE_LICENSE As String
+    Private _userIdLookup As New System.Collections.Generic.SortedList(Of String, System.Collections.Generic.List(Of TTParticipant))
+    Public Shared ACTIVE_LICENSE As String = XMLTags.kActiveLicense
     Public Event AddedParticipant(ByVal p0 As TTParticipant)
     Public Function AddGroupHeader(ByVal p0 As String, ByVal p1 As Boolean) As TTParticipantHeader
         Throw New NotImplementedException()
@@ -202,13 +247,13 @@ Public Class TTParticipantList
     Public Function CopyHeader(ByVal p0 As TTParticipantHeader) As TTParticipantHeader
         Throw New NotImplementedException()
     End Function
-    Public Shared DEFAULT_ORIGINAL_VERSION As String
-    Public Shared DEVICE_ID As String
+    Public Shared DEFAULT_ORIGINAL_VERSION As String = "1.0"
+    Public Shared DEVICE_ID As String = XMLTags.kDeviceID
     Public Sub DisassociateFromAllButAssignedDeviceID(ByVal p0 As TTParticipant)
         Throw New NotImplementedException()
     End Sub
-    Public Shared EMAIL_HEADER As String
-    Public Shared EXPIRATION As String
+    Public Shared EMAIL_HEADER As String = XMLTags.kEmail
+    Public Shared EXPIRATION As String = "Expiration"
     Public Function FindHeader(ByVal p0 As String) As Integer
         Throw New NotImplementedException()
     End Function
@@ -224,14 +269,14 @@ Public Class TTParticipantList
     Public Function FindParticipantByUserID(ByVal p0 As String) As TTParticipant
         Throw New NotImplementedException()
     End Function
-    Public Shared FIRST_NAME As String
-    Public Shared INITIAL_POINTS As String
+    Public Shared FIRST_NAME As String = XMLTags.kFirstname
+    Public Shared INITIAL_POINTS As String = XMLTags.kInitialPoints
     Public Function InsertParticipant(ByVal p0 As Integer) As TTParticipant
         Throw New NotImplementedException()
     End Function
-    Public Shared LAST_NAME As String
-    Public Shared LMS_ID As String
-    Public Shared LMS_USERNAME As String
+    Public Shared LAST_NAME As String = XMLTags.kLastname
+    Public Shared LMS_ID As String = XMLTags.kLmsId
+    Public Shared LMS_USERNAME As String = "LMSUsername"
     Public Function Load(ByVal p0 As System.IO.Stream) As Boolean
         Throw New NotImplementedException()
     End Function
@@ -248,7 +293,7 @@ Public Class TTParticipantList
         Throw New NotImplementedException()
     End Sub
     Public LongName As String
-    Public Shared LORVONIA_ID As String
+    Public Shared LORVONIA_ID As String = XMLTags.kLorvoniaId
     Public Function MakeCopy(ByVal p0 As Boolean) As TTParticipantList
         Throw New NotImplementedException()
     End Function
@@ -263,8 +308,8 @@ Public Class TTParticipantList
     Public Sub RaiseEventParticipantAdded(ByVal p0 As TTParticipant)
         Throw New NotImplementedException()
     End Sub
-    Public Sub RaiseEventParticipantInfoChanged(ByVal p0 As TTParticipant)
-        Throw New NotImplementedException()
+    Public Sub RaiseEventParticipantInfoChanged(ByVal participant As TTParticipant)
+        RaiseEvent ParticipantInfoChanged(participant)
     End Sub
     Public Sub RaiseEventRemovedParticipant(ByVal p0 As TTParticipant)
         Throw New NotImplementedException()
@@ -303,6 +348,6 @@ Public Class TTParticipantList
     Public Sub StripUnassignedParticipants()
         Throw New NotImplementedException()
     End Sub
-    Public Shared USER_ID As String
-    Public Shared VOTING_WEIGHT As String
+    Public Shared USER_ID As String = XMLTags.kUserId
+    Public Shared VOTING_WEIGHT As String = XMLTags.kVotingWeight
 End Class
