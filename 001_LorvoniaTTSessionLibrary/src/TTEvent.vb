@@ -4,29 +4,9 @@ Imports System.Text
 Imports System.Threading
 Imports System.IO
 
+''' <summary>A plain record of an event: what happened (Description), on which device, and when.</summary>
 Public Class TTEvent
     Public Property Description() As System.String
-        Get
-            Throw New NotImplementedException()
-        End Get
-        Set(ByVal value As System.String)
-            Throw New NotImplementedException()
-        End Set
-    End Property
     Public Property DeviceId() As System.String
-        Get
-            Throw New NotImplementedException()
-        End Get
-        Set(ByVal value As System.String)
-            Throw New NotImplementedException()
-        End Set
-    End Property
     Public Property Time() As System.DateTime
-        Get
-            Throw New NotImplementedException()
-        End Get
-        Set(ByVal value As System.DateTime)
-            Throw New NotImplementedException()
-        End Set
-    End Property
 End Class

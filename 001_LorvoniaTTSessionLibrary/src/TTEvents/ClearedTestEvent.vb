@@ -8,10 +8,10 @@ Namespace TTEvents
     Public Class ClearedTestEvent
         Inherits TTEvents.TTParticipantEvent
         Public Overrides Function GetDescription() As String
-            Throw New NotImplementedException()
+            Return GetDisplayName() & "'s test was cleared"
         End Function
-        Public Overrides Sub Save(ByRef p0 As System.Xml.XmlWriter)
-            Throw New NotImplementedException()
+        Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter)
+            SaveEvent(xWriter)
         End Sub
     End Class
 End Namespace

@@ -8,11 +8,14 @@ Namespace TTEvents
     Public Class EnteredTestEvent
         Inherits TTEvents.TTParticipantEvent
         Private _versionCode As String
+        Friend Sub New(ByVal parameters As System.Collections.Generic.List(Of String))
+            _versionCode = TTSessionEvent.Parameter(parameters, 0)
+        End Sub
         Public Overrides Function GetDescription() As String
-            Throw New NotImplementedException()
+            Return GetDisplayName() & " entered test version " & _versionCode
         End Function
-        Public Overrides Sub Save(ByRef p0 As System.Xml.XmlWriter)
-            Throw New NotImplementedException()
+        Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter)
+            SaveEvent(xWriter, _versionCode)
         End Sub
     End Class
 End Namespace

@@ -8,13 +8,13 @@ Namespace TTEvents
     Public Class ExitedApplicationEvent
         Inherits TTEvents.TTParticipantEvent
         Public Overrides Function CreateEventMessage() As TTMessage
-            Throw New NotImplementedException()
+            Return CreateAlertMessage()
         End Function
         Public Overrides Function GetDescription() As String
-            Throw New NotImplementedException()
+            Return GetDisplayName() & " left the application"
         End Function
-        Public Overrides Sub Save(ByRef p0 As System.Xml.XmlWriter)
-            Throw New NotImplementedException()
+        Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter)
+            SaveEvent(xWriter)
         End Sub
     End Class
 End Namespace

@@ -8,11 +8,14 @@ Namespace TTEvents
     Public Class LegacySessionEvent
         Inherits TTEvents.TTSessionEvent
         Private _description As String
+        Friend Sub New(ByVal parameters As System.Collections.Generic.List(Of String))
+            _description = TTSessionEvent.Parameter(parameters, 0)
+        End Sub
         Public Overrides Function GetDescription() As String
-            Throw New NotImplementedException()
+            Return _description
         End Function
-        Public Overrides Sub Save(ByRef p0 As System.Xml.XmlWriter)
-            Throw New NotImplementedException()
+        Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter)
+            SaveEvent(xWriter, _description)
         End Sub
     End Class
 End Namespace

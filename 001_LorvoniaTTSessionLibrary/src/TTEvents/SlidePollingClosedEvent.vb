@@ -8,11 +8,14 @@ Namespace TTEvents
     Public Class SlidePollingClosedEvent
         Inherits TTEvents.TTSessionEvent
         Private _index As Integer
+        Friend Sub New(ByVal parameters As System.Collections.Generic.List(Of String))
+            _index = TTSessionEvent.NumberParameter(parameters, 0)
+        End Sub
         Public Overrides Function GetDescription() As String
-            Throw New NotImplementedException()
+            Return "Polling closed on slide " & _index
         End Function
-        Public Overrides Sub Save(ByRef p0 As System.Xml.XmlWriter)
-            Throw New NotImplementedException()
+        Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter)
+            SaveEvent(xWriter, XmlConvert.ToString(_index))
         End Sub
     End Class
 End Namespace

@@ -5,68 +5,83 @@ Imports System.Threading
 Imports System.IO
 
 Namespace TTEvents
+    ''' <summary>
+    ''' Something a participant's device (DeviceID) did at TimeStamp. Create builds the event class
+    ''' for an EventType from its parameter list; Save writes
+    ''' &lt;Event EventType DeviceID Time&gt;&lt;Parameters&gt;...&lt;/Parameters&gt;&lt;/Event&gt;, which Load
+    ''' hands back to Create. FirstName and LastName are filled in by the owner for display.
+    ''' </summary>
     Public Class TTParticipantEvent
         Implements TTEvents.ITTEvent
         Public Property DeviceID() As String
-            Get
-                Throw New NotImplementedException()
-            End Get
-            Set(ByVal value As String)
-                Throw New NotImplementedException()
-            End Set
-        End Property
         Public Property EventType() As TTParticipantEvent.ParticipantEventType
-            Get
-                Throw New NotImplementedException()
-            End Get
-            Set(ByVal value As TTParticipantEvent.ParticipantEventType)
-                Throw New NotImplementedException()
-            End Set
-        End Property
         Public Property FirstName() As String
-            Get
-                Throw New NotImplementedException()
-            End Get
-            Set(ByVal value As String)
-                Throw New NotImplementedException()
-            End Set
-        End Property
         Public Property LastName() As String
-            Get
-                Throw New NotImplementedException()
-            End Get
-            Set(ByVal value As String)
-                Throw New NotImplementedException()
-            End Set
-        End Property
         Public ReadOnly Property ParticipantName() As String
             Get
-                Throw New NotImplementedException()
+                Return (FirstName & " " & LastName).Trim()
             End Get
         End Property
         Public Property TimeStamp() As System.DateTime Implements TTEvents.ITTEvent.TimeStamp
-            Get
-                Throw New NotImplementedException()
-            End Get
-            Set(ByVal value As System.DateTime)
-                Throw New NotImplementedException()
-            End Set
-        End Property
-        Public Shared Function Create(ByVal p0 As TTParticipantEvent.ParticipantEventType, ByVal p1 As String, ByVal p2 As System.Collections.Generic.List(Of String), ByVal p3 As System.DateTime) As TTEvents.ITTEvent
-            Throw New NotImplementedException()
+        ''' <summary>An event type outside ParticipantEventType gives an UnknownParticipantEvent.</summary>
+        Public Shared Function Create(ByVal eventType As TTParticipantEvent.ParticipantEventType, ByVal deviceID As String, ByVal parametersList As System.Collections.Generic.List(Of String), ByVal timeStamp As System.DateTime) As TTEvents.ITTEvent
+            Dim p As List(Of String) = If(parametersList, New List(Of String))
+            Dim e As TTParticipantEvent
+            Select Case eventType
+                Case ParticipantEventType.LEGACY : e = New LegacyParticipantEvent(p)
+                Case ParticipantEventType.JOINED_SESSION : e = New JoinedSessionEvent(p)
+                Case ParticipantEventType.REJOINED_SESSION : e = New RejoinedSessionEvent(p)
+                Case ParticipantEventType.REENTERED_APPLICATION : e = New ReenteredApplicationEvent()
+                Case ParticipantEventType.EXITED_SESSION : e = New ExitedSessionEvent()
+                Case ParticipantEventType.EXITED_APPLICATION : e = New ExitedApplicationEvent()
+                Case ParticipantEventType.JOINED_TEST : e = New JoinedTestEvent(p)
+                Case ParticipantEventType.ENTERED_TEST : e = New EnteredTestEvent(p)
+                Case ParticipantEventType.SUBMITTED_TEST : e = New SubmittedTestEvent(p)
+                Case ParticipantEventType.CLEARED_TEST : e = New ClearedTestEvent()
+                Case ParticipantEventType.RECOVERED_TEST : e = New RecoveredTestEvent()
+                Case Else : e = New UnknownParticipantEvent(p)
+            End Select
+            e.EventType = eventType
+            e.DeviceID = deviceID
+            e.TimeStamp = timeStamp
+            Return e
         End Function
+        ''' <summary>Reads one &lt;Event&gt; that Save wrote (reader on its start tag) and creates the event.</summary>
+        Friend Shared Function Load(ByVal reader As XmlReader) As ITTEvent
+            Dim typeName As String = Nothing, deviceId As String = Nothing, time As Date
+            Dim p As List(Of String) = TTSessionEvent.ReadEvent(reader, typeName, deviceId, time)
+            Dim eventType As ParticipantEventType
+            If Not [Enum].TryParse(typeName, eventType) Then eventType = CType(-1, ParticipantEventType)
+            Return Create(eventType, deviceId, p, time)
+        End Function
+        ''' <summary>A message from the participant's device telling what happened.</summary>
         Public Overridable Function CreateEventMessage() As TTMessage Implements TTEvents.ITTEvent.CreateEventMessage
-            Throw New NotImplementedException()
+            Return TTSessionEvent.MakeMessage(EventType.ToString(), DeviceID, GetDescription(), TimeStamp)
+        End Function
+        ''' <summary>
+        ''' The message of an event the presenter is alerted to (the participant leaving or coming
+        ''' back): its text also says when it happened.
+        ''' </summary>
+        Protected Function CreateAlertMessage() As TTMessage
+            Dim text As String = GetDescription() & " at " & TimeStamp.ToString("T", Globalization.CultureInfo.InvariantCulture)
+            Return TTSessionEvent.MakeMessage(EventType.ToString(), DeviceID, text, TimeStamp)
         End Function
         Public Overridable Function GetDescription() As String Implements TTEvents.ITTEvent.GetDescription
-            Throw New NotImplementedException()
+            Return GetDisplayName() & ": " & EventType.ToString()
         End Function
+        ''' <summary>The participant's name, or the device ID when no name is known.</summary>
         Public Function GetDisplayName() As String
-            Throw New NotImplementedException()
+            Dim name As String = ParticipantName
+            Return If(name.Length > 0, name, DeviceID)
         End Function
-        Public Overridable Sub Save(ByRef p0 As System.Xml.XmlWriter) Implements TTEvents.ITTEvent.Save
-            Throw New NotImplementedException()
+        Public Overridable Sub Save(ByRef xWriter As System.Xml.XmlWriter) Implements TTEvents.ITTEvent.Save
+            SaveEvent(xWriter)
         End Sub
+
+        Protected Sub SaveEvent(ByVal xWriter As XmlWriter, ByVal ParamArray parameters() As String)
+            TTSessionEvent.WriteEvent(xWriter, EventType.ToString(), If(DeviceID, ""), TimeStamp, parameters)
+        End Sub
+
         Public Enum ParticipantEventType
             LEGACY
             JOINED_SESSION
@@ -80,10 +95,12 @@ Namespace TTEvents
             CLEARED_TEST
             RECOVERED_TEST
         End Enum
+        ''' <summary>Orders participant events by TimeStamp (Nothing first).</summary>
         Public Class TTParticipantEventComparer
             Implements IComparer(Of TTParticipantEvent)
-            Public Function Compare(ByVal p0 As TTParticipantEvent, ByVal p1 As TTParticipantEvent) As Integer Implements IComparer(Of TTParticipantEvent).Compare
-                Throw New NotImplementedException()
+            Public Function Compare(ByVal x As TTParticipantEvent, ByVal y As TTParticipantEvent) As Integer Implements IComparer(Of TTParticipantEvent).Compare
+                If x Is Nothing OrElse y Is Nothing Then Return If(x Is Nothing, 0, 1) - If(y Is Nothing, 0, 1)
+                Return x.TimeStamp.CompareTo(y.TimeStamp)
             End Function
         End Class
     End Class
