@@ -145,7 +145,7 @@ Public Class ValueAndEventTests
         Dim t As New Date(2026, 3, 1, 9, 30, 15, DateTimeKind.Utc)
         Dim evt = TTSessionEvent_Accessor.AttachShadow(TTSessionEvent.Create(TTSessionEvent.SessionEventType.SLIDESHOW_STARTED, Params("Intro.pptx"), t))
         Dim xml = Written(Sub(x) evt.Save(x))
-        Assert.Equal("<Event EventType=""SLIDESHOW_STARTED"" Time=""2026-03-01T09:30:15Z""><Parameters><Parameter>Intro.pptx</Parameter></Parameters></Event>", xml)
+        Assert.Equal("<Event EventType=""SLIDESHOW_STARTED"" Date=""2026-03-01T09:30:15Z""><Parameters><Parameter>Intro.pptx</Parameter></Parameters></Event>", xml)
         Dim back = CType(TTSessionEvent_Accessor.ShadowedType.InvokeStatic("Load", New Type() {GetType(XmlReader)}, New Object() {Reader(xml)}), ITTEvent)
         Assert.IsType(Of SlideShowStartedEvent)(back)
         Assert.Equal(t, back.TimeStamp)

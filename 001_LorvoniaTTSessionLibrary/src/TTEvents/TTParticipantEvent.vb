@@ -8,7 +8,7 @@ Namespace TTEvents
     ''' <summary>
     ''' Something a participant's device (DeviceID) did at TimeStamp. Create builds the event class
     ''' for an EventType from its parameter list; Save writes
-    ''' &lt;Event EventType DeviceID Time&gt;&lt;Parameters&gt;...&lt;/Parameters&gt;&lt;/Event&gt;, which Load
+    ''' &lt;Event EventType DeviceID Date&gt;&lt;Parameters&gt;...&lt;/Parameters&gt;&lt;/Event&gt;, which Load
     ''' hands back to Create. FirstName and LastName are filled in by the owner for display.
     ''' </summary>
     Public Class TTParticipantEvent

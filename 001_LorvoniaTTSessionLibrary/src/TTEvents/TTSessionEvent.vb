@@ -8,7 +8,7 @@ Namespace TTEvents
     ''' <summary>
     ''' Something that happened in the session at TimeStamp. Create builds the event class for an
     ''' EventType from its parameter list; Save writes
-    ''' &lt;Event EventType Time&gt;&lt;Parameters&gt;&lt;Parameter/&gt;...&lt;/Parameters&gt;&lt;/Event&gt;
+    ''' &lt;Event EventType Date&gt;&lt;Parameters&gt;&lt;Parameter/&gt;...&lt;/Parameters&gt;&lt;/Event&gt;
     ''' with the same parameters, which Load hands back to Create.
     ''' </summary>
     Public Class TTSessionEvent
@@ -86,7 +86,7 @@ Namespace TTEvents
             xWriter.WriteStartElement(XMLTags.kEvent)
             xWriter.WriteAttributeString(XMLTags.EVENT_TYPE, typeName)
             If deviceId IsNot Nothing Then xWriter.WriteAttributeString(XMLTags.kDeviceID, deviceId)
-            xWriter.WriteAttributeString(XMLTags.kTime, XmlConvert.ToString(time, XmlDateTimeSerializationMode.RoundtripKind))
+            xWriter.WriteAttributeString(XMLTags.kDate, XmlConvert.ToString(time, XmlDateTimeSerializationMode.RoundtripKind))
             xWriter.WriteStartElement(XMLTags.PARAMETERS)
             For Each value As String In parameters
                 xWriter.WriteElementString(XMLTags.PARAMETER, If(value, ""))
@@ -99,7 +99,8 @@ Namespace TTEvents
             Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
             typeName = CStr(x.Attribute(XMLTags.EVENT_TYPE))
             deviceId = CStr(x.Attribute(XMLTags.kDeviceID))
-            time = XmlConvert.ToDateTime(CStr(x.Attribute(XMLTags.kTime)), XmlDateTimeSerializationMode.RoundtripKind)
+            Dim stamp As String = CStr(x.Attribute(XMLTags.kDate))
+            time = If(stamp Is Nothing, Date.MinValue, XmlConvert.ToDateTime(stamp, XmlDateTimeSerializationMode.RoundtripKind))
             Return x.Elements(XMLTags.PARAMETERS).Elements(XMLTags.PARAMETER).Select(Function(e) e.Value).ToList()
         End Function
 
