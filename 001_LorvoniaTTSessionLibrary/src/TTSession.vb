@@ -2089,9 +2089,10 @@ Public Class TTSession
         For Each p As TTParticipant In mergeList.Skip(1)
             For Each r As TTResponder In _responders.Values.Where(Function(x) x.Participant Is p).ToList()
                 Dim from As String = r.DeviceID, into As String = target.DeviceID
-                MergeResponses(from, into)
-                MergeParticipantEvents(from, into)
                 MergeAttendancePolls(from, into)
+                MergeParticipantEvents(from, into)
+                MergeMessages(from, into)
+                MergeResponses(from, into)
             Next
         Next
     End Sub
@@ -2125,9 +2126,14 @@ Public Class TTSession
         Next
         MakeDirty()
     End Sub
-    ''' <summary>Feedback events of the original device are carried to the new device with the participant events.</summary>
+    ''' <summary>Messages sent from or to the original device now name the new device.</summary>
     Public Sub MergeMessages(ByRef originalParticipantDevice As String, ByRef newParticipantDevice As String)
-        MergeParticipantEvents(originalParticipantDevice, newParticipantDevice)
+        For Each m As TTMessage In _userFeedBack
+            Dim o As Object = m
+            If o.SourceDeviceID = originalParticipantDevice Then o.SourceDeviceID = newParticipantDevice
+            If o.RecipientDeviceID = originalParticipantDevice Then o.RecipientDeviceID = newParticipantDevice
+        Next
+        MakeDirty()
     End Sub
     ''' <summary>Each inner list is one person: its participants are merged into the first.</summary>
     Public Sub MergeParticipantLists(ByVal data As List(Of List(Of TTParticipant)))

@@ -8,6 +8,20 @@ Public Class SessionTests
     End Function
 
     <Fact>
+    Public Sub ReadmeExample()
+        Dim session As New TTSession()
+        Dim s As TTSession_Accessor = TTSession_Accessor.AttachShadow(session)
+        s.Name = "Week 1"
+        Dim q As MultiChoiceQuestion = CType(s.AddQuestion(TTQuestionType.SingleResponse), MultiChoiceQuestion)
+        q.Text = "2 + 2 = ?"
+        q.AddAnswer("4", TTValueType.Correct)
+        q.AddAnswer("5")
+        Dim copy As New TTSession()
+        TTSession_Accessor.AttachShadow(copy).LoadQuestionList(s.SaveQuestionList(), Nothing, False)
+        Assert.Equal("2 + 2 = ?", copy.Question(0).Text)
+    End Sub
+
+    <Fact>
     Public Sub StateFilesAndQuestionFactory()
         Dim s As TTSession_Accessor = Nothing
         Dim session As TTSession = NewSession(s)
