@@ -52,7 +52,11 @@ Public Class M2MQuestion
     Public ReadOnly Property M2MResponses(ByVal deviceID As String) As M2MResponse
         Get
             Dim r As M2MResponse = Nothing
-            _m2mResponses.TryGetValue(deviceID, r)
+            If Not _m2mResponses.TryGetValue(deviceID, r) Then
+                ' A response read from the file's Responses section before its M2MData.
+                r = TryCast(Responses(deviceID), M2MResponse)
+                If r IsNot Nothing Then _m2mResponses(deviceID) = r
+            End If
             Return r
         End Get
     End Property
@@ -98,10 +102,12 @@ Public Class M2MQuestion
         Dim r As M2MResponse = M2MResponses(deviceID)
         If r Is Nothing Then
             r = CType(MyBase.AddResponse(deviceID, response, timeStamp), M2MResponse)
+            If r Is Nothing Then Return Nothing
             _m2mResponses(deviceID) = r
         Else
             r.Response = response
             r.Time = timeStamp
+            AddResponseEntry(deviceID, response, timeStamp)
         End If
         r.Invalid = Not valid
         If valid Then

@@ -55,10 +55,9 @@ Public Class OriginalWager
             If pts IsNot Nothing Then _points(device) = XmlConvert.ToDouble(pts)
         Next
     End Sub
-    Public Shared ORIGINAL_WAGER_NAME As String = "OriginalWager"
+    Public Shared ORIGINAL_WAGER_NAME As String = XMLTags.kOriginalWager
     Public Overrides Sub Save(ByVal xWriter As System.Xml.XmlWriter)
-        xWriter.WriteStartElement(XMLTags.kWagering)
-        xWriter.WriteAttributeString(XMLTags.kName, Name)
+        xWriter.WriteStartElement(XMLTags.kOriginalWager)
         If Text IsNot Nothing Then xWriter.WriteAttributeString(XMLTags.kText, Text)
         xWriter.WriteStartElement(XMLTags.kWagers)
         For Each kv As KeyValuePair(Of String, Double) In _wagers

@@ -6,7 +6,7 @@ Imports System.IO
 
 ''' <summary>
 ''' A question's wagering: participants stake points on their answer. The session file keeps it as
-''' a Wagering element named after its kind. This base class stands for a kind this library does
+''' an element named after its kind (inside the question's Wagering element). This base class stands for a kind this library does
 ''' not know: it keeps the element as read, writes it back unchanged, holds no stakes and scores
 ''' nothing. OriginalWager is the kind the library plays.
 ''' </summary>
@@ -46,26 +46,25 @@ Public Class TTWager
     Public Overridable Sub DeleteWager(ByVal deviceID As String)
         Throw New NotSupportedException("A wager of kind " & Name & " is kept as read and takes no stakes.")
     End Sub
-    ''' <summary>Reads a Wagering element (reader on its start tag) and keeps it whole.</summary>
+    ''' <summary>Reads the wager's element (reader on its start tag) and keeps it whole.</summary>
     Public Overridable Sub Load(ByVal reader As System.Xml.XmlReader)
         reader.MoveToContent()
         Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
         _wagerXML = x.ToString(SaveOptions.DisableFormatting)
-        _name = If(CStr(x.Attribute(XMLTags.kName)), UNKNOWN_WAGER_NAME)
+        _name = x.Name.LocalName
         _text = CStr(x.Attribute(XMLTags.kText))
     End Sub
-    ''' <summary>Reads a Wagering element into a wager of its kind.</summary>
+    ''' <summary>Reads a wager's element (reader on its start tag) into a wager of its kind.</summary>
     Public Shared Function LoadWager(ByVal reader As System.Xml.XmlReader) As TTWager
         reader.MoveToContent()
-        Dim w As TTWager = If(reader.GetAttribute(XMLTags.kName) = OriginalWager.ORIGINAL_WAGER_NAME, New OriginalWager(), New TTWager())
+        Dim w As TTWager = If(reader.LocalName = OriginalWager.ORIGINAL_WAGER_NAME, New OriginalWager(), New TTWager())
         w.Load(reader)
         Return w
     End Function
     ''' <summary>Writes the element back as it was read.</summary>
     Public Overridable Sub Save(ByVal xWriter As System.Xml.XmlWriter)
         If _wagerXML Is Nothing Then
-            xWriter.WriteStartElement(XMLTags.kWagering)
-            xWriter.WriteAttributeString(XMLTags.kName, Name)
+            xWriter.WriteStartElement(Name)
             If _text IsNot Nothing Then xWriter.WriteAttributeString(XMLTags.kText, _text)
             xWriter.WriteEndElement()
         Else
