@@ -71,8 +71,12 @@ Public Class OriginalWager
         xWriter.WriteEndElement()
         xWriter.WriteEndElement()
     End Sub
-    ''' <summary>The stake for a correct response, minus the stake otherwise; kept as the device's points.</summary>
+    ''' <summary>
+    ''' The stake for a correct response, minus the stake otherwise; kept as the device's points.
+    ''' The wager's question decides whether the response is correct.
+    ''' </summary>
     Public Overrides Function Score(ByVal response As TTResponse) As Double
+        If WagerQuestion IsNot Nothing Then WagerQuestion.InternalScore(response)
         Dim device As String = response.DeviceID
         Dim stake As Double = Wager(device)
         Dim pts As Double = If(response.State = TTValueType.Correct, stake, -stake)
