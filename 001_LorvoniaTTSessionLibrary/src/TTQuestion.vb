@@ -31,7 +31,7 @@ Public Class TTQuestion
         _properties = New SortedList(Of String, String)
         _responses = New SortedList(Of String, TTResponse)
         _responseHistory = New SortedList(Of String, ResponseHistory)
-        _scoringInfo = New TTScoringInfo()
+        _scoringInfo = New TTScoringInfo(Me)
         _responseGrid = TTResponseGrid.NONE
         categoryList = New List(Of String)
         UnknownAttributes = New Dictionary(Of String, String)
@@ -117,7 +117,16 @@ Public Class TTQuestion
             End Function, RegexOptions.IgnoreCase)
     End Function
 
+    ''' <summary>
+    ''' Fills an empty question with the placeholder text and takes the countdown of the parent
+    ''' session's question-list template.
+    ''' </summary>
     Public Sub ApplyTemplate()
+        Dim template As TTQuestionListTemplate = If(_parent Is Nothing, Nothing, _parent.Template)
+        If template IsNot Nothing AndAlso template.CountdownTimer > 0 Then
+            _countdownTime = template.CountdownTimer
+            _countdownTimer = True
+        End If
         If String.IsNullOrEmpty(_text) Then _text = _emptyQuestionText
         If String.IsNullOrEmpty(_html) Then _html = "<p>" & System.Net.WebUtility.HtmlEncode(_text) & "</p>"
         NotifyPropertyChanged("Text")
@@ -521,15 +530,18 @@ Public Class TTQuestion
 
     ''' <summary>
     ''' Stores the device's response (a repeated device replaces its earlier response unless
-    ''' FirstResponseOnly), records it in the device's history and scores it. A read-only question
-    ''' takes no responses (Nothing); an anonymous one stores them without the device.
+    ''' FirstResponseOnly), records it in the device's history and scores it. A read-only question,
+    ''' and a session that takes no new devices, refuse it (Nothing); an anonymous question stores
+    ''' it without the device.
     ''' </summary>
     Public Overridable Function AddResponse(ByVal deviceID As String, ByVal response As String, ByVal timeStamp As DateTime) As TTResponse Implements ITTQuestion.AddResponse
         If _isReadOnly OrElse String.IsNullOrEmpty(deviceID) Then Return Nothing
         If _anonymous Then Return AddAnonymousResponse(deviceID, response, timeStamp)
         If FirstResponseOnly AndAlso _responses.ContainsKey(deviceID) Then Return Nothing
+        Dim responder As TTResponder = AddResponder(deviceID)
+        If responder Is Nothing Then Return Nothing
         Dim r As TTResponse = NewResponse(response, timeStamp)
-        r.Responder = AddResponder(deviceID)
+        r.Responder = responder
         _responses(deviceID) = r
         AddResponseEntry(deviceID, response, timeStamp)
         _asked = True
@@ -578,11 +590,20 @@ Public Class TTQuestion
         Return r
     End Function
 
-    ''' <summary>The parent session's responder for the device, added there if new; Nothing without a session.</summary>
+    ''' <summary>
+    ''' The responder for the device: the parent session's (added there if new; Nothing when the
+    ''' session takes no new devices), or without a session one of the question's own.
+    ''' </summary>
     Public Function AddResponder(ByVal sDeviceID As String) As TTResponder
-        If _parent Is Nothing OrElse String.IsNullOrEmpty(sDeviceID) Then Return Nothing
-        Dim responder As TTResponder = _parent.Responder(sDeviceID)
-        If responder Is Nothing Then responder = _parent.AddResponder(sDeviceID)
+        If String.IsNullOrEmpty(sDeviceID) Then Return Nothing
+        If _parent IsNot Nothing Then
+            Dim known As TTResponder = _parent.Responder(sDeviceID)
+            Return If(known, _parent.AddResponder(sDeviceID))
+        End If
+        Dim earlier As TTResponse = Responses(sDeviceID)
+        If earlier IsNot Nothing AndAlso earlier.Responder IsNot Nothing Then Return earlier.Responder
+        Dim responder As New TTResponder()
+        responder.DeviceID = sDeviceID
         Return responder
     End Function
 
