@@ -55,10 +55,9 @@ Public Class OriginalWager
             If pts IsNot Nothing Then _points(device) = XmlConvert.ToDouble(pts)
         Next
     End Sub
-    Public Shared ORIGINAL_WAGER_NAME As String = "OriginalWager"
+    Public Shared ORIGINAL_WAGER_NAME As String = XMLTags.kOriginalWager
     Public Overrides Sub Save(ByVal xWriter As System.Xml.XmlWriter)
-        xWriter.WriteStartElement(XMLTags.kWagering)
-        xWriter.WriteAttributeString(XMLTags.kName, Name)
+        xWriter.WriteStartElement(XMLTags.kOriginalWager)
         If Text IsNot Nothing Then xWriter.WriteAttributeString(XMLTags.kText, Text)
         xWriter.WriteStartElement(XMLTags.kWagers)
         For Each kv As KeyValuePair(Of String, Double) In _wagers
@@ -72,8 +71,12 @@ Public Class OriginalWager
         xWriter.WriteEndElement()
         xWriter.WriteEndElement()
     End Sub
-    ''' <summary>The stake for a correct response, minus the stake otherwise; kept as the device's points.</summary>
+    ''' <summary>
+    ''' The stake for a correct response, minus the stake otherwise; kept as the device's points.
+    ''' The wager's question decides whether the response is correct.
+    ''' </summary>
     Public Overrides Function Score(ByVal response As TTResponse) As Double
+        If WagerQuestion IsNot Nothing Then WagerQuestion.InternalScore(response)
         Dim device As String = response.DeviceID
         Dim stake As Double = Wager(device)
         Dim pts As Double = If(response.State = TTValueType.Correct, stake, -stake)
