@@ -12,35 +12,46 @@ Imports System.IO
 Public Class TTVersionedMultiChoiceQuestion
     Inherits TTVersionedQuestion
 
-    ''' <summary>The base question's answers in their own order (until MapAnswers or MoveAnswer reorders them).</summary>
-    Public Sub New(ByVal oBase As MultiChoiceQuestion, ByVal oVersion As TTVersion)
-        MyBase.New(oBase, oVersion)
-        multichoiceBase = oBase
-        _answers = New List(Of TTAnswer)(oBase.Answers)
-        Remap()
+    ''' <summary>A versioned question whose base (multichoiceBase) is set afterwards.</summary>
+    Public Sub New()
+        MyBase.New()
     End Sub
+    ''' <summary>The base question's answers, first in their own order (until MapAnswers or MoveAnswer reorders them).</summary>
+    Public Sub New(ByVal oBase As TTQuestion, ByVal oVersion As TTVersion)
+        MyBase.New(oBase, oVersion)
+    End Sub
+
+    ''' <summary>The base question: multichoiceBase.</summary>
+    Public Overrides Property Base() As TTQuestion
+        Get
+            Return multichoiceBase
+        End Get
+        Set(ByVal value As TTQuestion)
+            multichoiceBase = DirectCast(value, MultiChoiceQuestion)
+        End Set
+    End Property
 
     Public ReadOnly Property AnswerCount() As Integer
         Get
-            Return _answers.Count
+            Return Synced().Count
         End Get
     End Property
-    ''' <summary>For every version position, the (0-based) position of that answer in the base question (-1 when gone there).</summary>
+    ''' <summary>For every version position, the (0-based) position of that answer in the base question.</summary>
     Public ReadOnly Property AnswerMap() As Integer()
         Get
-            Remap()
+            Synced()
             Return CType(_answerMap.Clone(), Integer())
         End Get
     End Property
     Public ReadOnly Property Answers() As System.Collections.Generic.IEnumerable(Of TTAnswer)
         Get
-            Return _answers
+            Return Synced()
         End Get
     End Property
     ''' <summary>The answer at the (0-based) version position.</summary>
     Public ReadOnly Property Answers(ByVal answerIndex As Integer) As TTAnswer
         Get
-            Return _answers(answerIndex)
+            Return Synced()(answerIndex)
         End Get
     End Property
     Public ReadOnly Property HasAdvancedPoints() As Boolean
@@ -56,7 +67,7 @@ Public Class TTVersionedMultiChoiceQuestion
     ''' <summary>True when the version shows the answers in another order than the base question.</summary>
     Public ReadOnly Property IsRandomized() As Boolean
         Get
-            Remap()
+            Synced()
             For i As Integer = 0 To _answerMap.Length - 1
                 If _answerMap(i) <> i Then Return True
             Next
@@ -78,18 +89,26 @@ Public Class TTVersionedMultiChoiceQuestion
     Private _answers As System.Collections.Generic.List(Of TTAnswer)
     Private _reverseAnswerMap As Integer()
 
-    ''' <summary>Rebuilds both maps from the version's answer order and the base question's.</summary>
-    Private Sub Remap()
-        Dim baseAnswers As List(Of TTAnswer) = multichoiceBase.Answers.ToList()
+    ''' <summary>
+    ''' The version's answers: always the base question's answers (ones new there go to the end,
+    ''' ones gone there are dropped), in the version's order; the maps are rebuilt with them.
+    ''' </summary>
+    Private Function Synced() As List(Of TTAnswer)
+        If _answers Is Nothing Then _answers = New List(Of TTAnswer)
+        Dim baseAnswers As List(Of TTAnswer) = If(multichoiceBase Is Nothing, New List(Of TTAnswer), multichoiceBase.Answers.ToList())
+        _answers.RemoveAll(Function(a) Not baseAnswers.Contains(a))
+        For Each a As TTAnswer In baseAnswers
+            If Not _answers.Contains(a) Then _answers.Add(a)
+        Next
         _answerMap = _answers.Select(Function(a) baseAnswers.IndexOf(a)).ToArray()
         _reverseAnswerMap = baseAnswers.Select(Function(a) _answers.IndexOf(a)).ToArray()
-    End Sub
+        Return _answers
+    End Function
 
-    ''' <summary>Shows the answer at the end of the version; an answer not on the base question is added there first.</summary>
+    ''' <summary>Adds the answer to the base question; the version shows it last.</summary>
     Public Sub AddAnswer(ByVal oAnswer As TTAnswer)
         If Not multichoiceBase.Answers.Contains(oAnswer) Then multichoiceBase.AddAnswer(oAnswer)
-        If Not _answers.Contains(oAnswer) Then _answers.Add(oAnswer)
-        Remap()
+        Synced()
     End Sub
 
     ''' <summary>A response with the version's keys: stored on the base question with the base's keys.</summary>
@@ -100,7 +119,7 @@ Public Class TTVersionedMultiChoiceQuestion
     ''' <summary>The answer for a version key number (1..10; 0 stands for 10); Nothing when there is none.</summary>
     Public Function AnswerLookup(ByVal response As Integer) As TTAnswer
         If response = 0 Then response = 10
-        If response < 1 OrElse response > _answers.Count Then Return Nothing
+        If response < 1 OrElse response > Synced().Count Then Return Nothing
         Return _answers(response - 1)
     End Function
 
@@ -110,7 +129,7 @@ Public Class TTVersionedMultiChoiceQuestion
     ''' </summary>
     Public Function ConvertAnswer(ByVal sResponse As String, Optional ByVal bReverse As Boolean = False) As String
         If String.IsNullOrEmpty(sResponse) Then Return sResponse
-        Remap()
+        Synced()
         Dim map As Integer() = If(bReverse, _reverseAnswerMap, _answerMap)
         Dim sb As New StringBuilder()
         For Each c As Char In sResponse
@@ -136,14 +155,14 @@ Public Class TTVersionedMultiChoiceQuestion
 
     ''' <summary>The answer's bullet at its version position.</summary>
     Public Function GetBullet(ByVal oAnswer As TTAnswer) As String
-        Return multichoiceBase.GetBullet(_answers.IndexOf(oAnswer))
+        Return multichoiceBase.GetBullet(Synced().IndexOf(oAnswer))
     End Function
 
     Public Overrides Function GetQuestionHTML(ByVal showCorrectAnswer As Boolean) As String
-        Return multichoiceBase.GenerateQuestionHTML(showCorrectAnswer, _answers.ToArray())
+        Return multichoiceBase.GenerateQuestionHTML(showCorrectAnswer, Synced().ToArray())
     End Function
     Public Overrides Function GetResponseWareQuestionHTML(ByVal showCorrectAnswer As Boolean) As String
-        Return multichoiceBase.GenerateResponseWareQuestionHTML(_answers.ToArray(), showCorrectAnswer)
+        Return multichoiceBase.GenerateResponseWareQuestionHTML(Synced().ToArray(), showCorrectAnswer)
     End Function
     Public Overrides Function GetResults() As TTResults
         Return MyBase.GetResults()
@@ -152,7 +171,7 @@ Public Class TTVersionedMultiChoiceQuestion
     Public Overrides Function GetResults(ByVal oList As System.Collections.Generic.ICollection(Of TTParticipant)) As TTResults
         Dim results As TTResults = multichoiceBase.GetResults(oList)
         If TypeOf multichoiceBase Is MatchingQuestion Then Return results
-        Remap()
+        Synced()
         Dim byBase As List(Of TTResult) = results.Results.ToList()
         results.Results.Clear()
         For i As Integer = 0 To _answers.Count - 1
@@ -183,38 +202,35 @@ Public Class TTVersionedMultiChoiceQuestion
             Throw New ArgumentException("The map must name every answer of the question once.", "oMap")
         End If
         _answers = oMap.Select(Function(i) baseAnswers(i)).ToList()
-        Remap()
+        Synced()
     End Sub
 
     ''' <summary>Moves the answer at version position oldIndex to newIndex.</summary>
     Public Sub MoveAnswer(ByVal oldIndex As Integer, ByVal newIndex As Integer)
+        Synced()
         If oldIndex < 0 OrElse oldIndex >= _answers.Count Then Throw New ArgumentOutOfRangeException("oldIndex")
         If newIndex < 0 OrElse newIndex >= _answers.Count Then Throw New ArgumentOutOfRangeException("newIndex")
         Dim a As TTAnswer = _answers(oldIndex)
         _answers.RemoveAt(oldIndex)
         _answers.Insert(newIndex, a)
-        Remap()
+        Synced()
     End Sub
 
     ''' <summary>The base question this version shows.</summary>
     Public multichoiceBase As MultiChoiceQuestion
 
-    ''' <summary>Takes the answer out of the version's order.</summary>
+    ''' <summary>Takes the answer off the question (the base's, which every version shows).</summary>
     Public Sub RemoveAnswer(ByVal oAnswer As TTAnswer)
-        _answers.Remove(oAnswer)
-        Remap()
+        multichoiceBase.RemoveAnswer(oAnswer)
+        Synced()
     End Sub
 
-    ''' <summary>&lt;Question GUID&gt; holding the &lt;AnswerMap&gt;: one &lt;Answer&gt; (base position) a version position.</summary>
+    ''' <summary>&lt;Question ID&gt; holding the &lt;AnswerMap&gt;: the base positions of the version's answers, comma-separated.</summary>
     Public Overrides Sub Save(ByRef xWriter As XmlWriter)
-        Remap()
+        Synced()
         xWriter.WriteStartElement(XMLTags.kVersionQuestion)
-        xWriter.WriteAttributeString(XMLTags.kGUID, multichoiceBase.GUID.ToString())
-        xWriter.WriteStartElement(XMLTags.kAnswerMap)
-        For Each i As Integer In _answerMap
-            xWriter.WriteElementString(XMLTags.kAnswer, XmlConvert.ToString(i))
-        Next
-        xWriter.WriteEndElement()
+        xWriter.WriteAttributeString(XMLTags.kQuestionID, multichoiceBase.GUID.ToString())
+        xWriter.WriteElementString(XMLTags.kAnswerMap, String.Join(",", _answerMap.Select(Function(i) XmlConvert.ToString(i))))
         xWriter.WriteEndElement()
     End Sub
 End Class

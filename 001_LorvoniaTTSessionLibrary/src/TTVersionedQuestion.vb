@@ -11,38 +11,45 @@ Imports System.IO
 ''' </summary>
 Public Class TTVersionedQuestion
 
+    ''' <summary>A versioned question whose Base (and Version) are set afterwards.</summary>
+    Public Sub New()
+    End Sub
     Public Sub New(ByVal oBase As TTQuestion, ByVal oVersion As TTVersion)
-        If oBase Is Nothing Then Throw New ArgumentNullException("oBase")
-        _base = oBase
+        Base = oBase
         _version = oVersion
     End Sub
 
     ''' <summary>A versioned question for the base question: a multiple-choice one for a MultiChoiceQuestion.</summary>
     Public Shared Function Create(ByVal oBase As TTQuestion, ByVal oVersion As TTVersion) As TTVersionedQuestion
-        Dim mc As MultiChoiceQuestion = TryCast(oBase, MultiChoiceQuestion)
-        If mc IsNot Nothing Then Return New TTVersionedMultiChoiceQuestion(mc, oVersion)
+        If TypeOf oBase Is MultiChoiceQuestion Then Return New TTVersionedMultiChoiceQuestion(oBase, oVersion)
         Return New TTVersionedQuestion(oBase, oVersion)
     End Function
 
     ''' <summary>The session's question this one shows.</summary>
-    Public ReadOnly Property Base() As TTQuestion
+    Public Overridable Property Base() As TTQuestion
         Get
             Return _base
         End Get
+        Set(ByVal value As TTQuestion)
+            _base = value
+        End Set
     End Property
-    Public ReadOnly Property Version() As TTVersion
+    Public Property Version() As TTVersion
         Get
             Return _version
         End Get
+        Set(ByVal value As TTVersion)
+            _version = value
+        End Set
     End Property
     Public Overridable ReadOnly Property IsGraded() As Boolean
         Get
-            Return _base.IsGraded
+            Return Base.IsGraded
         End Get
     End Property
     Public Overridable ReadOnly Property ResponseHistoryEntries(ByVal sDeviceID As String) As IEnumerable(Of ResponseEntry)
         Get
-            Return _base.ResponseHistoryEntries(sDeviceID)
+            Return Base.ResponseHistoryEntries(sDeviceID)
         End Get
     End Property
     Private _base As TTQuestion
@@ -50,7 +57,7 @@ Public Class TTVersionedQuestion
 
     ''' <summary>A response given in this version; it is stored on the base question.</summary>
     Public Overridable Function AddResponse(ByVal deviceID As String, ByVal response As String, ByVal timeStamp As Date) As TTResponse
-        Return _base.AddResponse(deviceID, response, timeStamp)
+        Return Base.AddResponse(deviceID, response, timeStamp)
     End Function
     ''' <summary>The results of the version's participants (all responses without a version).</summary>
     Public Overridable Function GetResults() As TTResults
@@ -58,39 +65,38 @@ Public Class TTVersionedQuestion
         Return GetResults(New List(Of TTParticipant)(_version.Participants))
     End Function
     Public Overridable Function GetResults(ByVal oList As ICollection(Of TTParticipant)) As TTResults
-        Return _base.GetResults(oList)
+        Return Base.GetResults(oList)
     End Function
     Public Overridable Function GetQuestionHTML(ByVal showCorrectAnswer As Boolean) As String
-        Return _base.GetQuestionHTML(showCorrectAnswer)
+        Return Base.GetQuestionHTML(showCorrectAnswer)
     End Function
     Public Overridable Function GetResponseWareQuestionHTML(ByVal showCorrectAnswer As Boolean) As String
-        Return _base.GetResponseWareQuestionHTML(showCorrectAnswer)
+        Return Base.GetResponseWareQuestionHTML(showCorrectAnswer)
     End Function
 
-    ''' <summary>Writes &lt;Question GUID="base question's GUID"/&gt;.</summary>
+    ''' <summary>Writes &lt;Question ID="base question's GUID"/&gt;.</summary>
     Public Overridable Sub Save(ByRef xWriter As XmlWriter)
         xWriter.WriteStartElement(XMLTags.kVersionQuestion)
-        xWriter.WriteAttributeString(XMLTags.kGUID, _base.GUID.ToString())
+        xWriter.WriteAttributeString(XMLTags.kQuestionID, Base.GUID.ToString())
         xWriter.WriteEndElement()
     End Sub
 
     ''' <summary>
     ''' Reads what Save wrote (reader on the &lt;Question&gt; element; left after it): the versioned
-    ''' question of the session's question with that GUID, with its answer order (AnswerMap) for a
-    ''' multiple-choice question; Nothing when the session has no such question.
+    ''' question of the version's session question with that ID, with its answer order (AnswerMap)
+    ''' for a multiple-choice question; Nothing when the session has no such question.
     ''' </summary>
     Public Shared Function Load(ByVal srData As XmlReader, ByVal oVersion As TTVersion) As TTVersionedQuestion
         srData.MoveToContent()
         Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
-        Dim sGuid As String = CStr(x.Attribute(XMLTags.kGUID))
-        If sGuid Is Nothing OrElse oVersion Is Nothing OrElse oVersion.BaseSession Is Nothing Then Return Nothing
-        Dim id As New System.Guid(sGuid)
-        Dim oBase As TTQuestion = oVersion.BaseSession.Questions.FirstOrDefault(Function(q) q.GUID = id)
+        Dim sID As String = CStr(x.Attribute(XMLTags.kQuestionID))
+        If String.IsNullOrEmpty(sID) OrElse oVersion Is Nothing OrElse oVersion.BaseSession Is Nothing Then Return Nothing
+        Dim oBase As TTQuestion = oVersion.BaseSession.FindQuestionByID(New System.Guid(sID))
         If oBase Is Nothing Then Return Nothing
         Dim vq As TTVersionedQuestion = Create(oBase, oVersion)
         Dim map As XElement = x.Element(XMLTags.kAnswerMap)
-        If map IsNot Nothing AndAlso TypeOf vq Is TTVersionedMultiChoiceQuestion Then
-            DirectCast(vq, TTVersionedMultiChoiceQuestion).MapAnswers(map.Elements(XMLTags.kAnswer).Select(Function(e) XmlConvert.ToInt32(e.Value)).ToArray())
+        If map IsNot Nothing AndAlso map.Value <> "" AndAlso TypeOf vq Is TTVersionedMultiChoiceQuestion Then
+            DirectCast(vq, TTVersionedMultiChoiceQuestion).MapAnswers(map.Value.Split(","c).Select(Function(s) XmlConvert.ToInt32(s)).ToArray())
         End If
         Return vq
     End Function
