@@ -22,7 +22,7 @@ Public Class PriorityRankingQuestion
         iaWeights = New Integer() {1}
     End Sub
 
-    ''' <summary>How many answers a response ranks; a new rank gets the default weight, the others keep theirs.</summary>
+    ''' <summary>How many answers a response ranks; changing it gives the ranks their default weights.</summary>
     Public Overrides Property ResponseLimit() As Integer
         Get
             Return MyBase.ResponseLimit
@@ -30,11 +30,7 @@ Public Class PriorityRankingQuestion
         Set(ByVal value As Integer)
             MyBase.ResponseLimit = value
             Dim n As Integer = MyBase.ResponseLimit
-            Dim old As Integer() = iaWeights
-            iaWeights = New Integer(n - 1) {}
-            For i As Integer = 0 To n - 1
-                iaWeights(i) = If(i < old.Length, old(i), DefaultWeight(i, n))
-            Next
+            iaWeights = Enumerable.Range(0, n).Select(Function(i) DefaultWeight(i, n)).ToArray()
         End Set
     End Property
 
