@@ -12,6 +12,7 @@ Imports System.IO
 ''' </summary>
 Public Class MultiChoiceQuestion
     Inherits TTQuestion
+    Implements ITTMultiChoiceQuestion
 
     ''' <summary>The most answers a question holds: one a key of the keypad (1..9, 0).</summary>
     Public Const MaxAnswers As Integer = 10
@@ -50,7 +51,7 @@ Public Class MultiChoiceQuestion
             _allowDuplicates = value
         End Set
     End Property
-    Public ReadOnly Property AnswerCount() As Integer
+    Public ReadOnly Property AnswerCount() As Integer Implements ITTMultiChoiceQuestion.AnswerCount
         Get
             Return _answers.Count
         End Get
@@ -61,7 +62,7 @@ Public Class MultiChoiceQuestion
         End Get
     End Property
     ''' <summary>The answer at the (0-based) position.</summary>
-    Public ReadOnly Property Answers(ByVal answerIndex As Integer) As TTAnswer
+    Public ReadOnly Property Answers(ByVal answerIndex As Integer) As TTAnswer Implements ITTMultiChoiceQuestion.Answers
         Get
             Return _answers(answerIndex)
         End Get
@@ -106,7 +107,7 @@ Public Class MultiChoiceQuestion
         End Set
     End Property
     ''' <summary>True when some answer's points are set by hand.</summary>
-    Public ReadOnly Property HasAdvancedPoints() As Boolean
+    Public ReadOnly Property HasAdvancedPoints() As Boolean Implements ITTMultiChoiceQuestion.HasAdvancedPoints
         Get
             Return _answers.Any(Function(a) a.IsOverriden)
         End Get
@@ -118,13 +119,13 @@ Public Class MultiChoiceQuestion
         End Get
     End Property
     ''' <summary>Graded when an answer is correct or carries hand-set points.</summary>
-    Public Overrides ReadOnly Property IsGraded() As Boolean
+    Public Overrides ReadOnly Property IsGraded() As Boolean Implements ITTMultiChoiceQuestion.IsGraded
         Get
             Return HasCorrectAnswer(0) OrElse HasAdvancedPoints
         End Get
     End Property
     ''' <summary>True when a version of the session shows this question's answers in another order.</summary>
-    Public ReadOnly Property IsRandomized() As Boolean
+    Public ReadOnly Property IsRandomized() As Boolean Implements ITTMultiChoiceQuestion.IsRandomized
         Get
             For Each v As TTVersion In VersionList
                 For Each q As TTVersionedQuestion In v.Questions
@@ -148,7 +149,7 @@ Public Class MultiChoiceQuestion
             Return best.Take(ResponseLimit).Sum()
         End Get
     End Property
-    Public ReadOnly Property MCBase() As MultiChoiceQuestion
+    Public ReadOnly Property MCBase() As MultiChoiceQuestion Implements ITTMultiChoiceQuestion.MultichoiceBase
         Get
             Return Me
         End Get
@@ -359,7 +360,7 @@ Public Class MultiChoiceQuestion
         Return bullets(bulletIndex)
     End Function
     ''' <summary>The answer's bullet; "" for an answer not on this question.</summary>
-    Public Function GetBullet(ByVal lookupAnswer As TTAnswer) As String
+    Public Function GetBullet(ByVal lookupAnswer As TTAnswer) As String Implements ITTMultiChoiceQuestion.GetBullet
         Return GetBullet(_answers.IndexOf(lookupAnswer))
     End Function
 
@@ -516,7 +517,7 @@ Public Class MultiChoiceQuestion
     End Function
 
     ''' <summary>Moves the answer at oldIndex to newIndex (0-based).</summary>
-    Public Sub MoveAnswer(ByVal oldIndex As Integer, ByVal newIndex As Integer)
+    Public Sub MoveAnswer(ByVal oldIndex As Integer, ByVal newIndex As Integer) Implements ITTMultiChoiceQuestion.MoveAnswer
         If oldIndex < 0 OrElse oldIndex >= _answers.Count Then Throw New ArgumentOutOfRangeException("oldIndex")
         If newIndex < 0 OrElse newIndex >= _answers.Count Then Throw New ArgumentOutOfRangeException("newIndex")
         Dim a As TTAnswer = _answers(oldIndex)

@@ -11,6 +11,7 @@ Imports System.IO
 ''' </summary>
 Public Class TTVersionedMultiChoiceQuestion
     Inherits TTVersionedQuestion
+    Implements ITTMultiChoiceQuestion
 
     ''' <summary>A versioned question whose base (multichoiceBase) is set afterwards.</summary>
     Public Sub New()
@@ -31,7 +32,7 @@ Public Class TTVersionedMultiChoiceQuestion
         End Set
     End Property
 
-    Public ReadOnly Property AnswerCount() As Integer
+    Public ReadOnly Property AnswerCount() As Integer Implements ITTMultiChoiceQuestion.AnswerCount
         Get
             Return Synced().Count
         End Get
@@ -49,23 +50,23 @@ Public Class TTVersionedMultiChoiceQuestion
         End Get
     End Property
     ''' <summary>The answer at the (0-based) version position.</summary>
-    Public ReadOnly Property Answers(ByVal answerIndex As Integer) As TTAnswer
+    Public ReadOnly Property Answers(ByVal answerIndex As Integer) As TTAnswer Implements ITTMultiChoiceQuestion.Answers
         Get
             Return Synced()(answerIndex)
         End Get
     End Property
-    Public ReadOnly Property HasAdvancedPoints() As Boolean
+    Public ReadOnly Property HasAdvancedPoints() As Boolean Implements ITTMultiChoiceQuestion.HasAdvancedPoints
         Get
             Return multichoiceBase.HasAdvancedPoints
         End Get
     End Property
-    Public Overrides ReadOnly Property IsGraded() As Boolean
+    Public Overrides ReadOnly Property IsGraded() As Boolean Implements ITTMultiChoiceQuestion.IsGraded
         Get
             Return multichoiceBase.IsGraded
         End Get
     End Property
     ''' <summary>True when the version shows the answers in another order than the base question.</summary>
-    Public ReadOnly Property IsRandomized() As Boolean
+    Public ReadOnly Property IsRandomized() As Boolean Implements ITTMultiChoiceQuestion.IsRandomized
         Get
             Synced()
             For i As Integer = 0 To _answerMap.Length - 1
@@ -74,7 +75,7 @@ Public Class TTVersionedMultiChoiceQuestion
             Return False
         End Get
     End Property
-    Public ReadOnly Property MCBase() As MultiChoiceQuestion
+    Public ReadOnly Property MCBase() As MultiChoiceQuestion Implements ITTMultiChoiceQuestion.MultichoiceBase
         Get
             Return multichoiceBase
         End Get
@@ -154,7 +155,7 @@ Public Class TTVersionedMultiChoiceQuestion
     End Function
 
     ''' <summary>The answer's bullet at its version position.</summary>
-    Public Function GetBullet(ByVal oAnswer As TTAnswer) As String
+    Public Function GetBullet(ByVal oAnswer As TTAnswer) As String Implements ITTMultiChoiceQuestion.GetBullet
         Return multichoiceBase.GetBullet(Synced().IndexOf(oAnswer))
     End Function
 
@@ -206,7 +207,7 @@ Public Class TTVersionedMultiChoiceQuestion
     End Sub
 
     ''' <summary>Moves the answer at version position oldIndex to newIndex.</summary>
-    Public Sub MoveAnswer(ByVal oldIndex As Integer, ByVal newIndex As Integer)
+    Public Sub MoveAnswer(ByVal oldIndex As Integer, ByVal newIndex As Integer) Implements ITTMultiChoiceQuestion.MoveAnswer
         Synced()
         If oldIndex < 0 OrElse oldIndex >= _answers.Count Then Throw New ArgumentOutOfRangeException("oldIndex")
         If newIndex < 0 OrElse newIndex >= _answers.Count Then Throw New ArgumentOutOfRangeException("newIndex")

@@ -278,4 +278,26 @@ Public Class MultiChoiceTests
         Assert.Equal("0,1,2", saved.Element("AnswerMap").Value)
         Assert.ThrowsAny(Of ArgumentException)(Sub() vacc.MapAnswers(New Integer() {0, 0, 1}))
     End Sub
+
+    <Fact>
+    Public Sub VersionedQuestionsServeTheVersionsQuestionList()
+        Dim q As MultiChoiceQuestion = Nothing
+        Dim acc = NewMC(q)
+        acc.AddAnswer("a")
+        Dim b = acc.AddAnswer("b")
+        Dim vq As TTVersionedQuestion = TTVersionedQuestion.Create(q, New TTVersion())
+        Dim asQuestion = ITTQuestion_Impl.AttachShadow(vq)
+        asQuestion.Text = "Which?"
+        Assert.Equal("Which?", q.Text)
+        Assert.True(asQuestion.IsVersion)
+        Dim impl = ITTMultiChoiceQuestion_Impl.AttachShadow(vq)
+        Assert.Same(q, impl.MultichoiceBase)
+        impl.MoveAnswer(1, 0)
+        Assert.Equal("1", impl.GetBullet(b))
+        Assert.Equal("2", ITTMultiChoiceQuestion_Impl.AttachShadow(q).GetBullet(b))
+        acc.AddAnswer("c")
+        Assert.Equal(3, impl.AnswerCount)
+        Assert.Equal("c", impl.Answers(2).Text)
+        Assert.False(New TTVersionedQuestion().IsVersion)
+    End Sub
 End Class
