@@ -94,6 +94,13 @@ Public Class MultiChoiceTests
         Assert.Equal(New Double() {3, 1, 2}, res.Results.Select(Function(x) x.Count).ToArray())
         Assert.Equal("1,3", res.CorrectValues)
         Assert.Equal(2, res.TotalCorrect)
+        q.ScoringInfo.Correct = 10
+        q.ScoringInfo.Incorrect = -1
+        acc.AllOrNothingScoring = True
+        acc.Score()
+        Assert.Equal(10.0, acc.Responses("d1").Points)
+        Assert.Equal(-1.0, acc.Responses("d2").Points)
+        Assert.Equal(10.0, acc.MaxPoints)
     End Sub
 
     <Fact>
@@ -299,5 +306,53 @@ Public Class MultiChoiceTests
         Assert.Equal(3, impl.AnswerCount)
         Assert.Equal("c", impl.Answers(2).Text)
         Assert.False(New TTVersionedQuestion().IsVersion)
+    End Sub
+
+    <Fact>
+    Public Sub PointsComeFromTheScoringUnlessSetByHand()
+        Dim q As MultiChoiceQuestion = Nothing
+        Dim acc = NewMC(q)
+        q.ScoringInfo.Correct = 10
+        q.ScoringInfo.Incorrect = -2
+        Dim a = TTAnswer_Accessor.AttachShadow(acc.AddAnswer("a", TTValueType.Correct))
+        Dim b = TTAnswer_Accessor.AttachShadow(acc.AddAnswer("b", TTValueType.Incorrect))
+        Dim c = TTAnswer_Accessor.AttachShadow(acc.AddAnswer("c", TTValueType.NoValue))
+        Assert.Equal(New Double() {10, -2, 0}, New Double() {a.Points, b.Points, c.Points})
+        Assert.Equal(10.0, acc.MaxPoints)
+        b.ValueType = TTValueType.Correct
+        acc.ResponseLimit = 2
+        Assert.Equal(20.0, acc.MaxPoints)
+        c.SetPoints(15)
+        Assert.Equal(25.0, acc.MaxPoints)
+        acc.AllOrNothingScoring = True
+        Assert.Equal(10.0, acc.MaxPoints)
+    End Sub
+
+    <Fact>
+    Public Sub QuestionsKeepAnswersMatchesSettingsAndWeightsThroughSaveAndLoad()
+        Dim q As New MatchingQuestion()
+        Dim acc = MatchingQuestion_Accessor.AttachShadow(q)
+        q.Text = "Pair them"
+        q.AddAnswer("one")
+        Dim two = q.AddAnswer("two", TTValueType.Correct)
+        acc.SetMatch(0, "II", Nothing, two)
+        q.BulletStyle = TTBulletStyle.ALPHA_LOWER
+        q.GroupName = "grp"
+        Dim q2 As New MatchingQuestion()
+        MatchingQuestion_Accessor.AttachShadow(q2).Load(Roundtrip(Sub(w) acc.Save(w, True)))
+        Assert.Equal("Pair them", q2.Text)
+        Assert.Equal(New String() {"one", "two"}, q2.Answers.Select(Function(x) x.Text).ToArray())
+        Assert.Same(q2.Answers(1), q2.Match(0).Answer)
+        Assert.Equal(TTBulletStyle.ALPHA_LOWER, q2.BulletStyle)
+        Assert.Equal("grp", q2.GroupName)
+        Dim r As New PriorityRankingQuestion()
+        r.SetAnswers(New String() {"x", "y", "z"})
+        r.ResponseLimit = 2
+        r.ResponseWeight(1) = 7
+        Dim r2 As New PriorityRankingQuestion()
+        PriorityRankingQuestion_Accessor.AttachShadow(r2).Load(Roundtrip(Sub(w) PriorityRankingQuestion_Accessor.AttachShadow(r).Save(w, True)))
+        Assert.Equal(2, r2.ResponseLimit)
+        Assert.Equal(New Integer() {2, 7}, r2.iaWeights)
+        Assert.Equal(3, r2.AnswerCount)
     End Sub
 End Class
