@@ -105,7 +105,7 @@ Public Class HotSpotQuestion
     End Function
     ''' <summary>One result per region (1, 2, ...) and one for points outside them, each with its points.</summary>
     Public Overrides Function GetResults(ByVal participants As ICollection(Of TTParticipant)) As TTResults
-        Dim responses As List(Of TTResponse) = If(participants Is Nothing, Responses.ToList(), GetRestrictedResponseSet(participants))
+        Dim given As List(Of TTResponse) = If(participants Is Nothing, MyBase.Responses.ToList(), GetRestrictedResponseSet(participants))
         Dim results As New TTResults()
         Dim list As New List(Of TTResult)
         For i As Integer = 0 To _areas.Count
@@ -117,7 +117,7 @@ Public Class HotSpotQuestion
             list.Add(r)
         Next
         Dim correct As Integer = 0
-        For Each resp As TTResponse In responses
+        For Each resp As TTResponse In given
             Dim hr As HotSpotResponse = TryCast(resp, HotSpotResponse)
             If hr Is Nothing OrElse hr.Invalid Then Continue For
             Dim area As HotSpotGroup = FindArea(hr.Point)
@@ -129,8 +129,8 @@ Public Class HotSpotQuestion
         For Each r As TTResult In list
             results.AddResult(r.Key, r)
         Next
-        results.Responses = responses.Count
-        results.Responders = responses.Count
+        results.Responses = given.Count
+        results.Responders = given.Count
         results.TotalCorrect = correct
         Return results
     End Function

@@ -106,8 +106,8 @@ Public Class NumericResponseQuestion
     End Function
     ''' <summary>One result per value given, sorted by value, with mean, median, variance and deviation.</summary>
     Public Overrides Function GetResults(ByVal participants As ICollection(Of TTParticipant)) As TTResults
-        Dim responses As List(Of TTResponse) = If(participants Is Nothing, Responses.ToList(), GetRestrictedResponseSet(participants))
-        Dim values As List(Of Double) = responses.Select(Function(r) GetKeywordValue(r)).Where(Function(d) Not Double.IsNaN(d)).OrderBy(Function(d) d).ToList()
+        Dim given As List(Of TTResponse) = If(participants Is Nothing, MyBase.Responses.ToList(), GetRestrictedResponseSet(participants))
+        Dim values As List(Of Double) = given.Select(Function(r) GetKeywordValue(r)).Where(Function(d) Not Double.IsNaN(d)).OrderBy(Function(d) d).ToList()
         Dim results As New TTResults()
         Dim correct As Integer = 0
         For Each g In values.GroupBy(Function(d) d)
@@ -119,8 +119,8 @@ Public Class NumericResponseQuestion
             If r.ValueType = TTValueType.Correct Then correct += g.Count()
             results.AddResult(r.Name, r)
         Next
-        results.Responses = responses.Count
-        results.Responders = responses.Count
+        results.Responses = given.Count
+        results.Responders = given.Count
         results.TotalCorrect = correct
         If values.Count > 0 Then
             Dim mean As Double = values.Average()

@@ -265,7 +265,7 @@ Public Class ResponseTypesTests
 
     <Fact>
     Public Sub OriginalWagerWinsOrLosesTheStake()
-        Dim q As New ShortAnswerQuestion()
+        Dim q As ShortAnswerQuestion = CType(TTSession_Accessor.AttachShadow(New TTSession()).AddQuestion(TTQuestionType.ShortAnswer), ShortAnswerQuestion)
         q.SetKeywords(New String() {"yes"})
         Dim w As New OriginalWager()
         Dim a As OriginalWager_Accessor = OriginalWager_Accessor.AttachShadow(w)
