@@ -19,9 +19,14 @@ Public Class TTResponse
     Public ReadOnly Property Answers(ByVal adjustBulletsForVersion As Boolean, Optional ByVal htmlFormatted As Boolean = False, Optional ByVal bulletsOnly As Boolean = False, Optional ByVal includeBullets As Boolean = False) As String()
         Get
             Dim mq As MultiChoiceQuestion = TryCast(Question, MultiChoiceQuestion)
+            ' With versions, the bullets are those of the responder's version of the question.
+            Dim vq As TTVersionedMultiChoiceQuestion = Nothing
+            If adjustBulletsForVersion AndAlso mq IsNot Nothing AndAlso Responder IsNot Nothing AndAlso Responder.Version IsNot Nothing Then
+                vq = Responder.Version.Questions.OfType(Of TTVersionedMultiChoiceQuestion)().FirstOrDefault(Function(v) v.MCBase Is mq)
+            End If
             Dim result As New List(Of String)
             For Each a As TTAnswer In MultiChoiceAnswers
-                Dim bullet As String = If(mq Is Nothing, "", mq.GetBullet(a))
+                Dim bullet As String = If(vq IsNot Nothing, vq.GetBullet(a), If(mq Is Nothing, "", mq.GetBullet(a)))
                 Dim text As String = If(htmlFormatted, a.HTML, a.Text)
                 If bulletsOnly Then
                     result.Add(bullet)
@@ -44,7 +49,7 @@ Public Class TTResponse
     End Property
     ''' <summary>
     ''' The answers of a multi-choice question that this response picks: each character of the
-    ''' response is one key (1..9, 0 for 10, A.. for 1..).
+    ''' response is one key (1..9, 0 for 10, A..J for 1..10).
     ''' </summary>
     Public ReadOnly Property MultiChoiceAnswers() As System.Collections.Generic.List(Of TTAnswer)
         Get
@@ -52,7 +57,7 @@ Public Class TTResponse
             Dim mq As MultiChoiceQuestion = TryCast(Question, MultiChoiceQuestion)
             If mq Is Nothing OrElse String.IsNullOrEmpty(Response) Then Return list
             For Each c As Char In Response
-                Dim key As Integer = KeyValue(c)
+                Dim key As Integer = MultiChoiceQuestion.KeyNumber(c)
                 If key <= 0 Then Continue For
                 Dim a As TTAnswer = mq.AnswerLookup(key)
                 If a IsNot Nothing AndAlso Not list.Contains(a) Then list.Add(a)
@@ -60,12 +65,6 @@ Public Class TTResponse
             Return list
         End Get
     End Property
-    Friend Shared Function KeyValue(ByVal c As Char) As Integer
-        If c = "0"c Then Return 10
-        If Char.IsDigit(c) Then Return AscW(c) - AscW("0"c)
-        If Char.IsLetter(c) Then Return AscW(Char.ToUpperInvariant(c)) - AscW("A"c) + 1
-        Return 0
-    End Function
     Public ReadOnly Property Points() As Double
         Get
             Return _points

@@ -261,6 +261,18 @@ Public Class ResponseTypesTests
         Assert.Equal(2, h.ResponseHistory.Count())
         Assert.Equal("d1", h.DeviceID)
         Assert.Null(ResponseHistory_Accessor.AttachShadow(New ResponseHistory("x")).Last)
+        ' a multi-choice response names its answers by key
+        Dim mq As New MultiChoiceQuestion()
+        mq.AddAnswer("Red")
+        mq.AddAnswer("Blue")
+        Dim pick As New TTResponse()
+        pick.Question = mq
+        Dim p As TTResponse_Accessor = TTResponse_Accessor.AttachShadow(pick)
+        p.Response = " 2x1 "
+        Assert.Equal(" 2x1 ", p.RawResponse)
+        Assert.Equal(New String() {"Blue", "Red"}, p(False))
+        Assert.Equal(New String() {mq.GetBullet(1) & " Blue", mq.GetBullet(0) & " Red"}, p(False, includeBullets:=True))
+        Assert.Equal(mq.GetBullet(1), p(False, bulletsOnly:=True)(0))
     End Sub
 
     <Fact>
