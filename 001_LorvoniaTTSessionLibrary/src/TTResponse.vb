@@ -102,11 +102,8 @@ Public Class TTResponse
     ''' </summary>
     Public ReadOnly Property VotingWeight() As Double
         Get
-            Dim participant As Object = If(Responder Is Nothing, Nothing, Responder.Participant)
-            If participant IsNot Nothing AndAlso participant.GetType().GetProperty("VotingWeight") IsNot Nothing Then
-                Return CDbl(participant.VotingWeight)
-            End If
-            Return 1.0
+            Dim participant As TTParticipant = If(Responder Is Nothing, Nothing, Responder.Participant)
+            Return If(participant Is Nothing, 1.0, participant.VotingWeight)
         End Get
     End Property
     ''' <summary>True when the points were set by hand (SetPoints) rather than by scoring.</summary>
