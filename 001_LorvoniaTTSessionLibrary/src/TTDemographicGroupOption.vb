@@ -4,41 +4,49 @@ Imports System.Text
 Imports System.Threading
 Imports System.IO
 
+''' <summary>One group of a demographic: its name, its participants and whether it is selected (as a filter).</summary>
 Public Class TTDemographicGroupOption
+    Public Sub New(ByVal demographic As TTDemographic, ByVal name As String, ByVal participants As System.Collections.Generic.List(Of TTParticipant))
+        _demographic = demographic
+        _name = name
+        _participants = participants
+    End Sub
+
     Public ReadOnly Property Demographic() As TTDemographic
         Get
-            Throw New NotImplementedException()
+            Return _demographic
         End Get
     End Property
     Public Property IsSelected() As Boolean
         Get
-            Throw New NotImplementedException()
+            Return _isSelected
         End Get
         Set(ByVal value As Boolean)
-            Throw New NotImplementedException()
+            _isSelected = value
         End Set
     End Property
     Public Property Name() As String
         Get
-            Throw New NotImplementedException()
+            Return _name
         End Get
         Set(ByVal value As String)
-            Throw New NotImplementedException()
+            _name = value
         End Set
     End Property
     Public Property Participants() As System.Collections.Generic.List(Of TTParticipant)
         Get
-            Throw New NotImplementedException()
+            Return _participants
         End Get
         Set(ByVal value As System.Collections.Generic.List(Of TTParticipant))
-            Throw New NotImplementedException()
+            _participants = value
         End Set
     End Property
     Private _demographic As TTDemographic
     Private _isSelected As Boolean
     Private _name As String
     Private _participants As System.Collections.Generic.List(Of TTParticipant)
-    Public Function ToString() As String
-        Throw New NotImplementedException()
+    ''' <summary>The group's name with its number of participants, e.g. "North (12)".</summary>
+    Public Overrides Function ToString() As String
+        Return _name & " (" & If(_participants Is Nothing, 0, _participants.Count) & ")"
     End Function
 End Class

@@ -64,6 +64,17 @@ Public Class TTParticipant
         End Set
     End Property
 
+    Friend Sub RemoveValue(ByVal header As String)
+        _values.Remove(header)
+    End Sub
+
+    Friend Sub RenameValue(ByVal oldHeader As String, ByVal newHeader As String)
+        Dim v As String = Nothing
+        If Not _values.TryGetValue(oldHeader, v) Then Return
+        _values.Remove(oldHeader)
+        _values(newHeader) = v
+    End Sub
+
     ''' <summary>The header names this participant has a value under.</summary>
     Public ReadOnly Property ValueNames() As IEnumerable(Of String)
         Get
