@@ -478,21 +478,29 @@ Public Class TTSession
             _activeSeatCount = Math.Max(0, value)
         End Set
     End Property
-    ''' <summary>The licensed seats: the runtime seats plus one per instructor licence set by the host.</summary>
+    ''' <summary>
+    ''' The licensed seats: the runtime seats plus the participants given an instructor licence,
+    ''' as far as the metadata's instructor seats (handed out from the instructor's licence) reach.
+    ''' </summary>
     Public ReadOnly Property SeatCount() As Integer
         Get
-            Return _runtimeSeatCount + _InstructorLicenses.Count
+            Dim instructorSeats As Integer = 0
+            If _metaData IsNot Nothing Then
+                instructorSeats = _metaData.instructorSeatList.Where(Function(x) x.SeatType <> TTSessionMetaData.LicenseSeat.LicenseSeatType.Removed).Count()
+            End If
+            Return _runtimeSeatCount + Math.Min(_InstructorLicenses.Count, instructorSeats)
         End Get
     End Property
     ''' <summary>Results need no restriction when every responder has a seat.</summary>
     Public ReadOnly Property IgnoreResultRestrictions() As Boolean
         Get
-            Return ResponderCount <= SeatCount
+            Return IgnoreResultsRestrictionsWithoutMarketType
         End Get
     End Property
+    ''' <summary>The seat check alone: every responder has a seat.</summary>
     Public ReadOnly Property IgnoreResultsRestrictionsWithoutMarketType() As Boolean
         Get
-            Return ResponderCount <= _runtimeSeatCount + _InstructorLicenses.Count
+            Return ResponderCount <= SeatCount
         End Get
     End Property
     ''' <summary>Invalid responses are kept (marked, worth nothing) only while new devices are accepted.</summary>
@@ -1744,6 +1752,7 @@ Public Class TTSession
             Return False
         End If
         RaiseProgressMessage(TTSessionCode.LoadingSessionFile, _fileName)
+        Reset()
         For Each child As XElement In root.Elements()
             Dim r As XmlReader = ReaderOf(child)
             Select Case child.Name.LocalName
@@ -1781,6 +1790,30 @@ Public Class TTSession
         RaiseSessionLoaded()
         Return True
     End Function
+    ''' <summary>Empties the session before a whole session file is read into it.</summary>
+    Private Sub Reset()
+        _questions.Clear()
+        _questionsLookup.Clear()
+        _versions.Clear()
+        _versionList.Clear()
+        _responders.Clear()
+        _unassignedAnonymousResponders.Clear()
+        _narratives.Clear()
+        _narrativesLookup.Clear()
+        _groups.Clear()
+        _rankingDatas.Clear()
+        _attendance.Clear()
+        _userFeedBack.Clear()
+        _feedbackCount = 0
+        TTSessionEvents.Clear()
+        TTParticipantEvents.Clear()
+        _tags.Clear()
+        _questionListSource.Clear()
+        _participantList = New TTParticipantList()
+        _metaData = Nothing
+        _currentQuestion = Nothing
+        _currentNarrative = Nothing
+    End Sub
     ''' <summary>
     ''' Reads a question list file (root QuestionList, or a session file's questions) and adds its
     ''' questions; False when the stream holds neither.
@@ -2040,11 +2073,18 @@ Public Class TTSession
     End Function
     ''' <summary>
     ''' A new session holding this one's question list (questions without responses, narratives,
-    ''' groups), working in extractDirectory.
+    ''' groups), working in extractDirectory, to which the questions' files are copied.
     ''' </summary>
     Public Function ExtractQuestionList(ByVal extractDirectory As String) As TTSession
         Dim list As New TTSession()
         list.WorkingDirectory = extractDirectory
+        If Not String.IsNullOrEmpty(extractDirectory) Then
+            Directory.CreateDirectory(extractDirectory)
+            For Each f As String In _questions.SelectMany(Function(q) q.Files.Concat(q.FilesRational)).Distinct()
+                Dim source As String = IO.Path.Combine(WorkingDirectory, f)
+                If File.Exists(source) Then File.Copy(source, IO.Path.Combine(list.WorkingDirectory, IO.Path.GetFileName(f)), True)
+            Next
+        End If
         Using ms As MemoryStream = SaveQuestionList()
             If Not list.LoadQuestionList(ms, Nothing, True) Then Return Nothing
         End Using

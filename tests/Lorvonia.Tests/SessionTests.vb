@@ -174,6 +174,10 @@ Public Class SessionTests
         Assert.Equal(0, s.SeatCount)
         s.RuntimeSeatCount = 3
         Assert.Equal(3, s.SeatCount)
+        s.SetInstructorLicense(New TTParticipant())
+        Assert.Equal(3, s.SeatCount) ' no instructor seat was handed out by the licence
+        s.MetaData = New TTSessionMetaData()
+        Assert.Equal(3, s.SeatCount)
         Dim asked As Integer = 0
         AddHandler session.ApplyInstructorLicense, Sub(x) asked += 1
         s.ReapplyInstructorLicenses()
