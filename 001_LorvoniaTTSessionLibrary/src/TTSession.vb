@@ -75,7 +75,7 @@ Public Class TTSession
 #End Region
 
     Public Sub New()
-        _participantList = New TTParticipantList()
+        _participantList = New TTParticipantList(Me)
     End Sub
 
 #Region "Events"
@@ -1082,11 +1082,10 @@ Public Class TTSession
             Return _participantList.Count
         End Get
     End Property
-    ''' <summary>Participants that responded (through a responder) in this session.</summary>
+    ''' <summary>Participants one of whose devices joined the session as a responder.</summary>
     Public ReadOnly Property ActiveParticipants() As IEnumerable(Of TTParticipant) Implements ITTQuestionList.ActiveParticipants
         Get
-            Return _responders.Values.Where(Function(r) r.Participant IsNot Nothing AndAlso ResponseCountOf(r.DeviceID) > 0) _
-                .Select(Function(r) r.Participant).Distinct().ToList()
+            Return Participants.Where(Function(p) p.IsActive).ToList()
         End Get
     End Property
     Public ReadOnly Property ActiveParticipantsCount() As Integer Implements ITTQuestionList.ActiveParticipantsCount
@@ -1181,6 +1180,7 @@ Public Class TTSession
     Public Function InternalApplyParticipantList(ByVal newParticipantList As TTParticipantList, ByVal matchList As SortedList(Of String, String), ByVal ignoreResponderInfo As Boolean) As Boolean
         If newParticipantList Is Nothing Then Return False
         _participantList = newParticipantList
+        _participantList.Session = Me
         If matchList IsNot Nothing Then
             For Each kv As KeyValuePair(Of String, String) In matchList
                 If kv.Key <> kv.Value Then MergeResponses(kv.Key, kv.Value)
@@ -1195,7 +1195,7 @@ Public Class TTSession
         Return True
     End Function
     Public Sub RemoveParticipantList()
-        _participantList = New TTParticipantList()
+        _participantList = New TTParticipantList(Me)
         For Each r As TTResponder In _responders.Values
             r.UpdateParticipantInfo(False)
         Next
@@ -1275,9 +1275,9 @@ Public Class TTSession
         Next
         Return total
     End Function
-    ''' <summary>A participant's points: those of every device whose responder is that participant.</summary>
-    Private Function ParticipantPoints(ByVal p As TTParticipant, ByVal specificQuestion As TTQuestion) As Double
-        Return _responders.Values.Where(Function(r) r.Participant Is p).Sum(Function(r) PointsOf(r.DeviceID, specificQuestion))
+    ''' <summary>A participant's score over the session, or on one question.</summary>
+    Private Shared Function ParticipantPoints(ByVal p As TTParticipant, ByVal specificQuestion As TTQuestion) As Double
+        Return If(specificQuestion Is Nothing, p.Score(), p.Score(specificQuestion))
     End Function
     ''' <summary>The questions' points (their MaxPoints together).</summary>
     Public ReadOnly Property TotalPoints() As Double
@@ -1456,17 +1456,13 @@ Public Class TTSession
         End If
         Return t
     End Function
-    ''' <summary>Teams from the participant list's Team demographic, one per group.</summary>
+    ''' <summary>Teams from the participant list: each participant with a Team value joins that team.</summary>
     Public Sub GetTeamsFromParticipantList(ByRef oList As Dictionary(Of String, TTTeam))
         If oList Is Nothing Then oList = New Dictionary(Of String, TTTeam)
-        Dim d As TTDemographic = _participantList.Demographic(XMLTags.kPLTeam)
-        If d Is Nothing Then Return
-        For Each g As TTDemographicGroupOption In d.DemographicGroupOptions
-            If String.IsNullOrEmpty(g.Name) Then Continue For
-            Dim t As TTTeam = TeamFor(oList, g.Name)
-            For Each p As TTParticipant In g.Participants
-                If Not t.Participants.Contains(p) Then t.AddParticipant(p)
-            Next
+        For Each p As TTParticipant In Participants
+            If String.IsNullOrEmpty(p.Team) Then Continue For
+            Dim t As TTTeam = TeamFor(oList, p.Team)
+            If Not t.Participants.Contains(p) Then t.AddParticipant(p)
         Next
     End Sub
     ''' <summary>Teams from the team questions: each response names the responder's team.</summary>
@@ -1763,7 +1759,7 @@ Public Class TTSession
                 Case XMLTags.kVersions : LoadVersions(r)
                 Case XMLTags.kParticipantList
                     RaiseProgressMessage(TTSessionCode.LoadingParticipantList, "")
-                    Dim list As New TTParticipantList()
+                    Dim list As New TTParticipantList(Me)
                     list.Load(r, Nothing)
                     _participantList = list
                 Case XMLTags.kEvents
@@ -1809,7 +1805,7 @@ Public Class TTSession
         TTParticipantEvents.Clear()
         _tags.Clear()
         _questionListSource.Clear()
-        _participantList = New TTParticipantList()
+        _participantList = New TTParticipantList(Me)
         _metaData = Nothing
         _currentQuestion = Nothing
         _currentNarrative = Nothing
@@ -2136,9 +2132,20 @@ Public Class TTSession
             Next
         Next
     End Sub
-    ''' <summary>The original device's responder goes away; the new device's responder stays.</summary>
+    ''' <summary>
+    ''' Participants of the original device get the new device instead; the original device's
+    ''' responder goes away (its user data goes to the new device's responder when that is new).
+    ''' </summary>
     Public Sub MergeAssignedDevices(ByRef originalParticipantDevice As String, ByRef newParticipantDevice As String)
         If String.IsNullOrEmpty(originalParticipantDevice) OrElse originalParticipantDevice = newParticipantDevice Then Return
+        Dim original As String = originalParticipantDevice
+        For Each p As TTParticipant In Participants.Where(Function(x) x.HasDevice(original)).ToList()
+            Dim assigned As Boolean = p.DeviceID = original
+            p.RemoveDevice(original)
+            If Not String.IsNullOrEmpty(newParticipantDevice) Then
+                If assigned Then p.DeviceID = newParticipantDevice Else p.AddDevice(newParticipantDevice)
+            End If
+        Next
         Dim r As TTResponder = Responder(originalParticipantDevice)
         If r Is Nothing Then Return
         If Responder(newParticipantDevice) Is Nothing AndAlso Not String.IsNullOrEmpty(newParticipantDevice) Then
