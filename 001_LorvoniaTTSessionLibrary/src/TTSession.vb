@@ -679,22 +679,22 @@ Public Class TTSession
     End Function
     ''' <summary>Adds a question for an outside tool's question type, with the template's choices and countdown.</summary>
     Public Function AddQuestionFromTemplate(ByVal questionTemplateType As TTQuestionListTemplate.TTExternalQuestionType) As TTQuestion
-        Dim kind As String = questionTemplateType.ToString()
         Dim type As TTQuestionType
-        Select Case kind
-            Case "MultipleChoice", "TrueFalse" : type = TTQuestionType.SingleResponse
-            Case "MultipleResponse" : type = TTQuestionType.MultiResponse
-            Case "ShortAnswer" : type = TTQuestionType.ShortAnswer
-            Case "Essay" : type = TTQuestionType.Essay
-            Case "Matching" : type = TTQuestionType.Matching
-            Case "NumericResponse" : type = TTQuestionType.Numeric
+        Select Case questionTemplateType
+            Case TTQuestionListTemplate.TTExternalQuestionType.MultipleChoice, TTQuestionListTemplate.TTExternalQuestionType.TrueFalse
+                type = TTQuestionType.SingleResponse
+            Case TTQuestionListTemplate.TTExternalQuestionType.MultipleResponse : type = TTQuestionType.MultiResponse
+            Case TTQuestionListTemplate.TTExternalQuestionType.ShortAnswer : type = TTQuestionType.ShortAnswer
+            Case TTQuestionListTemplate.TTExternalQuestionType.Essay : type = TTQuestionType.Essay
+            Case TTQuestionListTemplate.TTExternalQuestionType.Matching : type = TTQuestionType.Matching
+            Case TTQuestionListTemplate.TTExternalQuestionType.NumericResponse : type = TTQuestionType.Numeric
             Case Else : type = TTQuestionType.Unknown
         End Select
         Dim q As TTQuestion = AddQuestion(type)
         If q Is Nothing Then Return Nothing
         Dim mc As MultiChoiceQuestion = TryCast(q, MultiChoiceQuestion)
         If mc IsNot Nothing Then
-            If kind = "TrueFalse" Then
+            If questionTemplateType = TTQuestionListTemplate.TTExternalQuestionType.TrueFalse Then
                 mc.TrueFalse = True
             Else
                 Dim choices As Integer = If(_template Is Nothing, 4, _template.NumberOfChoices)

@@ -98,6 +98,27 @@ Public Class SessionTests
     End Sub
 
     <Fact>
+    Public Sub QuestionsFromTemplate()
+        Dim s As TTSession_Accessor = Nothing
+        NewSession(s)
+        Dim plain As MultiChoiceQuestion = Assert.IsType(Of MultiChoiceQuestion)(s.AddQuestionFromTemplate())
+        Assert.Equal(4, plain.AnswerCount) ' no template: four choices
+        Dim t As New TTQuestionListTemplate()
+        t.QuestionType = TTQuestionListTemplate.TTExternalQuestionType.MultipleResponse
+        t.NumberOfChoices = 3
+        t.CountdownTimer = 30
+        s.Template = t
+        Dim q As MultiChoiceQuestion = Assert.IsType(Of MultiChoiceQuestion)(s.AddQuestionFromTemplate())
+        Assert.Equal(3, q.AnswerCount)
+        Assert.Equal(TTQuestionType.MultiResponse, q.TPQuestionType)
+        Assert.Equal(30, q.CountdownTime)
+        Dim tf As MultiChoiceQuestion = Assert.IsType(Of MultiChoiceQuestion)(s.AddQuestionFromTemplate(TTQuestionListTemplate.TTExternalQuestionType.TrueFalse))
+        Assert.True(tf.TrueFalse)
+        Assert.Equal(2, tf.AnswerCount)
+        Assert.IsType(Of NumericResponseQuestion)(s.AddQuestionFromTemplate(TTQuestionListTemplate.TTExternalQuestionType.NumericResponse))
+    End Sub
+
+    <Fact>
     Public Sub QuestionListSavesAndLoadsBack()
         Dim s As TTSession_Accessor = Nothing
         Dim session As TTSession = NewSession(s)
