@@ -35,6 +35,7 @@ Public Class SessionTests
         AddHandler session.QuestionAdded, Sub(q) added.Add(q)
         Dim kinds As New Dictionary(Of TTQuestionType, Type) From {
             {TTQuestionType.SingleResponse, GetType(MultiChoiceQuestion)}, {TTQuestionType.MultiResponse, GetType(MultiChoiceQuestion)},
+            {TTQuestionType.Matching, GetType(MatchingQuestion)}, {TTQuestionType.PriorityRanking, GetType(PriorityRankingQuestion)},
             {TTQuestionType.M2M, GetType(M2MQuestion)}, {TTQuestionType.M2MLegacy, GetType(M2MQuestion)},
             {TTQuestionType.Numeric, GetType(NumericResponseQuestion)}, {TTQuestionType.ShortAnswer, GetType(ShortAnswerQuestion)},
             {TTQuestionType.Essay, GetType(EssayQuestion)}, {TTQuestionType.HotSpot, GetType(HotSpotQuestion)},
