@@ -1348,12 +1348,12 @@ Public Class TTSession
         End Get
     End Property
 
-    ''' <summary>Orders participants by their points, highest first (Nothing last).</summary>
+    ''' <summary>Orders participants by their score (or another score given), highest first (Nothing last).</summary>
     Public Class ParticipantScoreComparer
         Implements IComparer(Of TTParticipant)
         Private _score As Func(Of TTParticipant, Double)
         Public Sub New()
-            _score = Function(p) 0
+            _score = Function(p) p.Score()
         End Sub
         Friend Sub New(ByVal score As Func(Of TTParticipant, Double))
             _score = score
