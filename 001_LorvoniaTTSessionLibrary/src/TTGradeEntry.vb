@@ -204,15 +204,15 @@ Public Class TTGradeEntry
         If _parent IsNot Nothing Then _parent.Reindex()
     End Sub
 
-    ''' <summary>Takes the participant's ID, names, user ID and email.</summary>
+    ''' <summary>Takes the participant's ID, names, user ID, email and assigned device.</summary>
     Public Sub Load(ByVal participant As TTParticipant)
         If participant Is Nothing Then Throw New ArgumentNullException("participant")
-        Dim p As Object = participant
-        _participantID = If(CStr(p.ID), "")
-        _firstName = If(CStr(p.FirstName), "")
-        _lastName = If(CStr(p.LastName), "")
-        _userId = If(CStr(p.UserID), "")
-        _email = If(CStr(p.Email), "")
+        _participantID = If(participant.ID, "")
+        _firstName = participant.FirstName
+        _lastName = participant.LastName
+        _userId = participant.UserID
+        _email = participant.Email
+        If participant.DeviceID <> "" Then _assignedDevice = participant.DeviceID
         If _parent IsNot Nothing Then _parent.Reindex()
     End Sub
 

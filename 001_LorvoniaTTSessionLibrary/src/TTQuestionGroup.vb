@@ -71,6 +71,8 @@ Public Class TTQuestionGroup
     Private _files As System.Collections.Generic.List(Of String)
     Private _questions As System.Collections.Generic.List(Of TTQuestion)
     Private _Session As TTSession
+    ''' <summary>Questions named in the file that the session did not hold (kept so a save keeps them).</summary>
+    Private ReadOnly _unresolvedIDs As New List(Of Guid)
 
     ''' <summary>Adds a file once (paths compared without case).</summary>
     Public Sub AddFile(ByVal path As String)
@@ -128,13 +130,18 @@ Public Class TTQuestionGroup
         Next
     End Sub
 
-    ''' <summary>Reads the group's question references and takes those questions from the session.</summary>
+    ''' <summary>
+    ''' Reads the group's question references and takes those questions from the session; the ones
+    ''' it cannot find there (or without a session) are kept by GUID and saved again.
+    ''' </summary>
     Public Sub LoadQuestions(ByVal reader As System.Xml.XmlReader)
         Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
         _questions.Clear()
-        For Each q As XElement In x.Elements(XMLTags.kQuestion)
-            If _Session Is Nothing Then Throw New InvalidOperationException("The group's questions are found in its session, and the group has none.")
-            AddQuestion(_Session.FindQuestionByID(New Guid(CStr(q.Attribute(XMLTags.kGUID)))))
+        _unresolvedIDs.Clear()
+        For Each e As XElement In x.Elements(XMLTags.kQuestion)
+            Dim id As New Guid(CStr(e.Attribute(XMLTags.kGUID)))
+            Dim q As TTQuestion = If(_Session Is Nothing, Nothing, _Session.FindQuestionByID(id))
+            If q Is Nothing Then _unresolvedIDs.Add(id) Else AddQuestion(q)
         Next
     End Sub
 
@@ -164,9 +171,9 @@ Public Class TTQuestionGroup
 
     Public Sub SaveQuestions(ByVal xWriter As System.Xml.XmlWriter)
         xWriter.WriteStartElement(XMLTags.kQuestions)
-        For Each q As TTQuestion In _questions
+        For Each id As Guid In _questions.Select(Function(q) q.GUID).Concat(_unresolvedIDs)
             xWriter.WriteStartElement(XMLTags.kQuestion)
-            xWriter.WriteAttributeString(XMLTags.kGUID, q.GUID.ToString())
+            xWriter.WriteAttributeString(XMLTags.kGUID, id.ToString())
             xWriter.WriteEndElement()
         Next
         xWriter.WriteEndElement()

@@ -331,8 +331,8 @@ Public Class TTSessionMetaData
 
     ''' <summary>
     ''' Hands out the instructor's seatCount seats anew, in entry order, to the entries of the
-    ''' master list's participants that have no licence of their own (all entries when masterList
-    ''' is Nothing). Entries left over have no seat.
+    ''' master list's participants that have no active licence of their own on that list (all
+    ''' entries without a licence when masterList is Nothing). Entries left over have no seat.
     ''' </summary>
     Public Sub AllocateInstructorSeats(ByVal masterList As TTParticipantList, ByVal seatCount As Integer)
         If seatCount < 0 Then Throw New ArgumentOutOfRangeException("seatCount")
@@ -343,8 +343,12 @@ Public Class TTSessionMetaData
         instructorSeatList.Clear()
         _instructorSeatCount = seatCount
         For Each g As TTGradeEntry In _gradeEntries
+            If masterList IsNot Nothing Then
+                Dim p As TTParticipant = If(String.IsNullOrEmpty(g.ParticipantID), Nothing, masterList.FindParticipantByID(g.ParticipantID))
+                If p Is Nothing Then Continue For
+                g.SetParticipantLicense(p.HasActiveLicense)
+            End If
             If g.IsLicensedInSession Then Continue For
-            If masterList IsNot Nothing AndAlso (String.IsNullOrEmpty(g.ParticipantID) OrElse masterList.FindParticipantByID(g.ParticipantID) Is Nothing) Then Continue For
             If Not AllocateSeat(g) Then Exit For
         Next
         MakeDirty()

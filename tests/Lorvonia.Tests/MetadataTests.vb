@@ -1,4 +1,5 @@
 Imports System.Xml
+Imports System.Xml.Linq
 
 Public Class MetadataTests
     Private Shared Function Xml(ByVal save As Action(Of XmlWriter)) As XmlReader
@@ -90,6 +91,15 @@ Public Class MetadataTests
         Assert.False(back.IsLicensedInSession)
         Assert.Same(back, m.FindUnassignedGradeEntry("D9"))
         Assert.Null(m.UnassignDevice(person))
+        ' an entry made from a participant takes its ID, names and device; a second one is not made
+        Dim p As New TTParticipant()
+        p.FirstName = "Bea"
+        p.DeviceID = "D2"
+        Dim fromP As TTGradeEntry = m.AddGradeEntry(p)
+        Assert.Equal("Bea", fromP.DeviceFirstName)
+        Assert.Same(fromP, m.FindGradeEntryByDeviceID("D2"))
+        Assert.Same(fromP, m.get_GradeEntry(p.ID))
+        Assert.Same(fromP, m.AddGradeEntry(p))
         ' seats in use order before removed ones
         Dim used As New TTSessionMetaData.LicenseSeat()
         used.SeatType = TTSessionMetaData.LicenseSeat.LicenseSeatType.Participant
@@ -141,9 +151,15 @@ Public Class MetadataTests
         Assert.Equal(New String() {"a.png", "b.png"}, loaded.Files)
         Assert.Equal(0, loaded.QuestionCount)
         Assert.Throws(Of ArgumentException)(Sub() g.AddFile(""))
-        Dim r As XmlReader = XmlReader.Create(New IO.StringReader("<Questions><Question GUID=""" & Guid.NewGuid().ToString() & """/></Questions>"))
+        ' without a session the question is not found, and its reference is kept
+        Dim id As Guid = Guid.NewGuid()
+        Dim r As XmlReader = XmlReader.Create(New IO.StringReader("<Questions><Question GUID=""" & id.ToString() & """/></Questions>"))
         r.MoveToContent()
-        Assert.Throws(Of InvalidOperationException)(Sub() g.LoadQuestions(r))
+        g.LoadQuestions(r)
+        Assert.Equal(0, g.QuestionCount)
+        Dim again As XmlReader = Xml(Sub(w) g.SaveQuestions(w))
+        again.MoveToContent()
+        Assert.Equal(id.ToString(), XElement.Load(again).Elements().Single().Attribute("GUID").Value)
     End Sub
 
     <Fact>
