@@ -31,7 +31,7 @@ Public Class TTVersion
     ''' <summary>The participants of the responders who took this version.</summary>
     Public ReadOnly Property ActiveParticipants() As IEnumerable(Of TTParticipant) Implements ITTQuestionList.ActiveParticipants
         Get
-            Return _responders.Where(Function(r) r.ResponseCount > 0 AndAlso r.Participant IsNot Nothing).Select(Function(r) r.Participant).ToList()
+            Return CurrentResponders().Where(Function(r) r.ResponseCount > 0 AndAlso r.Participant IsNot Nothing).Select(Function(r) r.Participant).ToList()
         End Get
     End Property
     Public ReadOnly Property ActiveParticipantsCount() As Integer Implements ITTQuestionList.ActiveParticipantsCount
@@ -42,8 +42,8 @@ Public Class TTVersion
     ''' <summary>Mean of the responders' points on this version (0 without responders).</summary>
     Public ReadOnly Property AverageCalculatedScore() As Double
         Get
-            If _responders.Count = 0 Then Return 0
-            Return _responders.Average(Function(r) PointsOf(r))
+            If CurrentResponders().Count = 0 Then Return 0
+            Return CurrentResponders().Average(Function(r) PointsOf(r))
         End Get
     End Property
     ''' <summary>AverageCalculatedScore as a percent of PerformancePoints.</summary>
@@ -55,8 +55,8 @@ Public Class TTVersion
     End Property
     Public ReadOnly Property AverageResponseCountPerResponder() As Double
         Get
-            If _responders.Count = 0 Then Return 0
-            Return _responders.Average(Function(r) CDbl(r.ResponseCount))
+            If CurrentResponders().Count = 0 Then Return 0
+            Return CurrentResponders().Average(Function(r) CDbl(r.ResponseCount))
         End Get
     End Property
     ''' <summary>AverageCalculatedScore as a percent of CalculatedPoints.</summary>
@@ -89,12 +89,12 @@ Public Class TTVersion
     End Property
     Public ReadOnly Property HasResponses() As Boolean Implements ITTQuestionList.HasResponses
         Get
-            Return _responders.Any(Function(r) r.ResponseCount > 0)
+            Return CurrentResponders().Any(Function(r) r.ResponseCount > 0)
         End Get
     End Property
     Public ReadOnly Property HighestResponseCount() As Double
         Get
-            Return If(_responders.Count = 0, 0, _responders.Max(Function(r) CDbl(r.ResponseCount)))
+            Return If(CurrentResponders().Count = 0, 0, CurrentResponders().Max(Function(r) CDbl(r.ResponseCount)))
         End Get
     End Property
     Public ReadOnly Property IsMasterList() As Boolean Implements ITTQuestionList.IsMasterList
@@ -121,7 +121,7 @@ Public Class TTVersion
     ''' <summary>The participants of the version's responders.</summary>
     Public ReadOnly Property Participants() As IEnumerable(Of TTParticipant) Implements ITTQuestionList.Participants
         Get
-            Return _responders.Where(Function(r) r.Participant IsNot Nothing).Select(Function(r) r.Participant).ToList()
+            Return CurrentResponders().Where(Function(r) r.Participant IsNot Nothing).Select(Function(r) r.Participant).ToList()
         End Get
     End Property
     Public ReadOnly Property Participants(ByVal index As Integer) As TTParticipant Implements ITTQuestionList.Participant
@@ -132,7 +132,7 @@ Public Class TTVersion
     ''' <summary>The participant of the version's responder with this device ID (Nothing if none).</summary>
     Public ReadOnly Property Participants(ByVal deviceID As String) As TTParticipant Implements ITTQuestionList.Participant
         Get
-            Dim r As TTResponder = _responders.FirstOrDefault(Function(x) x.DeviceID = deviceID)
+            Dim r As TTResponder = CurrentResponders().FirstOrDefault(Function(x) x.DeviceID = deviceID)
             Return If(r Is Nothing, Nothing, r.Participant)
         End Get
     End Property
@@ -175,7 +175,7 @@ Public Class TTVersion
     End Property
     Public ReadOnly Property Responders() As IEnumerable(Of TTResponder)
         Get
-            Return _responders
+            Return CurrentResponders()
         End Get
     End Property
     Public ReadOnly Property TTQuestion() As IEnumerable(Of ITTQuestion) Implements ITTQuestionList.Questions
@@ -385,6 +385,20 @@ Public Class TTVersion
         Next
         xWriter.WriteEndElement()
     End Sub
+
+    ''' <summary>
+    ''' The responders on this version: the ones recorded here, brought in line with the session's
+    ''' responders whose Version is this one.
+    ''' </summary>
+    Private Function CurrentResponders() As List(Of TTResponder)
+        If _Session IsNot Nothing Then
+            For Each r As TTResponder In _Session.Responders
+                If r.Version Is Me AndAlso Not _responders.Contains(r) Then _responders.Add(r)
+            Next
+            _responders.RemoveAll(Function(r) r.Version IsNot Me)
+        End If
+        Return _responders
+    End Function
 
     ''' <summary>Records a responder who takes this version (for TTResponder.SetVersion).</summary>
     Friend Sub AddResponder(ByVal responder As TTResponder)
