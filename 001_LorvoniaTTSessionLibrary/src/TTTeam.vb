@@ -11,6 +11,9 @@ Imports System.Linq
 ''' who responded count.
 ''' </summary>
 Public Class TTTeam
+    Public Sub New()
+    End Sub
+
     Public Sub New(ByVal teamName As String, ByVal parent As TTSession)
         sTeamName = teamName
         oParent = parent
