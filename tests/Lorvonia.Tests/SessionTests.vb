@@ -35,6 +35,7 @@ Public Class SessionTests
         AddHandler session.QuestionAdded, Sub(q) added.Add(q)
         Dim kinds As New Dictionary(Of TTQuestionType, Type) From {
             {TTQuestionType.SingleResponse, GetType(MultiChoiceQuestion)}, {TTQuestionType.MultiResponse, GetType(MultiChoiceQuestion)},
+            {TTQuestionType.Matching, GetType(MatchingQuestion)}, {TTQuestionType.PriorityRanking, GetType(PriorityRankingQuestion)},
             {TTQuestionType.M2M, GetType(M2MQuestion)}, {TTQuestionType.M2MLegacy, GetType(M2MQuestion)},
             {TTQuestionType.Numeric, GetType(NumericResponseQuestion)}, {TTQuestionType.ShortAnswer, GetType(ShortAnswerQuestion)},
             {TTQuestionType.Essay, GetType(EssayQuestion)}, {TTQuestionType.HotSpot, GetType(HotSpotQuestion)},
@@ -95,6 +96,27 @@ Public Class SessionTests
         Assert.True(s.RemoveLastQuestion())
         Assert.Equal(New TTQuestion() {c, exact}, removed)
         Assert.Equal(4, s.QuestionCount)
+    End Sub
+
+    <Fact>
+    Public Sub QuestionsFromTemplate()
+        Dim s As TTSession_Accessor = Nothing
+        NewSession(s)
+        Dim plain As MultiChoiceQuestion = Assert.IsType(Of MultiChoiceQuestion)(s.AddQuestionFromTemplate())
+        Assert.Equal(4, plain.AnswerCount) ' no template: four choices
+        Dim t As New TTQuestionListTemplate()
+        t.QuestionType = TTQuestionListTemplate.TTExternalQuestionType.MultipleResponse
+        t.NumberOfChoices = 3
+        t.CountdownTimer = 30
+        s.Template = t
+        Dim q As MultiChoiceQuestion = Assert.IsType(Of MultiChoiceQuestion)(s.AddQuestionFromTemplate())
+        Assert.Equal(3, q.AnswerCount)
+        Assert.Equal(TTQuestionType.MultiResponse, q.TPQuestionType)
+        Assert.Equal(30, q.CountdownTime)
+        Dim tf As MultiChoiceQuestion = Assert.IsType(Of MultiChoiceQuestion)(s.AddQuestionFromTemplate(TTQuestionListTemplate.TTExternalQuestionType.TrueFalse))
+        Assert.True(tf.TrueFalse)
+        Assert.Equal(2, tf.AnswerCount)
+        Assert.IsType(Of NumericResponseQuestion)(s.AddQuestionFromTemplate(TTQuestionListTemplate.TTExternalQuestionType.NumericResponse))
     End Sub
 
     <Fact>
@@ -173,6 +195,10 @@ Public Class SessionTests
         s.ActiveSeatCount = 50 ' read from a file: grants nothing
         Assert.Equal(0, s.SeatCount)
         s.RuntimeSeatCount = 3
+        Assert.Equal(3, s.SeatCount)
+        s.SetInstructorLicense(New TTParticipant())
+        Assert.Equal(3, s.SeatCount) ' no instructor seat was handed out by the licence
+        s.MetaData = New TTSessionMetaData()
         Assert.Equal(3, s.SeatCount)
         Dim asked As Integer = 0
         AddHandler session.ApplyInstructorLicense, Sub(x) asked += 1
