@@ -149,6 +149,9 @@ Public Class TTSession
     Public Sub RaiseQuestionRemoved(ByVal question As TTQuestion)
         If question Is Nothing Then Return
         If _questions.Remove(question) Then UnindexQuestion(question)
+        For Each g As TTQuestionGroup In _groups
+            g.RemoveQuestion(question)
+        Next
         For Each v As TTVersion In _versionList
             If v.ContainsQuestion(question) Then v.MakeDirty()
         Next
@@ -940,7 +943,7 @@ Public Class TTSession
         End Get
     End Property
     Public Function AddGroup() As TTQuestionGroup
-        Dim g As New TTQuestionGroup()
+        Dim g As New TTQuestionGroup(Me)
         g.ID = Guid.NewGuid()
         _groups.Add(g)
         MakeDirty()
@@ -2035,7 +2038,7 @@ Public Class TTSession
     Public Sub LoadQuestionGroups(ByVal srData As System.Xml.XmlReader)
         Dim x As XElement = ReadElement(srData)
         For Each g As XElement In x.Elements(XMLTags.kQuestionGroup)
-            Dim grp As New TTQuestionGroup()
+            Dim grp As New TTQuestionGroup(Me)
             grp.Load(ReaderOf(g))
             _groups.Add(grp)
         Next

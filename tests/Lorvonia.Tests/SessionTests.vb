@@ -136,6 +136,8 @@ Public Class SessionTests
         mc.AddAnswer("no")
         mc.NarrativeGUID = n.GUID
         s.AddQuestion(TTQuestionType.Essay).Text = "Why?"
+        Dim g As TTQuestionGroup = s.AddGroup()
+        g.Name = "Part 1"
         Dim data As MemoryStream = s.SaveQuestionList()
         Dim l As TTSession_Accessor = Nothing
         Dim loaded As TTSession = NewSession(l)
@@ -153,6 +155,7 @@ Public Class SessionTests
         Assert.Equal("cells, dna", l.AllTags(Nothing))
         Assert.Equal("ch1", l("bank"))
         Assert.Equal("Intro", l.FindNarrative(n.GUID).Title)
+        Assert.Equal("Part 1", l.Group(0).Name)
         Assert.False(l.LoadQuestionList(New MemoryStream(Text.Encoding.UTF8.GetBytes("<Other/>")), Nothing, False))
         Assert.False(l.LoadQuestionList(New MemoryStream(Text.Encoding.UTF8.GetBytes("no xml")), Nothing, False))
     End Sub
