@@ -1451,10 +1451,7 @@ Public Class TTSession
     Private Function TeamFor(ByVal teams As Dictionary(Of String, TTTeam), ByVal name As String) As TTTeam
         Dim t As TTTeam = Nothing
         If Not teams.TryGetValue(name, t) Then
-            t = New TTTeam()
-            t.sTeamName = name
-            t.oParent = Me
-            t.oParticipants = New List(Of TTParticipant)
+            t = New TTTeam(name, Me)
             teams.Add(name, t)
         End If
         Return t
