@@ -75,7 +75,7 @@ Public Class TTSession
 #End Region
 
     Public Sub New()
-        _participantList = New TTParticipantList()
+        _participantList = New TTParticipantList(Me)
     End Sub
 
 #Region "Events"
@@ -478,21 +478,29 @@ Public Class TTSession
             _activeSeatCount = Math.Max(0, value)
         End Set
     End Property
-    ''' <summary>The licensed seats: the runtime seats plus one per instructor licence set by the host.</summary>
+    ''' <summary>
+    ''' The licensed seats: the runtime seats plus the participants given an instructor licence,
+    ''' as far as the metadata's instructor seats (handed out from the instructor's licence) reach.
+    ''' </summary>
     Public ReadOnly Property SeatCount() As Integer
         Get
-            Return _runtimeSeatCount + _InstructorLicenses.Count
+            Dim instructorSeats As Integer = 0
+            If _metaData IsNot Nothing Then
+                instructorSeats = _metaData.instructorSeatList.Where(Function(x) x.SeatType <> TTSessionMetaData.LicenseSeat.LicenseSeatType.Removed).Count()
+            End If
+            Return _runtimeSeatCount + Math.Min(_InstructorLicenses.Count, instructorSeats)
         End Get
     End Property
     ''' <summary>Results need no restriction when every responder has a seat.</summary>
     Public ReadOnly Property IgnoreResultRestrictions() As Boolean
         Get
-            Return ResponderCount <= SeatCount
+            Return IgnoreResultsRestrictionsWithoutMarketType
         End Get
     End Property
+    ''' <summary>The seat check alone: every responder has a seat.</summary>
     Public ReadOnly Property IgnoreResultsRestrictionsWithoutMarketType() As Boolean
         Get
-            Return ResponderCount <= _runtimeSeatCount + _InstructorLicenses.Count
+            Return ResponderCount <= SeatCount
         End Get
     End Property
     ''' <summary>Invalid responses are kept (marked, worth nothing) only while new devices are accepted.</summary>
@@ -671,22 +679,22 @@ Public Class TTSession
     End Function
     ''' <summary>Adds a question for an outside tool's question type, with the template's choices and countdown.</summary>
     Public Function AddQuestionFromTemplate(ByVal questionTemplateType As TTQuestionListTemplate.TTExternalQuestionType) As TTQuestion
-        Dim kind As String = questionTemplateType.ToString()
         Dim type As TTQuestionType
-        Select Case kind
-            Case "MultipleChoice", "TrueFalse" : type = TTQuestionType.SingleResponse
-            Case "MultipleResponse" : type = TTQuestionType.MultiResponse
-            Case "ShortAnswer" : type = TTQuestionType.ShortAnswer
-            Case "Essay" : type = TTQuestionType.Essay
-            Case "Matching" : type = TTQuestionType.Matching
-            Case "NumericResponse" : type = TTQuestionType.Numeric
+        Select Case questionTemplateType
+            Case TTQuestionListTemplate.TTExternalQuestionType.MultipleChoice, TTQuestionListTemplate.TTExternalQuestionType.TrueFalse
+                type = TTQuestionType.SingleResponse
+            Case TTQuestionListTemplate.TTExternalQuestionType.MultipleResponse : type = TTQuestionType.MultiResponse
+            Case TTQuestionListTemplate.TTExternalQuestionType.ShortAnswer : type = TTQuestionType.ShortAnswer
+            Case TTQuestionListTemplate.TTExternalQuestionType.Essay : type = TTQuestionType.Essay
+            Case TTQuestionListTemplate.TTExternalQuestionType.Matching : type = TTQuestionType.Matching
+            Case TTQuestionListTemplate.TTExternalQuestionType.NumericResponse : type = TTQuestionType.Numeric
             Case Else : type = TTQuestionType.Unknown
         End Select
         Dim q As TTQuestion = AddQuestion(type)
         If q Is Nothing Then Return Nothing
         Dim mc As MultiChoiceQuestion = TryCast(q, MultiChoiceQuestion)
         If mc IsNot Nothing Then
-            If kind = "TrueFalse" Then
+            If questionTemplateType = TTQuestionListTemplate.TTExternalQuestionType.TrueFalse Then
                 mc.TrueFalse = True
             Else
                 Dim choices As Integer = If(_template Is Nothing, 4, _template.NumberOfChoices)
@@ -1074,11 +1082,10 @@ Public Class TTSession
             Return _participantList.Count
         End Get
     End Property
-    ''' <summary>Participants that responded (through a responder) in this session.</summary>
+    ''' <summary>Participants one of whose devices joined the session as a responder.</summary>
     Public ReadOnly Property ActiveParticipants() As IEnumerable(Of TTParticipant) Implements ITTQuestionList.ActiveParticipants
         Get
-            Return _responders.Values.Where(Function(r) r.Participant IsNot Nothing AndAlso ResponseCountOf(r.DeviceID) > 0) _
-                .Select(Function(r) r.Participant).Distinct().ToList()
+            Return Participants.Where(Function(p) p.IsActive).ToList()
         End Get
     End Property
     Public ReadOnly Property ActiveParticipantsCount() As Integer Implements ITTQuestionList.ActiveParticipantsCount
@@ -1173,6 +1180,7 @@ Public Class TTSession
     Public Function InternalApplyParticipantList(ByVal newParticipantList As TTParticipantList, ByVal matchList As SortedList(Of String, String), ByVal ignoreResponderInfo As Boolean) As Boolean
         If newParticipantList Is Nothing Then Return False
         _participantList = newParticipantList
+        _participantList.Session = Me
         If matchList IsNot Nothing Then
             For Each kv As KeyValuePair(Of String, String) In matchList
                 If kv.Key <> kv.Value Then MergeResponses(kv.Key, kv.Value)
@@ -1187,7 +1195,7 @@ Public Class TTSession
         Return True
     End Function
     Public Sub RemoveParticipantList()
-        _participantList = New TTParticipantList()
+        _participantList = New TTParticipantList(Me)
         For Each r As TTResponder In _responders.Values
             r.UpdateParticipantInfo(False)
         Next
@@ -1267,9 +1275,9 @@ Public Class TTSession
         Next
         Return total
     End Function
-    ''' <summary>A participant's points: those of every device whose responder is that participant.</summary>
-    Private Function ParticipantPoints(ByVal p As TTParticipant, ByVal specificQuestion As TTQuestion) As Double
-        Return _responders.Values.Where(Function(r) r.Participant Is p).Sum(Function(r) PointsOf(r.DeviceID, specificQuestion))
+    ''' <summary>A participant's score over the session, or on one question.</summary>
+    Private Shared Function ParticipantPoints(ByVal p As TTParticipant, ByVal specificQuestion As TTQuestion) As Double
+        Return If(specificQuestion Is Nothing, p.Score(), p.Score(specificQuestion))
     End Function
     ''' <summary>The questions' points (their MaxPoints together).</summary>
     Public ReadOnly Property TotalPoints() As Double
@@ -1340,12 +1348,12 @@ Public Class TTSession
         End Get
     End Property
 
-    ''' <summary>Orders participants by their points, highest first (Nothing last).</summary>
+    ''' <summary>Orders participants by their score (or another score given), highest first (Nothing last).</summary>
     Public Class ParticipantScoreComparer
         Implements IComparer(Of TTParticipant)
         Private _score As Func(Of TTParticipant, Double)
         Public Sub New()
-            _score = Function(p) 0
+            _score = Function(p) p.Score()
         End Sub
         Friend Sub New(ByVal score As Func(Of TTParticipant, Double))
             _score = score
@@ -1448,17 +1456,13 @@ Public Class TTSession
         End If
         Return t
     End Function
-    ''' <summary>Teams from the participant list's Team demographic, one per group.</summary>
+    ''' <summary>Teams from the participant list: each participant with a Team value joins that team.</summary>
     Public Sub GetTeamsFromParticipantList(ByRef oList As Dictionary(Of String, TTTeam))
         If oList Is Nothing Then oList = New Dictionary(Of String, TTTeam)
-        Dim d As TTDemographic = _participantList.Demographic(XMLTags.kPLTeam)
-        If d Is Nothing Then Return
-        For Each g As TTDemographicGroupOption In d.DemographicGroupOptions
-            If String.IsNullOrEmpty(g.Name) Then Continue For
-            Dim t As TTTeam = TeamFor(oList, g.Name)
-            For Each p As TTParticipant In g.Participants
-                If Not t.Participants.Contains(p) Then t.AddParticipant(p)
-            Next
+        For Each p As TTParticipant In Participants
+            If String.IsNullOrEmpty(p.Team) Then Continue For
+            Dim t As TTTeam = TeamFor(oList, p.Team)
+            If Not t.Participants.Contains(p) Then t.AddParticipant(p)
         Next
     End Sub
     ''' <summary>Teams from the team questions: each response names the responder's team.</summary>
@@ -1744,6 +1748,7 @@ Public Class TTSession
             Return False
         End If
         RaiseProgressMessage(TTSessionCode.LoadingSessionFile, _fileName)
+        Reset()
         For Each child As XElement In root.Elements()
             Dim r As XmlReader = ReaderOf(child)
             Select Case child.Name.LocalName
@@ -1754,7 +1759,7 @@ Public Class TTSession
                 Case XMLTags.kVersions : LoadVersions(r)
                 Case XMLTags.kParticipantList
                     RaiseProgressMessage(TTSessionCode.LoadingParticipantList, "")
-                    Dim list As New TTParticipantList()
+                    Dim list As New TTParticipantList(Me)
                     list.Load(r, Nothing)
                     _participantList = list
                 Case XMLTags.kEvents
@@ -1781,6 +1786,30 @@ Public Class TTSession
         RaiseSessionLoaded()
         Return True
     End Function
+    ''' <summary>Empties the session before a whole session file is read into it.</summary>
+    Private Sub Reset()
+        _questions.Clear()
+        _questionsLookup.Clear()
+        _versions.Clear()
+        _versionList.Clear()
+        _responders.Clear()
+        _unassignedAnonymousResponders.Clear()
+        _narratives.Clear()
+        _narrativesLookup.Clear()
+        _groups.Clear()
+        _rankingDatas.Clear()
+        _attendance.Clear()
+        _userFeedBack.Clear()
+        _feedbackCount = 0
+        TTSessionEvents.Clear()
+        TTParticipantEvents.Clear()
+        _tags.Clear()
+        _questionListSource.Clear()
+        _participantList = New TTParticipantList(Me)
+        _metaData = Nothing
+        _currentQuestion = Nothing
+        _currentNarrative = Nothing
+    End Sub
     ''' <summary>
     ''' Reads a question list file (root QuestionList, or a session file's questions) and adds its
     ''' questions; False when the stream holds neither.
@@ -2040,11 +2069,18 @@ Public Class TTSession
     End Function
     ''' <summary>
     ''' A new session holding this one's question list (questions without responses, narratives,
-    ''' groups), working in extractDirectory.
+    ''' groups), working in extractDirectory, to which the questions' files are copied.
     ''' </summary>
     Public Function ExtractQuestionList(ByVal extractDirectory As String) As TTSession
         Dim list As New TTSession()
         list.WorkingDirectory = extractDirectory
+        If Not String.IsNullOrEmpty(extractDirectory) Then
+            Directory.CreateDirectory(extractDirectory)
+            For Each f As String In _questions.SelectMany(Function(q) q.Files.Concat(q.FilesRational)).Distinct()
+                Dim source As String = IO.Path.Combine(WorkingDirectory, f)
+                If File.Exists(source) Then File.Copy(source, IO.Path.Combine(list.WorkingDirectory, IO.Path.GetFileName(f)), True)
+            Next
+        End If
         Using ms As MemoryStream = SaveQuestionList()
             If Not list.LoadQuestionList(ms, Nothing, True) Then Return Nothing
         End Using
@@ -2096,9 +2132,20 @@ Public Class TTSession
             Next
         Next
     End Sub
-    ''' <summary>The original device's responder goes away; the new device's responder stays.</summary>
+    ''' <summary>
+    ''' Participants of the original device get the new device instead; the original device's
+    ''' responder goes away (its user data goes to the new device's responder when that is new).
+    ''' </summary>
     Public Sub MergeAssignedDevices(ByRef originalParticipantDevice As String, ByRef newParticipantDevice As String)
         If String.IsNullOrEmpty(originalParticipantDevice) OrElse originalParticipantDevice = newParticipantDevice Then Return
+        Dim original As String = originalParticipantDevice
+        For Each p As TTParticipant In Participants.Where(Function(x) x.HasDevice(original)).ToList()
+            Dim assigned As Boolean = p.DeviceID = original
+            p.RemoveDevice(original)
+            If Not String.IsNullOrEmpty(newParticipantDevice) Then
+                If assigned Then p.DeviceID = newParticipantDevice Else p.AddDevice(newParticipantDevice)
+            End If
+        Next
         Dim r As TTResponder = Responder(originalParticipantDevice)
         If r Is Nothing Then Return
         If Responder(newParticipantDevice) Is Nothing AndAlso Not String.IsNullOrEmpty(newParticipantDevice) Then
