@@ -210,8 +210,9 @@ Public Class ResponseTypesTests
     End Sub
 
     <Fact>
-    Public Sub HotSpotKeepsImageAndRegionsInTheFile()
-        Dim q As New HotSpotQuestion()
+    Public Sub HotSpotKeepsImageAndRegionsInTheSessionFile()
+        Dim s As TTSession_Accessor = TTSession_Accessor.AttachShadow(New TTSession())
+        Dim q As HotSpotQuestion = CType(s.AddQuestion(TTQuestionType.HotSpot), HotSpotQuestion)
         Using bmp As New Bitmap(40, 30)
             bmp.SetPixel(3, 4, Color.Red)
             q.SaveHotSpotImage(HotSpotQuestion.CompressImage(bmp))
@@ -219,7 +220,12 @@ Public Class ResponseTypesTests
         Dim g As New HotSpotGroup()
         g.Shapes.Add(New HotSpotRectangle(1, 2, 3, 4))
         q.Areas.Add(g)
-        Dim copy As HotSpotQuestion = RoundTrip(Of HotSpotQuestion)(TTQuestion_Accessor.AttachShadow(q))
+        q.AddResponse("d1", "2,3", T0)
+        Dim loaded As New TTSession()
+        Assert.True(TTSession_Accessor.AttachShadow(loaded).Load(s.Save(), Nothing))
+        Dim copy As HotSpotQuestion = CType(loaded.Questions.Single(), HotSpotQuestion)
+        copy.Score()
+        Assert.Equal(TTValueType.Correct, copy.Responses("d1").State)
         Using img As Image = copy.LoadHotSpotImage()
             Assert.Equal(40, img.Width)
             Assert.Equal(Color.Red.ToArgb(), CType(img, Bitmap).GetPixel(3, 4).ToArgb())
