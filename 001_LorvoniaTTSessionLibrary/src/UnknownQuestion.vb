@@ -5,8 +5,8 @@ Imports System.Threading
 Imports System.IO
 
 ''' <summary>
-''' A question of a type this library does not know. It keeps the type name it was read under,
-''' takes responses as plain text and scores none of them.
+''' A question of a type this library does not know. It keeps the type name it was read under
+''' (and writes it back), takes responses as plain text and scores none of them.
 ''' </summary>
 Public Class UnknownQuestion
     Inherits TTQuestion
@@ -50,8 +50,14 @@ Public Class UnknownQuestion
         _nodeName = If(reader.GetAttribute(XMLTags.kQuestionType), UNKNOWN)
         MyBase.Load(reader)
     End Sub
+    ''' <summary>Writes the question back under the type name it was read under.</summary>
     Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter, ByVal bQuestionList As Boolean)
-        MyBase.Save(xWriter, bQuestionList)
+        Dim doc As New XDocument()
+        Dim w As XmlWriter = doc.CreateWriter()
+        MyBase.Save(w, bQuestionList)
+        w.Close()
+        doc.Root.SetAttributeValue(XMLTags.kQuestionType, _nodeName)
+        doc.Root.WriteTo(xWriter)
     End Sub
     Public Shared UNKNOWN As String = "Unknown"
 End Class

@@ -124,6 +124,11 @@ Public Class ResponseTypesTests
         Assert.Equal(0.0, resp.Points)
         Assert.Equal(TTValueType.NoValue, resp.State)
         Assert.Equal(TTValueType.NoValue, a.GetResults().Results(0).ValueType)
+        Dim sb As New StringBuilder()
+        Dim w As XmlWriter = XmlWriter.Create(sb)
+        a.Save(w, False)
+        w.Flush()
+        Assert.Equal("Poll3D", XElement.Parse(sb.ToString()).Attribute("QuestionType").Value)
     End Sub
 
     <Fact>
