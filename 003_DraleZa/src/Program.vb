@@ -6,7 +6,7 @@ Imports Lorvonia.TTSessionLibrary
 ''' The program's start: loads a session file with the library's own loading, then exports it to
 ''' RTF or opens the hot-spot editor on one of its questions and saves the session after Save.
 ''' </summary>
-Module Program
+Public Module Program
     ''' <summary>The folder of the open question list, where its images lie.</summary>
     Public WorkingQuestionListPath As String
 

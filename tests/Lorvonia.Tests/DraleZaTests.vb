@@ -1,0 +1,50 @@
+Imports System.IO
+Imports DraleZa
+
+Public Class DraleZaTests
+    ''' <summary>A session file holding one question of each exported type, saved with TTSession.</summary>
+    Friend Shared Function WriteSampleSession(ByVal dir As String) As String
+        Dim s As New TTSession()
+        Dim narrative As New TTNarrative() With {.Title = "Story", .HTML = "<p>Once upon a time</p>"}
+        s.AddNarrative(narrative)
+        Dim sa As ShortAnswerQuestion = CType(s.AddQuestion(TTQuestionType.ShortAnswer), ShortAnswerQuestion)
+        sa.Text = "Capital of France?" : sa.HTML = "<p>Capital of France?</p>" : sa.AddKeyword("Paris")
+        sa.NarrativeGUID = narrative.GUID
+        Dim mc As MultiChoiceQuestion = CType(s.AddQuestion(TTQuestionType.SingleResponse), MultiChoiceQuestion)
+        mc.Text = "Two plus two?" : mc.HTML = "<p>Two plus two?</p>"
+        mc.AddAnswer("3", TTValueType.Incorrect) : mc.AddAnswer("4", TTValueType.Correct)
+        Dim es As EssayQuestion = CType(s.AddQuestion(TTQuestionType.Essay), EssayQuestion)
+        es.Text = "Describe rain." : es.HTML = "<p>Describe rain.</p>"
+        Dim ma As MatchingQuestion = CType(s.AddQuestion(TTQuestionType.Matching), MatchingQuestion)
+        ma.Text = "Match the pairs." : ma.HTML = "<p>Match the pairs.</p>"
+        Dim red As TTAnswer = ma.AddAnswer("Red") : Dim blue As TTAnswer = ma.AddAnswer("Blue")
+        ma.SetMatch(0, "Sky", "Sky", blue) : ma.SetMatch(1, "Blood", "Blood", red)
+        Dim nr As NumericResponseQuestion = CType(s.AddQuestion(TTQuestionType.Numeric), NumericResponseQuestion)
+        nr.Text = "Pi to two places?" : nr.HTML = "<p>Pi to two places?</p>" : nr.AcceptableValue = 3.14
+        Dim file As String = Path.Combine(dir, "quiz.xml")
+        IO.File.WriteAllBytes(file, s.Save().ToArray())
+        Return file
+    End Function
+
+    <Fact>
+    Public Sub ExportWritesEachSectionNumberedWithItsAnswerKey()
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+        Dim session As TTSession = Program.LoadSession(WriteSampleSession(dir))
+        Dim messages As New List(Of String)
+        Dim handler As Lorvonia.Repository.Messages.DisplayMessageEventHandler = Sub(m, style, title) messages.Add(m)
+        AddHandler Lorvonia.Repository.Messages.DisplayMessage, handler
+        Dim rtfFile As String = Path.Combine(dir, "quiz.rtf")
+        GemBoxRTFConverter.StartRTFExport(session, rtfFile)
+        RemoveHandler Lorvonia.Repository.Messages.DisplayMessage, handler
+        Dim rtf As String = File.ReadAllText(rtfFile)
+        Assert.StartsWith("{\rtf1", rtf)
+        For Each header As String In {"SHORT ANSWER", "MULTIPLE CHOICE", "ESSAY", "MATCHING", "NUMERIC RESPONSE"}
+            Assert.Contains(header, rtf)
+        Next
+        Assert.Contains("Capital of France?", rtf)
+        Assert.Contains("ANS: Paris", rtf)
+        Assert.Contains("ANS: 3.14", rtf)
+        Assert.Contains("NARRBEGIN:Story", rtf)
+        Assert.Contains(messages, Function(m) m.Contains("quiz"))
+    End Sub
+End Class
