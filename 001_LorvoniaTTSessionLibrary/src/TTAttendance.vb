@@ -28,7 +28,10 @@ Public Class TTAttendance
             Return _parent.Responders.Where(Function(r) r.Attended(Me) AndAlso r.Participant IsNot Nothing).Select(Function(r) r.Participant).ToList()
         End Get
     End Property
-    ''' <summary>Whether the device attended; setting True for a device without a responder adds one.</summary>
+    ''' <summary>
+    ''' Whether the device attended. Setting True for a device without a responder adds one (a
+    ''' device the session refuses stays unrecorded).
+    ''' </summary>
     Public Property DidAttend(ByVal deviceId As String) As Boolean
         Get
             Dim responder As TTResponder = _parent.Responder(deviceId)
@@ -36,11 +39,8 @@ Public Class TTAttendance
         End Get
         Set(ByVal value As Boolean)
             Dim responder As TTResponder = _parent.Responder(deviceId)
-            If responder Is Nothing Then
-                If Not value Then Return
-                responder = _parent.AddResponder(deviceId)
-            End If
-            responder.Attended(Me) = value
+            If responder Is Nothing AndAlso value Then responder = _parent.AddResponder(deviceId)
+            If responder IsNot Nothing Then responder.Attended(Me) = value
         End Set
     End Property
     Public ReadOnly Property Id() As String
