@@ -8,7 +8,7 @@ Imports System.Linq
 ''' <summary>
 ''' A way to split participants into groups: by a group column of the participant list (one group
 ''' a value of that column, the column's choices first), or by a question (one group a response
-''' given, plus Correct and Incorrect groups unless suppressed). Results can then be read per group.
+''' given as reports show it, plus Correct and Incorrect groups unless suppressed). Results can then be read per group.
 ''' </summary>
 Public Class TTDemographic
     Public Const CorrectGroup As String = "Correct"
@@ -164,7 +164,7 @@ Public Class TTDemographic
             Dim graded As New List(Of KeyValuePair(Of TTParticipant, TTResponse))
             For Each p As TTParticipant In _ParentList
                 For Each r As TTResponse In p.Responses(_Question)
-                    If Not String.IsNullOrEmpty(r.Response) Then Join(Group(r.Response), p)
+                    If Not String.IsNullOrEmpty(r.ReportResponse) Then Join(Group(r.ReportResponse), p)
                     If r.State <> TTValueType.NoValue Then graded.Add(New KeyValuePair(Of TTParticipant, TTResponse)(p, r))
                 Next
             Next

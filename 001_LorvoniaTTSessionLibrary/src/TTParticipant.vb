@@ -253,7 +253,9 @@ Public Class TTParticipant
             If session Is Nothing Then Return result
             For Each d As String In DeviceIDs
                 Dim r As TTResponder = session.Responder(d)
-                If r IsNot Nothing Then result.Add(r)
+                If r Is Nothing Then Continue For
+                r.AttachSession(session)
+                result.Add(r)
             Next
             Return result
         End Get

@@ -204,6 +204,11 @@ Public Class TTResponder
     Private _deviceTestIndex As Integer
     Private _testState As TTTestState
 
+    ''' <summary>Links a responder made without a session to the session that holds it.</summary>
+    Friend Sub AttachSession(ByVal session As TTSession)
+        If _session Is Nothing Then _session = session
+    End Sub
+
     ''' <summary>Keeps the names, user ID and email the device logged in with.</summary>
     Public Sub AddUserData(ByVal newFirstName As String, ByVal newLastName As String, ByVal newUserData As String, ByVal newEmail As String)
         _userData = New TTUserData() With {.FirstName = If(newFirstName, ""), .LastName = If(newLastName, ""), .UserId = If(newUserData, ""), .Email = If(newEmail, "")}
