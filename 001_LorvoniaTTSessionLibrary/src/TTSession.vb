@@ -1134,8 +1134,7 @@ Public Class TTSession
         Dim r As TTResponder = Responder(addId)
         If r Is Nothing Then
             If Not _acceptNewDevices Then Return Nothing
-            r = New TTResponder()
-            r.DeviceID = addId
+            r = New TTResponder(Me, addId)
             _responders.Add(addId, r)
             MakeDirty()
         End If
@@ -1777,9 +1776,6 @@ Public Class TTSession
                 Case Else
                     RaiseWarningMessage(TTSessionCode.UnknownXMLNode, child.Name.LocalName)
             End Select
-        Next
-        For Each resp As TTResponder In _responders.Values
-            resp.UpdateParticipantInfo(False)
         Next
         _isDirty = False
         _wasSaved = True

@@ -208,4 +208,48 @@ Public Class SessionTests
         s.ReapplyInstructorLicenses()
         Assert.Equal(1, asked)
     End Sub
+    Private Shared ReadOnly T0 As New DateTime(2026, 1, 2, 10, 0, 0, DateTimeKind.Utc)
+
+    Private Shared Function TwoQuestionSession(ByRef s As TTSession_Accessor) As TTSession
+        Dim session As TTSession = NewSession(s)
+        s.RuntimeSeatCount = 5
+        Dim q1 As MultiChoiceQuestion = CType(s.AddQuestion(TTQuestionType.SingleResponse), MultiChoiceQuestion)
+        q1.AddAnswer("A", TTValueType.Correct, 3)
+        q1.AddAnswer("B", TTValueType.Incorrect, 0)
+        Dim q2 As MultiChoiceQuestion = CType(s.AddQuestion(TTQuestionType.SingleResponse), MultiChoiceQuestion)
+        q2.AddAnswer("A", TTValueType.Correct, 2)
+        q2.AddAnswer("B", TTValueType.Incorrect, 0)
+        Return session
+    End Function
+
+    <Fact>
+    Public Sub ResponsesScoresAndLeaderboard()
+        Dim s As TTSession_Accessor = Nothing
+        Dim session As TTSession = TwoQuestionSession(s)
+        Dim received As Integer = 0, cleared As Integer = 0
+        AddHandler session.ResponseReceived, Sub(r) received += 1
+        AddHandler session.ResponsesCleared, Sub() cleared += 1
+        s.Question(0).AddResponse("D1", "1", T0)
+        s.Question(0).AddResponse("D2", "2", T0)
+        s.Question(1).AddResponse("D2", "1", T0)
+        Assert.Equal(3, received)
+        Assert.Equal(2, s.ResponderCount)
+        Assert.Equal("D1", s.Responder("D1").DeviceID)
+        Dim board As TTResults = s.GetParticipantLeaderboard(0, TTParticipantDisplay.DEVICE_ID)
+        Assert.Equal(New String() {"D1", "D2"}, board.Results.Select(Function(r) r.Name).ToArray())
+        Assert.Equal(3.0, board.Result(0).Count)
+        Assert.Single(s.GetParticipantLeaderboard(1, TTParticipantDisplay.DEVICE_ID).Results)
+        Assert.Equal(5.0, s.TotalPoints)
+        Assert.Equal(2.5, s.AverageCalculatedScore)
+        Assert.Equal(50.0, s.AverageScore)
+        Assert.Equal(1.5, s.AverageResponseCountPerResponder)
+        Assert.True(s.HasResponses)
+        s.AcceptNewDevices = False
+        Assert.Null(s.AddResponder("D3")) ' closed to new devices
+        Assert.True(s.RemoveResponder("D1"))
+        Assert.Null(s.Question(0).Responses("D1"))
+        s.ClearResponses()
+        Assert.Equal(1, cleared)
+        Assert.False(s.HasResponses)
+    End Sub
 End Class
