@@ -2113,14 +2113,20 @@ Public Class TTSession
         MergeAssignedDevices(originalParticipantDevice, newParticipantDevice)
         RaiseEvent MergeProgress()
     End Sub
-    ''' <summary>Merges the responses of each group of participants into the group's first participant's device.</summary>
+    ''' <summary>
+    ''' The participants are one person: the responses, attendance, events and messages of the
+    ''' devices of the others move to the first participant's device; the others lose those devices.
+    ''' </summary>
     Public Sub MergeResponses(ByVal mergeList As List(Of TTParticipant))
-        If mergeList Is Nothing OrElse mergeList.Count < 2 Then Return
-        Dim target As TTResponder = _responders.Values.FirstOrDefault(Function(r) r.Participant Is mergeList(0))
-        If target Is Nothing Then Return
+        If mergeList Is Nothing OrElse mergeList.Count < 2 OrElse mergeList(0) Is Nothing Then Return
+        Dim into As String = mergeList(0).DeviceIDs.FirstOrDefault()
+        If String.IsNullOrEmpty(into) Then Return
         For Each p As TTParticipant In mergeList.Skip(1)
-            For Each r As TTResponder In _responders.Values.Where(Function(x) x.Participant Is p).ToList()
-                Dim from As String = r.DeviceID, into As String = target.DeviceID
+            If p Is Nothing OrElse p Is mergeList(0) Then Continue For
+            For Each d As String In p.DeviceIDs.ToList()
+                If d = into Then Continue For
+                p.RemoveDevice(d)
+                Dim from As String = d
                 MergeAttendancePolls(from, into)
                 MergeParticipantEvents(from, into)
                 MergeMessages(from, into)
@@ -2178,11 +2184,15 @@ Public Class TTSession
         Next
         MakeDirty()
     End Sub
-    ''' <summary>Each inner list is one person: its participants are merged into the first.</summary>
+    ''' <summary>Each inner list is one person: its participants are merged into the first and the others leave the list.</summary>
     Public Sub MergeParticipantLists(ByVal data As List(Of List(Of TTParticipant)))
         If data Is Nothing Then Return
         For Each group As List(Of TTParticipant) In data
+            If group Is Nothing OrElse group.Count < 2 Then Continue For
             MergeResponses(group)
+            For Each p As TTParticipant In group.Skip(1)
+                If p IsNot group(0) Then _participantList.RemoveParticipant(p)
+            Next
             RaiseEvent MergeProgress()
         Next
         _merged = True

@@ -252,4 +252,54 @@ Public Class SessionTests
         Assert.Equal(1, cleared)
         Assert.False(s.HasResponses)
     End Sub
+
+    <Fact>
+    Public Sub ParticipantsTeamsAndMerges()
+        Dim s As TTSession_Accessor = Nothing
+        Dim session As TTSession = TwoQuestionSession(s)
+        Dim list As TTParticipantList = s.ParticipantList
+        list.AddGroupHeader("Team", True)
+        Dim people As New List(Of TTParticipant)
+        For Each row As String() In {New String() {"D1", "Ann", "Red"}, New String() {"D2", "Bob", "Blue"}, New String() {"D3", "Cy", "Blue"}}
+            Dim p As TTParticipant = list.AddParticipant()
+            p.DeviceID = row(0)
+            p.FirstName = row(1)
+            p.Value("Team") = row(2)
+            people.Add(p)
+        Next
+        Dim ann As TTParticipant = people(0), bob As TTParticipant = people(1), cy As TTParticipant = people(2)
+        s.Question(0).AddResponse("D1", "1", T0)
+        s.Question(0).AddResponse("D2", "2", T0)
+        s.Question(1).AddResponse("D2", "1", T0)
+        s.Question(1).AddResponse("D3", "2", T0)
+        Assert.Equal(New TTParticipant() {ann, bob, cy}, s.SortParticipantsByScore(0, Nothing))
+        Assert.Equal(New TTParticipant() {bob}, s.SortParticipantsByScore(1, s.Question(1)))
+        Dim cmp = TTSession_Accessor.ParticipantScoreComparer.AttachShadow(New TTSession.ParticipantScoreComparer())
+        Assert.True(cmp.Compare(ann, bob) < 0)
+        Assert.True(cmp.Compare(Nothing, bob) > 0)
+        Dim teams As Dictionary(Of String, TTTeam) = s.BuildTeams()
+        Assert.Equal(2, teams("Blue").ParticipantCount)
+        Dim teamCmp = TTSession_Accessor.TeamScoreComparer.AttachShadow(New TTSession.TeamScoreComparer())
+        Assert.True(teamCmp.Compare(teams("Red"), teams("Blue")) < 0) ' 3 against a mean of 1
+        Assert.Equal(New String() {"Red", "Blue"}, s.GetTeamLeaderboard(0, True, False).Results.Select(Function(r) r.Name).ToArray())
+        Assert.Equal(1.0, s.GetTeamLeaderboard(0, True, False).Result(1).Count) ' Blue: mean of 2 and 0
+        s.Question(1).RemoveResponse("D2")
+        Assert.Equal(New String() {"Red"}, s.GetTeamLeaderboard(0, False, False).Results.Select(Function(r) r.Name).ToArray()) ' under one point left out
+        s.Question(1).AddResponse("D2", "1", T0)
+        Dim mvp As TTResults = s.GetTeamMVP(0, CInt(TTParticipantDisplay.NAME), False)
+        Assert.Equal(New String() {"Red: Ann", "Blue: Bob"}, mvp.Results.Select(Function(r) r.Name).ToArray())
+        Assert.Equal(3, s.ActiveParticipantsCount)
+        ' Cy is Ann: D3's answer to the second question moves to D1, and Cy leaves the list.
+        s.MergeParticipantLists(New List(Of List(Of TTParticipant)) From {New List(Of TTParticipant) From {ann, cy}})
+        Assert.Equal("2", s.Question(1).Responses("D1").Response)
+        Assert.Null(s.Question(1).Responses("D3"))
+        Assert.Null(s.Responder("D3"))
+        Assert.Equal(2, s.ParticipantCount)
+        Assert.True(s.Merged)
+        ' A device swap: D2's responses go to the new device D9, and Bob gets D9.
+        s.MergeResponses("D2", "D9")
+        Assert.Equal("1", s.Question(1).Responses("D9").Response)
+        Assert.Equal("D9", bob.DeviceID)
+        Assert.Null(s.Responder("D2"))
+    End Sub
 End Class
