@@ -17,7 +17,7 @@ Public Class SessionTests
         q.AddAnswer("4", TTValueType.Correct)
         q.AddAnswer("5")
         Dim copy As New TTSession()
-        TTSession_Accessor.AttachShadow(copy).LoadQuestionList(s.SaveQuestionList(), Nothing, False)
+        TTSession_Accessor.AttachShadow(copy).Load(s.Save(), Nothing)
         Assert.Equal("2 + 2 = ?", copy.Question(0).Text)
     End Sub
 
@@ -301,5 +301,68 @@ Public Class SessionTests
         Assert.Equal("1", s.Question(1).Responses("D9").Response)
         Assert.Equal("D9", bob.DeviceID)
         Assert.Null(s.Responder("D2"))
+    End Sub
+
+    <Fact>
+    Public Sub SessionFileSavesAndLoadsBackWhole()
+        Dim s As TTSession_Accessor = Nothing
+        Dim session As TTSession = TwoQuestionSession(s)
+        s.Name = "Week 2"
+        s.AddTag("exam")
+        s.Anonymous = False
+        Dim ann As TTParticipant = s.ParticipantList.AddParticipant()
+        ann.DeviceID = "D1"
+        ann.FirstName = "Ann"
+        s.Question(0).AddResponse("D1", "1", T0)
+        s.Question(1).AddResponse("D2", "2", T0)
+        s.AddResponder("D2", "Bob", "Berg", "u2", "bob@example.org")
+        s.AddVersion("A").AddQuestion(s.Question(0))
+        Dim n As New TTNarrative()
+        n.Title = "Case"
+        s.AddNarrative(n)
+        s.MetaData = New TTSessionMetaData()
+        s.MetaData.Name = "Week 2 grades"
+        s.AddGroup().Name = "Part 1"
+        Dim rank As New TTRankingData()
+        rank.Items.Add(New TTRankingItem() With {.ID = Guid.NewGuid(), .Name = "Item", .X = 1.5})
+        s.AddRankingData(rank)
+        s.AddAttendance().Name = "Monday"
+        s.AddFeedback(New TTMessage("UserFeedback", "D1", "too fast"))
+        Dim saved As Boolean = False
+        AddHandler session.SaveState, Sub(dirty) saved = Not dirty
+        Dim data As MemoryStream = s.Save()
+        Assert.True(saved)
+        Assert.False(s.IsDirty)
+
+        Dim l As TTSession_Accessor = Nothing
+        Dim loaded As TTSession = NewSession(l)
+        Dim loadedEvents As Integer = 0
+        AddHandler loaded.SessionLoaded, Sub() loadedEvents += 1
+        Assert.True(l.Load(data, New QuestionTypeCounts()))
+        Assert.Equal(1, loadedEvents)
+        Assert.Equal(session.SessionID, l.SessionID)
+        Assert.Equal("Week 2", l.Name)
+        Assert.True(l.HasTag("EXAM"))
+        Assert.Equal(2, l.QuestionCount)
+        Assert.Equal(3.0, l.Question(0).Responses("D1").Points)
+        Assert.Equal("2", l.Question(1).Responses("D2").Response)
+        Assert.Equal("Ann", CType(l, ITTQuestionList_Accessor).Participant("D1").FirstName)
+        Assert.Equal("Bob", l.Responder("D2").FirstName)
+        Assert.Equal("bob@example.org", l.Responder("D2").Email)
+        Assert.True(l.Version("A").ContainsQuestion(l.Question(0)))
+        Assert.Equal("Case", l.FindNarrative(n.GUID).Title)
+        Assert.Equal("Week 2 grades", l.MetaData.Name)
+        Assert.Equal("Part 1", l.Group(0).Name)
+        Assert.Equal(1.5, l.FetchRankingData(rank.ID).Items(0).X)
+        Assert.Equal("Monday", l.Attendance(0).Name)
+        Assert.Equal("too fast", l.UserFeedBack.Single().Message)
+        Assert.False(l.IsDirty)
+
+        Dim errors As New List(Of TTSessionCode)
+        AddHandler loaded.ErrorMessage, Sub(code, text) errors.Add(code)
+        Assert.False(l.Load(New MemoryStream(Text.Encoding.UTF8.GetBytes("<QuestionList/>")), Nothing))
+        Assert.False(l.Load(New MemoryStream(Text.Encoding.UTF8.GetBytes("not a file")), Nothing))
+        Assert.Equal(New TTSessionCode() {TTSessionCode.NotSessionFile, TTSessionCode.NotSessionFile}, errors.ToArray())
+        Assert.Equal(2, l.QuestionCount) ' a failed load leaves the session as it was
     End Sub
 End Class
