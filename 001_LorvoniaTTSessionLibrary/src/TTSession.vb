@@ -892,6 +892,9 @@ Public Class TTSession
     Public Function RemoveVersion(ByVal oVersion As TTVersion, ByVal bRemoveUniqueQuestions As Boolean) As Boolean
         If oVersion Is Nothing OrElse Not _versionList.Remove(oVersion) Then Return False
         _versions.Remove(oVersion.Code)
+        For Each r As TTResponder In _responders.Values
+            If r.Version Is oVersion Then r.ClearVersion()
+        Next
         If bRemoveUniqueQuestions Then
             For Each q As TTQuestion In _questions.ToList()
                 If oVersion.ContainsQuestion(q) AndAlso Not _versionList.Any(Function(v) v.ContainsQuestion(q)) Then RaiseQuestionRemoved(q)
@@ -1494,7 +1497,7 @@ Public Class TTSession
         If oList Is Nothing Then oList = New List(Of TTDemographic)
         Dim people As List(Of TTParticipant) = Participants.ToList()
         For Each q As TTQuestion In _questions.Where(Function(x) x.GroupAssignment OrElse x.Team)
-            Dim d As TTDemographic = TTDemographic.MakeDemographic(people, q, q.Team)
+            Dim d As TTDemographic = TTDemographic.MakeDemographic(people, q, False)
             If d IsNot Nothing AndAlso Not oList.Any(Function(x) x.HasSameOrigin(d)) Then oList.Add(d)
         Next
     End Sub
@@ -1680,6 +1683,7 @@ Public Class TTSession
             If Not String.IsNullOrEmpty(r.UserID) Then xWriter.WriteAttributeString(XMLTags.DEVICE_USER_ID, r.UserID)
             If Not String.IsNullOrEmpty(r.Email) Then xWriter.WriteAttributeString(XMLTags.DEVICE_EMAIL, r.Email)
             xWriter.WriteAttributeString(XMLTags.kTestState, r.TestState.ToString())
+            If r.Version IsNot Nothing Then xWriter.WriteAttributeString(XMLTags.kVersion, r.Version.Code)
             xWriter.WriteEndElement()
         Next
         xWriter.WriteEndElement()
@@ -2014,6 +2018,8 @@ Public Class TTSession
             Dim r As TTResponder = InternalAddResponder(id, hasData, first, last, user, mail)
             Dim state As TTResponder.TTTestState
             If r IsNot Nothing AndAlso [Enum].TryParse(If(Value(e, XMLTags.kTestState), ""), state) Then r.TestState = state
+            Dim v As TTVersion = Version(Value(e, XMLTags.kVersion))
+            If r IsNot Nothing AndAlso v IsNot Nothing Then r.SetVersion(v)
         Next
         _acceptNewDevices = accept
     End Sub

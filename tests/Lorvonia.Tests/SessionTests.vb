@@ -317,6 +317,7 @@ Public Class SessionTests
         s.Question(1).AddResponse("D2", "2", T0)
         s.AddResponder("D2", "Bob", "Berg", "u2", "bob@example.org")
         s.AddVersion("A").AddQuestion(s.Question(0))
+        s.Responder("D1").SetVersion(s.Version("A"))
         Dim n As New TTNarrative()
         n.Title = "Case"
         s.AddNarrative(n)
@@ -350,6 +351,7 @@ Public Class SessionTests
         Assert.Equal("Bob", l.Responder("D2").FirstName)
         Assert.Equal("bob@example.org", l.Responder("D2").Email)
         Assert.True(l.Version("A").ContainsQuestion(l.Question(0)))
+        Assert.Same(l.Version("A"), l.Responder("D1").Version)
         Assert.Equal("Case", l.FindNarrative(n.GUID).Title)
         Assert.Equal("Week 2 grades", l.MetaData.Name)
         Assert.Equal("Part 1", l.Group(0).Name)
