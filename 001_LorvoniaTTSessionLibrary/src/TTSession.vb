@@ -149,6 +149,9 @@ Public Class TTSession
     Public Sub RaiseQuestionRemoved(ByVal question As TTQuestion)
         If question Is Nothing Then Return
         If _questions.Remove(question) Then UnindexQuestion(question)
+        For Each g As TTQuestionGroup In _groups
+            g.RemoveQuestion(question)
+        Next
         For Each v As TTVersion In _versionList
             If v.ContainsQuestion(question) Then v.MakeDirty()
         Next
@@ -889,6 +892,9 @@ Public Class TTSession
     Public Function RemoveVersion(ByVal oVersion As TTVersion, ByVal bRemoveUniqueQuestions As Boolean) As Boolean
         If oVersion Is Nothing OrElse Not _versionList.Remove(oVersion) Then Return False
         _versions.Remove(oVersion.Code)
+        For Each r As TTResponder In _responders.Values
+            If r.Version Is oVersion Then r.ClearVersion()
+        Next
         If bRemoveUniqueQuestions Then
             For Each q As TTQuestion In _questions.ToList()
                 If oVersion.ContainsQuestion(q) AndAlso Not _versionList.Any(Function(v) v.ContainsQuestion(q)) Then RaiseQuestionRemoved(q)
@@ -940,7 +946,7 @@ Public Class TTSession
         End Get
     End Property
     Public Function AddGroup() As TTQuestionGroup
-        Dim g As New TTQuestionGroup()
+        Dim g As New TTQuestionGroup(Me)
         g.ID = Guid.NewGuid()
         _groups.Add(g)
         MakeDirty()
@@ -1131,8 +1137,7 @@ Public Class TTSession
         Dim r As TTResponder = Responder(addId)
         If r Is Nothing Then
             If Not _acceptNewDevices Then Return Nothing
-            r = New TTResponder()
-            r.DeviceID = addId
+            r = New TTResponder(Me, addId)
             _responders.Add(addId, r)
             MakeDirty()
         End If
@@ -1448,10 +1453,7 @@ Public Class TTSession
     Private Function TeamFor(ByVal teams As Dictionary(Of String, TTTeam), ByVal name As String) As TTTeam
         Dim t As TTTeam = Nothing
         If Not teams.TryGetValue(name, t) Then
-            t = New TTTeam()
-            t.sTeamName = name
-            t.oParent = Me
-            t.oParticipants = New List(Of TTParticipant)
+            t = New TTTeam(name, Me)
             teams.Add(name, t)
         End If
         Return t
@@ -1495,7 +1497,7 @@ Public Class TTSession
         If oList Is Nothing Then oList = New List(Of TTDemographic)
         Dim people As List(Of TTParticipant) = Participants.ToList()
         For Each q As TTQuestion In _questions.Where(Function(x) x.GroupAssignment OrElse x.Team)
-            Dim d As TTDemographic = TTDemographic.MakeDemographic(people, q, q.Team)
+            Dim d As TTDemographic = TTDemographic.MakeDemographic(people, q, False)
             If d IsNot Nothing AndAlso Not oList.Any(Function(x) x.HasSameOrigin(d)) Then oList.Add(d)
         Next
     End Sub
@@ -1681,6 +1683,7 @@ Public Class TTSession
             If Not String.IsNullOrEmpty(r.UserID) Then xWriter.WriteAttributeString(XMLTags.DEVICE_USER_ID, r.UserID)
             If Not String.IsNullOrEmpty(r.Email) Then xWriter.WriteAttributeString(XMLTags.DEVICE_EMAIL, r.Email)
             xWriter.WriteAttributeString(XMLTags.kTestState, r.TestState.ToString())
+            If r.Version IsNot Nothing Then xWriter.WriteAttributeString(XMLTags.kVersion, r.Version.Code)
             xWriter.WriteEndElement()
         Next
         xWriter.WriteEndElement()
@@ -1777,9 +1780,6 @@ Public Class TTSession
                 Case Else
                     RaiseWarningMessage(TTSessionCode.UnknownXMLNode, child.Name.LocalName)
             End Select
-        Next
-        For Each resp As TTResponder In _responders.Values
-            resp.UpdateParticipantInfo(False)
         Next
         _isDirty = False
         _wasSaved = True
@@ -2018,6 +2018,8 @@ Public Class TTSession
             Dim r As TTResponder = InternalAddResponder(id, hasData, first, last, user, mail)
             Dim state As TTResponder.TTTestState
             If r IsNot Nothing AndAlso [Enum].TryParse(If(Value(e, XMLTags.kTestState), ""), state) Then r.TestState = state
+            Dim v As TTVersion = Version(Value(e, XMLTags.kVersion))
+            If r IsNot Nothing AndAlso v IsNot Nothing Then r.SetVersion(v)
         Next
         _acceptNewDevices = accept
     End Sub
@@ -2035,7 +2037,7 @@ Public Class TTSession
     Public Sub LoadQuestionGroups(ByVal srData As System.Xml.XmlReader)
         Dim x As XElement = ReadElement(srData)
         For Each g As XElement In x.Elements(XMLTags.kQuestionGroup)
-            Dim grp As New TTQuestionGroup()
+            Dim grp As New TTQuestionGroup(Me)
             grp.Load(ReaderOf(g))
             _groups.Add(grp)
         Next
@@ -2117,14 +2119,20 @@ Public Class TTSession
         MergeAssignedDevices(originalParticipantDevice, newParticipantDevice)
         RaiseEvent MergeProgress()
     End Sub
-    ''' <summary>Merges the responses of each group of participants into the group's first participant's device.</summary>
+    ''' <summary>
+    ''' The participants are one person: the responses, attendance, events and messages of the
+    ''' devices of the others move to the first participant's device; the others lose those devices.
+    ''' </summary>
     Public Sub MergeResponses(ByVal mergeList As List(Of TTParticipant))
-        If mergeList Is Nothing OrElse mergeList.Count < 2 Then Return
-        Dim target As TTResponder = _responders.Values.FirstOrDefault(Function(r) r.Participant Is mergeList(0))
-        If target Is Nothing Then Return
+        If mergeList Is Nothing OrElse mergeList.Count < 2 OrElse mergeList(0) Is Nothing Then Return
+        Dim into As String = mergeList(0).DeviceIDs.FirstOrDefault()
+        If String.IsNullOrEmpty(into) Then Return
         For Each p As TTParticipant In mergeList.Skip(1)
-            For Each r As TTResponder In _responders.Values.Where(Function(x) x.Participant Is p).ToList()
-                Dim from As String = r.DeviceID, into As String = target.DeviceID
+            If p Is Nothing OrElse p Is mergeList(0) Then Continue For
+            For Each d As String In p.DeviceIDs.ToList()
+                If d = into Then Continue For
+                p.RemoveDevice(d)
+                Dim from As String = d
                 MergeAttendancePolls(from, into)
                 MergeParticipantEvents(from, into)
                 MergeMessages(from, into)
@@ -2182,11 +2190,15 @@ Public Class TTSession
         Next
         MakeDirty()
     End Sub
-    ''' <summary>Each inner list is one person: its participants are merged into the first.</summary>
+    ''' <summary>Each inner list is one person: its participants are merged into the first and the others leave the list.</summary>
     Public Sub MergeParticipantLists(ByVal data As List(Of List(Of TTParticipant)))
         If data Is Nothing Then Return
         For Each group As List(Of TTParticipant) In data
+            If group Is Nothing OrElse group.Count < 2 Then Continue For
             MergeResponses(group)
+            For Each p As TTParticipant In group.Skip(1)
+                If p IsNot group(0) Then _participantList.RemoveParticipant(p)
+            Next
             RaiseEvent MergeProgress()
         Next
         _merged = True
