@@ -279,4 +279,32 @@ Public Class QuestionBaseTests
         Assert.Equal(6.0, back.Wager.Wager("D1"))
         Assert.Equal(6.0, back.Responses("D1").Points)
     End Sub
+    <Fact>
+    Public Sub TeamsParticipantSetsAndParticipantList()
+        Dim session As TTSession = Nothing
+        Dim q As TTQuestion_Accessor = InSession(session)
+        Dim tq As TTQuestion_Accessor = TTQuestion_Accessor.AttachShadow(session.AddQuestion(TTQuestionType.Unknown))
+        tq.Team = True
+        tq.AddResponse("D1", "Red", T0)
+        tq.AddResponse("D2", "Red", T0)
+        tq.AddResponse("D3", "Blue", T0)
+        tq.AddToParticipantList()
+        Assert.Equal(3, session.ParticipantCount)
+        q.ScoringInfo.Correct = 4
+        For Each d As String In New String() {"D1", "D2", "D3"}
+            q.AddResponse(d, d, T0.AddSeconds(If(d = "D1", 5, 1))).State = If(d = "D2", TTValueType.Incorrect, TTValueType.Correct)
+        Next
+        q.Score()
+        Dim teams As TTResults = q.GetTeamLeaderboard(0, False, False)
+        Assert.Equal(New String() {"Blue", "Red"}, teams.GetAnswers())
+        Assert.Equal(New Double() {4, 2}, teams.GetCounts()) ' a team scores its members' mean
+        Assert.Equal(New String() {"Red: D1", "Blue: D3"}, q.GetTeamMVP(0, TTParticipantDisplay.DEVICE_ID, False).GetAnswers())
+        Dim p1 As TTParticipant = session.Participants("D1")
+        Dim p3 As TTParticipant = session.Participants("D3")
+        Assert.Equal(New TTParticipant() {p3, p1}, q.GetFastestResponders(True).ToArray())
+        Dim some As TTResults = q.GetResults(New List(Of TTParticipant) From {p1})
+        Assert.Equal(New String() {"D1"}, some.GetAnswers())
+        Assert.Equal(1, some.Participants)
+        Assert.Equal(3, q.GetResults().Participants)
+    End Sub
 End Class
