@@ -495,14 +495,14 @@ Public Class TTQuestion
     Public ReadOnly Property Responses(ByVal deviceID As String) As TTResponse Implements ITTQuestion.Responses
         Get
             Dim r As TTResponse = Nothing
-            _responses.TryGetValue(deviceID, r)
+            If deviceID IsNot Nothing Then _responses.TryGetValue(deviceID, r)
             Return r
         End Get
     End Property
     Public ReadOnly Property ResponseHistory(ByVal sDeviceID As String) As ResponseHistory
         Get
             Dim h As ResponseHistory = Nothing
-            _responseHistory.TryGetValue(sDeviceID, h)
+            If sDeviceID IsNot Nothing Then _responseHistory.TryGetValue(sDeviceID, h)
             Return h
         End Get
     End Property
@@ -608,6 +608,7 @@ Public Class TTQuestion
     End Function
 
     Public Sub AddResponseEntry(ByVal sDeviceID As String, ByVal sResponse As String, ByVal dTime As DateTime)
+        If String.IsNullOrEmpty(sDeviceID) Then Return
         Dim h As ResponseHistory = Nothing
         If Not _responseHistory.TryGetValue(sDeviceID, h) Then
             h = New ResponseHistory(sDeviceID)

@@ -32,7 +32,10 @@ Public Class QuestionBaseTests
     <Fact>
     Public Sub TextHtmlAndRationale()
         Dim q As TTQuestion_Accessor = NewQuestion()
+        Dim changed As New List(Of String)
+        AddHandler q.PropertyChanged, Sub(o, e) changed.Add(e.PropertyName)
         q.Text = "1 < 2?"
+        Assert.Equal(New String() {"Text"}, changed.ToArray())
         Assert.Equal("<p>1 &lt; 2?</p>", q.HTML) ' plain text stands in for missing HTML
         q.HTML = "<p>Q <img src=""pic.png""></p>"
         Assert.Equal("<p>Q <img src=""pic.png""></p>", q.HTMLWithFullImagePaths) ' no session: paths stay
@@ -223,6 +226,10 @@ Public Class QuestionBaseTests
         Assert.Equal(4.0, back.Responses("D1").Points)
         Assert.Equal(T0.AddSeconds(9), back.Responses("D1").Time)
         Assert.Equal(New String() {"A", "B"}, back.ResponseHistoryEntries("D1").Select(Function(e) e.Response).ToArray())
+        Dim copy As TTQuestion_Accessor = NewQuestion()
+        copy.ExactCopyQuestion(q.Base)
+        Assert.Equal(q.GUID, copy.GUID)
+        Assert.Equal(4.0, copy.Responses("D1").Points)
         ' a question list keeps the question but not its responses
         Dim listOnly As TTQuestion_Accessor = LoadXml(SaveXml(q, True))
         Assert.Equal("T", listOnly.Text)
