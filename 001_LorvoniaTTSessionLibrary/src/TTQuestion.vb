@@ -440,6 +440,10 @@ Public Class TTQuestion
         _filesRationale.Clear()
         _properties.Clear()
         _standards.Clear()
+        UnknownAttributes.Clear()
+        UnknownChildren.Clear()
+        _text = Nothing : _html = Nothing : _textRationale = Nothing : _htmlRationale = Nothing
+        _wager = Nothing
         Using r As XmlReader = XmlReader.Create(New StringReader(sb.ToString()))
             r.MoveToContent()
             Load(r)
