@@ -32,7 +32,10 @@ Public Class QuestionBaseTests
     <Fact>
     Public Sub TextHtmlAndRationale()
         Dim q As TTQuestion_Accessor = NewQuestion()
+        Dim changed As New List(Of String)
+        AddHandler q.PropertyChanged, Sub(o, e) changed.Add(e.PropertyName)
         q.Text = "1 < 2?"
+        Assert.Equal(New String() {"Text"}, changed.ToArray())
         Assert.Equal("<p>1 &lt; 2?</p>", q.HTML) ' plain text stands in for missing HTML
         q.HTML = "<p>Q <img src=""pic.png""></p>"
         Assert.Equal("<p>Q <img src=""pic.png""></p>", q.HTMLWithFullImagePaths) ' no session: paths stay
@@ -223,6 +226,10 @@ Public Class QuestionBaseTests
         Assert.Equal(4.0, back.Responses("D1").Points)
         Assert.Equal(T0.AddSeconds(9), back.Responses("D1").Time)
         Assert.Equal(New String() {"A", "B"}, back.ResponseHistoryEntries("D1").Select(Function(e) e.Response).ToArray())
+        Dim copy As TTQuestion_Accessor = NewQuestion()
+        copy.ExactCopyQuestion(q.Base)
+        Assert.Equal(q.GUID, copy.GUID)
+        Assert.Equal(4.0, copy.Responses("D1").Points)
         ' a question list keeps the question but not its responses
         Dim listOnly As TTQuestion_Accessor = LoadXml(SaveXml(q, True))
         Assert.Equal("T", listOnly.Text)
@@ -278,5 +285,33 @@ Public Class QuestionBaseTests
         Assert.IsType(Of OriginalWager)(back.Wager)
         Assert.Equal(6.0, back.Wager.Wager("D1"))
         Assert.Equal(6.0, back.Responses("D1").Points)
+    End Sub
+    <Fact>
+    Public Sub TeamsParticipantSetsAndParticipantList()
+        Dim session As TTSession = Nothing
+        Dim q As TTQuestion_Accessor = InSession(session)
+        Dim tq As TTQuestion_Accessor = TTQuestion_Accessor.AttachShadow(session.AddQuestion(TTQuestionType.Unknown))
+        tq.Team = True
+        tq.AddResponse("D1", "Red", T0)
+        tq.AddResponse("D2", "Red", T0)
+        tq.AddResponse("D3", "Blue", T0)
+        tq.AddToParticipantList()
+        Assert.Equal(3, session.ParticipantCount)
+        q.ScoringInfo.Correct = 4
+        For Each d As String In New String() {"D1", "D2", "D3"}
+            q.AddResponse(d, d, T0.AddSeconds(If(d = "D1", 5, 1))).State = If(d = "D2", TTValueType.Incorrect, TTValueType.Correct)
+        Next
+        q.Score()
+        Dim teams As TTResults = q.GetTeamLeaderboard(0, False, False)
+        Assert.Equal(New String() {"Blue", "Red"}, teams.GetAnswers())
+        Assert.Equal(New Double() {4, 2}, teams.GetCounts()) ' a team scores its members' mean
+        Assert.Equal(New String() {"Red: D1", "Blue: D3"}, q.GetTeamMVP(0, TTParticipantDisplay.DEVICE_ID, False).GetAnswers())
+        Dim p1 As TTParticipant = session.Participants("D1")
+        Dim p3 As TTParticipant = session.Participants("D3")
+        Assert.Equal(New TTParticipant() {p3, p1}, q.GetFastestResponders(True).ToArray())
+        Dim some As TTResults = q.GetResults(New List(Of TTParticipant) From {p1})
+        Assert.Equal(New String() {"D1"}, some.GetAnswers())
+        Assert.Equal(1, some.Participants)
+        Assert.Equal(3, q.GetResults().Participants)
     End Sub
 End Class
