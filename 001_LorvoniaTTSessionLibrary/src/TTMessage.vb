@@ -29,13 +29,6 @@ Public Class TTMessage
     Public Property Message() As String = ""
     Public Property Time() As DateTime = DateTime.Now
 
-    ''' <summary>True when a user sent this text as feedback (not an event message).</summary>
-    Public ReadOnly Property IsUserFeedback() As Boolean
-        Get
-            Return MessageType = XMLTags.kUserFeedback
-        End Get
-    End Property
-
     Public Sub Save(ByRef xWriter As XmlWriter)
         xWriter.WriteStartElement(XMLTags.kUserFeedback)
         xWriter.WriteElementString(XMLTags.MESSAGE_TYPE, If(MessageType, ""))

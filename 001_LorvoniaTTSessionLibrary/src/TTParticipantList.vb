@@ -424,7 +424,7 @@ Public Class TTParticipantList
         End If
     End Sub
 
-    ''' <summary>Reads the Headers element (reader on it): a standard column by its own element, others as Custom or Demographic with a Name.</summary>
+    ''' <summary>Reads the Headers element (reader on it): each Custom or Demographic child is a column named by its Name.</summary>
     Public Sub LoadHeaders(ByVal srData As System.Xml.XmlReader)
         srData.MoveToContent()
         Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
@@ -587,14 +587,14 @@ Public Class TTParticipantList
         xWriter.WriteEndElement()
     End Sub
 
-    ''' <summary>Writes one column: a group column as SaveDemoHeader does, a standard one under its own name, others as Custom with a Name.</summary>
+    ''' <summary>Writes one column: a group column as SaveDemoHeader does, any other as Custom with its Name and flags.</summary>
     Public Sub SaveHeader(ByRef xWriter As System.Xml.XmlWriter, ByVal header As TTParticipantHeader)
         If header.Group Then
             SaveDemoHeader(xWriter, header)
             Return
         End If
-        xWriter.WriteStartElement(If(header.Standard, header.Name, XMLTags.kCustom))
-        If Not header.Standard Then xWriter.WriteAttributeString(XMLTags.kName, header.Name)
+        xWriter.WriteStartElement(XMLTags.kCustom)
+        xWriter.WriteAttributeString(XMLTags.kName, header.Name)
         WriteFlags(xWriter, header)
         xWriter.WriteEndElement()
     End Sub
