@@ -33,6 +33,7 @@ Public Class TTParticipantList
     ''' <summary>Called by a participant of this list when its ID, values or devices change.</summary>
     Friend Sub OnParticipantChanged(ByVal participant As TTParticipant)
         Reindex()
+        _demographics.Clear()
         RaiseEventParticipantInfoChanged(participant)
     End Sub
 
