@@ -367,4 +367,76 @@ Public Class SessionTests
         Assert.Equal(New TTSessionCode() {TTSessionCode.NotSessionFile, TTSessionCode.NotSessionFile}, errors.ToArray())
         Assert.Equal(2, l.QuestionCount) ' a failed load leaves the session as it was
     End Sub
+
+    <Fact>
+    Public Sub FeedbackAttendanceRankingAndHtml()
+        Dim s As TTSession_Accessor = Nothing
+        Dim session As TTSession = NewSession(s)
+        Dim fb As New List(Of TTMessage)
+        AddHandler session.FeedbackAdded, Sub(m) fb.Add(m)
+        Dim msg As New TTMessage("UserFeedback", "D1", "hi")
+        s.AddFeedback(msg)
+        Assert.Same(msg, fb.Single())
+        Assert.Equal(1, s.UserSubmittedFeedbackCount)
+        s.ResetUserFeedback()
+        Assert.Equal(0, s.UserSubmittedFeedbackCount)
+        Assert.Single(s.UserFeedBack)
+        Dim poll As TTAttendance = s.AddAttendance()
+        poll.DidAttend("D1") = True
+        Assert.Equal(1, s.AttendanceCount())
+        Dim d1 As String = "D1", d5 As String = "D5"
+        s.MergeAttendancePolls(d1, d5)
+        s.MergeMessages(d1, d5)
+        Assert.True(poll.DidAttend("D5"))
+        Assert.False(poll.DidAttend("D1"))
+        Assert.Equal("D5", msg.SourceDeviceID)
+        Dim rank As New TTRankingData()
+        Assert.True(s.AddRankingData(rank))
+        Assert.False(s.AddRankingData(rank)) ' one entry a GUID
+        Assert.Same(rank, s.FetchRankingData(rank.ID))
+        Assert.True(s.RemoveRankingData(rank.ID))
+        Assert.False(s.RemoveRankingData(rank.ID))
+        s.WorkingDirectory = Path.Combine(Path.GetTempPath(), "w")
+        Dim full As String = s.ProcessHTMLForFullPath("<img src=""a.png""><a href=""http://x.org/y"">")
+        Assert.Contains("src=""" & Path.Combine(Path.GetTempPath(), "w", "a.png") & """", full)
+        Assert.Contains("href=""http://x.org/y""", full)
+        Assert.Equal("<img src=""a.png"">", s.ProcessHTMLForResponseWare("<img src=""C:\media\a.png"">"))
+    End Sub
+
+    <Fact>
+    Public Sub CopiesParticipantListsAndMergingSuggestions()
+        Dim s As TTSession_Accessor = Nothing
+        Dim session As TTSession = TwoQuestionSession(s)
+        s.Question(0).AddResponse("D1", "1", T0)
+        s.Question(0).AddResponse("D2", "1", T0)
+        Dim copy As TTSession = s.CopySession()
+        Assert.NotSame(session, copy)
+        Assert.Equal(2, copy.QuestionCount)
+        Assert.NotNull(copy.Question(0).Responses("D1"))
+        Dim extracted As TTSession = s.ExtractQuestionList(Path.Combine(Path.GetTempPath(), "extract-" & Guid.NewGuid().ToString("N")))
+        Assert.Equal(2, extracted.QuestionCount)
+        Assert.Equal(0, extracted.Question(0).ResponseCount)
+        Assert.Equal(TTSessionType.QuestionList, extracted.SessionType)
+        Assert.Equal(session.SessionID, extracted.RepositoryID)
+
+        Dim list As New TTParticipantList()
+        For Each d As String In {"D7", "D2"}
+            Dim p As TTParticipant = list.AddParticipant()
+            p.DeviceID = d
+            p.UserID = "u1"
+        Next
+        Dim changed As Integer = 0
+        AddHandler session.ParticipantListChanged, Sub() changed += 1
+        Assert.False(s.ApplyParticipantList(Nothing, Nothing, False))
+        Assert.True(s.ApplyParticipantList(list, New SortedList(Of String, String) From {{"D1", "D7"}}, False))
+        Assert.Equal(1, changed)
+        Assert.Same(list, s.ParticipantList)
+        Assert.NotNull(s.Question(0).Responses("D7")) ' D1 is now D7
+        Assert.Null(s.Responder("D1"))
+        Dim suggestions As List(Of List(Of TTParticipant)) = s.CreateMergingSuggestions(Nothing)
+        Assert.Equal(2, suggestions.Single().Count) ' same user ID
+        Assert.True(s.MakeAnonymous())
+        Assert.False(s.MakeAnonymous())
+        Assert.True(s.Question(1).Anonymous)
+    End Sub
 End Class
