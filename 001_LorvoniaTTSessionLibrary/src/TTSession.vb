@@ -1129,14 +1129,16 @@ Public Class TTSession
         Return InternalAddResponder(sDeviceID, True, sFirstName, sLastName, sUserId, email)
     End Function
     ''' <summary>
-    ''' The device's responder, made when new (Nothing for an empty ID, or for a new device while
-    ''' new devices are not accepted); user data is stored when given.
+    ''' The device's responder, made when new (Nothing for an empty ID, for a new device while new
+    ''' devices are not accepted, or for a device off an enforced participant list); user data is
+    ''' stored when given.
     ''' </summary>
     Public Function InternalAddResponder(ByVal addId As String, ByVal hasUserData As Boolean, ByVal firstname As String, ByVal lastname As String, ByVal userid As String, ByVal email As String) As TTResponder
         If String.IsNullOrEmpty(addId) Then Return Nothing
         Dim r As TTResponder = Responder(addId)
         If r Is Nothing Then
             If Not _acceptNewDevices Then Return Nothing
+            If _participantList.EnforceParticipantList AndAlso _participantList.Participants(addId) Is Nothing Then Return Nothing
             r = New TTResponder(Me, addId)
             _responders.Add(addId, r)
             MakeDirty()

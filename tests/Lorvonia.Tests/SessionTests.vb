@@ -244,6 +244,9 @@ Public Class SessionTests
         Assert.Equal(50.0, s.AverageScore)
         Assert.Equal(1.5, s.AverageResponseCountPerResponder)
         Assert.True(s.HasResponses)
+        s.ParticipantList.EnforceParticipantList = True
+        Assert.Null(s.AddResponder("D4")) ' not on the enforced list
+        s.ParticipantList.EnforceParticipantList = False
         s.AcceptNewDevices = False
         Assert.Null(s.AddResponder("D3")) ' closed to new devices
         Assert.True(s.RemoveResponder("D1"))
