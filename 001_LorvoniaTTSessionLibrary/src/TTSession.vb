@@ -1942,36 +1942,19 @@ Public Class TTSession
             End Select
         Next
     End Sub
-    Private Shared Function EventParameters(ByVal e As XElement) As List(Of String)
-        Dim ps As XElement = e.Element(XMLTags.PARAMETERS)
-        If ps Is Nothing Then Return New List(Of String)
-        Return ps.Elements(XMLTags.PARAMETER).Select(Function(p) p.Value).ToList()
-    End Function
-    Private Shared Function EventTime(ByVal e As XElement) As Date
-        Dim s As String = Value(e, XMLTags.kDate)
-        If s Is Nothing Then Return Date.MinValue
-        Return XmlConvert.ToDateTime(s, XmlDateTimeSerializationMode.RoundtripKind)
-    End Function
-    ''' <summary>
-    ''' Reads SessionEvents: each Event with EventType, Date and Parameters/Parameter is made by
-    ''' TTSessionEvent.Create.
-    ''' </summary>
+    ''' <summary>Reads SessionEvents: each Event element (as TTSessionEvent.Save writes it) becomes its event.</summary>
     Public Sub LoadSessionEvents(ByVal srData As System.Xml.XmlReader)
         Dim x As XElement = ReadElement(srData)
         For Each e As XElement In x.Elements(XMLTags.kEvent)
-            Dim t As TTSessionEvent.SessionEventType
-            If Not [Enum].TryParse(If(Value(e, XMLTags.EVENT_TYPE), ""), t) Then t = TTSessionEvent.SessionEventType.LEGACY
-            Dim ev As TTSessionEvent = TryCast(TTSessionEvent.Create(t, EventParameters(e), EventTime(e)), TTSessionEvent)
+            Dim ev As TTSessionEvent = TryCast(TTSessionEvent.Load(ReaderOf(e)), TTSessionEvent)
             If ev IsNot Nothing Then TTSessionEvents.Add(ev)
         Next
     End Sub
-    ''' <summary>Reads ParticipantEvents: as session events, with the DeviceID of each event.</summary>
+    ''' <summary>Reads ParticipantEvents: each Event element (with its DeviceID) becomes its event.</summary>
     Public Sub LoadParticipantEvents(ByVal srData As System.Xml.XmlReader)
         Dim x As XElement = ReadElement(srData)
         For Each e As XElement In x.Elements(XMLTags.kEvent)
-            Dim t As TTParticipantEvent.ParticipantEventType
-            If Not [Enum].TryParse(If(Value(e, XMLTags.EVENT_TYPE), ""), t) Then t = TTParticipantEvent.ParticipantEventType.LEGACY
-            Dim ev As TTParticipantEvent = TryCast(TTParticipantEvent.Create(t, Value(e, XMLTags.kDeviceID), EventParameters(e), EventTime(e)), TTParticipantEvent)
+            Dim ev As TTParticipantEvent = TryCast(TTParticipantEvent.Load(ReaderOf(e)), TTParticipantEvent)
             If ev IsNot Nothing Then TTParticipantEvents.Add(ev)
         Next
     End Sub

@@ -332,6 +332,10 @@ Public Class SessionTests
         s.AddRankingData(rank)
         s.AddAttendance().Name = "Monday"
         s.AddFeedback(New TTMessage("UserFeedback", "D1", "too fast"))
+        Dim started As TTEvents.ITTEvent = TTEvents.TTSessionEvent.Create(TTEvents.TTSessionEvent.SessionEventType.SLIDESHOW_STARTED, Nothing, T0)
+        s.AddEvent(started)
+        Dim joined As TTEvents.ITTEvent = TTEvents.TTParticipantEvent.Create(TTEvents.TTParticipantEvent.ParticipantEventType.JOINED_SESSION, "D1", Nothing, T0)
+        s.AddEvent(joined)
         Dim saved As Boolean = False
         AddHandler session.SaveState, Sub(dirty) saved = Not dirty
         Dim data As MemoryStream = s.Save()
@@ -361,6 +365,9 @@ Public Class SessionTests
         Assert.Equal(1.5, l.FetchRankingData(rank.ID).Items(0).X)
         Assert.Equal("Monday", l.Attendance(0).Name)
         Assert.Equal("too fast", l.UserFeedBack.Single().Message)
+        Assert.Equal(TTEvents.TTSessionEvent.SessionEventType.SLIDESHOW_STARTED, l.TTSessionEvents.Single().EventType)
+        Assert.Equal(T0, l.TTSessionEvents.Single().TimeStamp)
+        Assert.Equal("D1", l.TTParticipantEvents.Single().DeviceID)
         Assert.False(l.IsDirty)
 
         Dim errors As New List(Of TTSessionCode)
@@ -369,6 +376,10 @@ Public Class SessionTests
         Assert.False(l.Load(New MemoryStream(Text.Encoding.UTF8.GetBytes("not a file")), Nothing))
         Assert.Equal(New TTSessionCode() {TTSessionCode.NotSessionFile, TTSessionCode.NotSessionFile}, errors.ToArray())
         Assert.Equal(2, l.QuestionCount) ' a failed load leaves the session as it was
+        Dim legacy As String = "<Session><Events><Event><Description>Began</Description><Date>2026-01-02</Date><Time>10:00:00</Time></Event></Events></Session>"
+        Assert.True(l.Load(New MemoryStream(Text.Encoding.UTF8.GetBytes(legacy)), Nothing))
+        Assert.Equal("Began", l.TTSessionEvents.Single().GetDescription())
+        Assert.Equal(New DateTime(2026, 1, 2, 10, 0, 0), l.TTSessionEvents.Single().TimeStamp)
     End Sub
 
     <Fact>
