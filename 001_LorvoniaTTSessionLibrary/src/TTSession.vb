@@ -1669,8 +1669,7 @@ Public Class TTSession
     Public Sub SaveMessages(ByRef xWriter As System.Xml.XmlWriter)
         xWriter.WriteStartElement(XMLTags.kFeedback)
         For Each m As TTMessage In _userFeedBack
-            Dim o As Object = m
-            o.Save(xWriter)
+            m.Save(xWriter)
         Next
         xWriter.WriteEndElement()
     End Sub
@@ -1982,9 +1981,9 @@ Public Class TTSession
     Public Sub LoadFeedback(ByVal srData As System.Xml.XmlReader)
         Dim x As XElement = ReadElement(srData)
         For Each m As XElement In x.Elements()
-            Dim o As Object = New TTMessage()
-            o.Load(ReaderOf(m))
-            _userFeedBack.Add(CType(o, TTMessage))
+            Dim msg As New TTMessage()
+            msg.Load(ReaderOf(m))
+            _userFeedBack.Add(msg)
         Next
     End Sub
     ''' <summary>Reads a Messages section (messages sent through the session) into the feedback.</summary>
@@ -2169,9 +2168,8 @@ Public Class TTSession
     ''' <summary>Messages sent from or to the original device now name the new device.</summary>
     Public Sub MergeMessages(ByRef originalParticipantDevice As String, ByRef newParticipantDevice As String)
         For Each m As TTMessage In _userFeedBack
-            Dim o As Object = m
-            If o.SourceDeviceID = originalParticipantDevice Then o.SourceDeviceID = newParticipantDevice
-            If o.RecipientDeviceID = originalParticipantDevice Then o.RecipientDeviceID = newParticipantDevice
+            If m.SourceDeviceID = originalParticipantDevice Then m.SourceDeviceID = newParticipantDevice
+            If m.RecipientDeviceID = originalParticipantDevice Then m.RecipientDeviceID = newParticipantDevice
         Next
         MakeDirty()
     End Sub
