@@ -75,13 +75,6 @@ Public Class TTParticipant
         _values(newHeader) = v
     End Sub
 
-    ''' <summary>The header names this participant has a value under.</summary>
-    Public ReadOnly Property ValueNames() As IEnumerable(Of String)
-        Get
-            Return _values.Keys.ToList()
-        End Get
-    End Property
-
     Public Property FirstName() As String
         Get
             Return Value(TTParticipantList.FIRST_NAME)
@@ -253,7 +246,9 @@ Public Class TTParticipant
             If session Is Nothing Then Return result
             For Each d As String In DeviceIDs
                 Dim r As TTResponder = session.Responder(d)
-                If r IsNot Nothing Then result.Add(r)
+                If r Is Nothing Then Continue For
+                r.AttachSession(session)
+                result.Add(r)
             Next
             Return result
         End Get
