@@ -244,6 +244,9 @@ Public Class SessionTests
         Assert.Equal(50.0, s.AverageScore)
         Assert.Equal(1.5, s.AverageResponseCountPerResponder)
         Assert.True(s.HasResponses)
+        s.ParticipantList.EnforceParticipantList = True
+        Assert.Null(s.AddResponder("D4")) ' not on the enforced list
+        s.ParticipantList.EnforceParticipantList = False
         s.AcceptNewDevices = False
         Assert.Null(s.AddResponder("D3")) ' closed to new devices
         Assert.True(s.RemoveResponder("D1"))
@@ -329,6 +332,10 @@ Public Class SessionTests
         s.AddRankingData(rank)
         s.AddAttendance().Name = "Monday"
         s.AddFeedback(New TTMessage("UserFeedback", "D1", "too fast"))
+        Dim started As TTEvents.ITTEvent = TTEvents.TTSessionEvent.Create(TTEvents.TTSessionEvent.SessionEventType.SLIDESHOW_STARTED, Nothing, T0)
+        s.AddEvent(started)
+        Dim joined As TTEvents.ITTEvent = TTEvents.TTParticipantEvent.Create(TTEvents.TTParticipantEvent.ParticipantEventType.JOINED_SESSION, "D1", Nothing, T0)
+        s.AddEvent(joined)
         Dim saved As Boolean = False
         AddHandler session.SaveState, Sub(dirty) saved = Not dirty
         Dim data As MemoryStream = s.Save()
@@ -358,6 +365,9 @@ Public Class SessionTests
         Assert.Equal(1.5, l.FetchRankingData(rank.ID).Items(0).X)
         Assert.Equal("Monday", l.Attendance(0).Name)
         Assert.Equal("too fast", l.UserFeedBack.Single().Message)
+        Assert.Equal(TTEvents.TTSessionEvent.SessionEventType.SLIDESHOW_STARTED, l.TTSessionEvents.Single().EventType)
+        Assert.Equal(T0, l.TTSessionEvents.Single().TimeStamp)
+        Assert.Equal("D1", l.TTParticipantEvents.Single().DeviceID)
         Assert.False(l.IsDirty)
 
         Dim errors As New List(Of TTSessionCode)
@@ -366,5 +376,81 @@ Public Class SessionTests
         Assert.False(l.Load(New MemoryStream(Text.Encoding.UTF8.GetBytes("not a file")), Nothing))
         Assert.Equal(New TTSessionCode() {TTSessionCode.NotSessionFile, TTSessionCode.NotSessionFile}, errors.ToArray())
         Assert.Equal(2, l.QuestionCount) ' a failed load leaves the session as it was
+        Dim legacy As String = "<Session><Events><Event><Description>Began</Description><Date>2026-01-02</Date><Time>10:00:00</Time></Event></Events></Session>"
+        Assert.True(l.Load(New MemoryStream(Text.Encoding.UTF8.GetBytes(legacy)), Nothing))
+        Assert.Equal("Began", l.TTSessionEvents.Single().GetDescription())
+        Assert.Equal(New DateTime(2026, 1, 2, 10, 0, 0), l.TTSessionEvents.Single().TimeStamp)
+    End Sub
+
+    <Fact>
+    Public Sub FeedbackAttendanceRankingAndHtml()
+        Dim s As TTSession_Accessor = Nothing
+        Dim session As TTSession = NewSession(s)
+        Dim fb As New List(Of TTMessage)
+        AddHandler session.FeedbackAdded, Sub(m) fb.Add(m)
+        Dim msg As New TTMessage("UserFeedback", "D1", "hi")
+        s.AddFeedback(msg)
+        Assert.Same(msg, fb.Single())
+        Assert.Equal(1, s.UserSubmittedFeedbackCount)
+        s.ResetUserFeedback()
+        Assert.Equal(0, s.UserSubmittedFeedbackCount)
+        Assert.Single(s.UserFeedBack)
+        Dim poll As TTAttendance = s.AddAttendance()
+        poll.DidAttend("D1") = True
+        Assert.Equal(1, s.AttendanceCount())
+        Dim d1 As String = "D1", d5 As String = "D5"
+        s.MergeAttendancePolls(d1, d5)
+        s.MergeMessages(d1, d5)
+        Assert.True(poll.DidAttend("D5"))
+        Assert.False(poll.DidAttend("D1"))
+        Assert.Equal("D5", msg.SourceDeviceID)
+        Dim rank As New TTRankingData()
+        Assert.True(s.AddRankingData(rank))
+        Assert.False(s.AddRankingData(rank)) ' one entry a GUID
+        Assert.Same(rank, s.FetchRankingData(rank.ID))
+        Assert.True(s.RemoveRankingData(rank.ID))
+        Assert.False(s.RemoveRankingData(rank.ID))
+        s.WorkingDirectory = Path.Combine(Path.GetTempPath(), "w")
+        Dim full As String = s.ProcessHTMLForFullPath("<img src=""a.png""><a href=""http://x.org/y"">")
+        Assert.Contains("src=""" & Path.Combine(Path.GetTempPath(), "w", "a.png") & """", full)
+        Assert.Contains("href=""http://x.org/y""", full)
+        Assert.Equal("<img src=""a.png"">", s.ProcessHTMLForResponseWare("<img src=""C:\media\a.png"">"))
+    End Sub
+
+    <Fact>
+    Public Sub CopiesParticipantListsAndMergingSuggestions()
+        Dim s As TTSession_Accessor = Nothing
+        Dim session As TTSession = TwoQuestionSession(s)
+        s.Question(0).AddResponse("D1", "1", T0)
+        s.Question(0).AddResponse("D2", "1", T0)
+        Dim copy As TTSession = s.CopySession()
+        Assert.NotSame(session, copy)
+        Assert.Equal(2, copy.QuestionCount)
+        Assert.NotNull(copy.Question(0).Responses("D1"))
+        Dim extracted As TTSession = s.ExtractQuestionList(Path.Combine(Path.GetTempPath(), "extract-" & Guid.NewGuid().ToString("N")))
+        Assert.Equal(2, extracted.QuestionCount)
+        Assert.Equal(0, extracted.Question(0).ResponseCount)
+        Assert.Equal(TTSessionType.QuestionList, extracted.SessionType)
+        Assert.Equal(session.SessionID, extracted.RepositoryID)
+
+        Dim list As New TTParticipantList()
+        For Each d As String In {"D7", "D2"}
+            Dim p As TTParticipant = list.AddParticipant()
+            p.DeviceID = d
+            p.UserID = "u1"
+        Next
+        Dim changed As Integer = 0
+        AddHandler session.ParticipantListChanged, Sub() changed += 1
+        Assert.False(s.ApplyParticipantList(Nothing, Nothing, False))
+        Assert.True(s.ApplyParticipantList(list, New SortedList(Of String, String) From {{"D1", "D7"}}, False))
+        Assert.Equal(1, changed)
+        Assert.Same(list, s.ParticipantList)
+        Assert.NotNull(s.Question(0).Responses("D7")) ' D1 is now D7
+        Assert.Null(s.Responder("D1"))
+        Dim suggestions As List(Of List(Of TTParticipant)) = s.CreateMergingSuggestions(Nothing)
+        Assert.Equal(2, suggestions.Single().Count) ' same user ID
+        Assert.True(s.MakeAnonymous())
+        Assert.False(s.MakeAnonymous())
+        Assert.True(s.Question(1).Anonymous)
     End Sub
 End Class
