@@ -1129,14 +1129,16 @@ Public Class TTSession
         Return InternalAddResponder(sDeviceID, True, sFirstName, sLastName, sUserId, email)
     End Function
     ''' <summary>
-    ''' The device's responder, made when new (Nothing for an empty ID, or for a new device while
-    ''' new devices are not accepted); user data is stored when given.
+    ''' The device's responder, made when new (Nothing for an empty ID, for a new device while new
+    ''' devices are not accepted, or for a device off an enforced participant list); user data is
+    ''' stored when given.
     ''' </summary>
     Public Function InternalAddResponder(ByVal addId As String, ByVal hasUserData As Boolean, ByVal firstname As String, ByVal lastname As String, ByVal userid As String, ByVal email As String) As TTResponder
         If String.IsNullOrEmpty(addId) Then Return Nothing
         Dim r As TTResponder = Responder(addId)
         If r Is Nothing Then
             If Not _acceptNewDevices Then Return Nothing
+            If _participantList.EnforceParticipantList AndAlso _participantList.Participants(addId) Is Nothing Then Return Nothing
             r = New TTResponder(Me, addId)
             _responders.Add(addId, r)
             MakeDirty()
@@ -1667,8 +1669,7 @@ Public Class TTSession
     Public Sub SaveMessages(ByRef xWriter As System.Xml.XmlWriter)
         xWriter.WriteStartElement(XMLTags.kFeedback)
         For Each m As TTMessage In _userFeedBack
-            Dim o As Object = m
-            o.Save(xWriter)
+            m.Save(xWriter)
         Next
         xWriter.WriteEndElement()
     End Sub
@@ -1940,36 +1941,19 @@ Public Class TTSession
             End Select
         Next
     End Sub
-    Private Shared Function EventParameters(ByVal e As XElement) As List(Of String)
-        Dim ps As XElement = e.Element(XMLTags.PARAMETERS)
-        If ps Is Nothing Then Return New List(Of String)
-        Return ps.Elements(XMLTags.PARAMETER).Select(Function(p) p.Value).ToList()
-    End Function
-    Private Shared Function EventTime(ByVal e As XElement) As Date
-        Dim s As String = Value(e, XMLTags.kDate)
-        If s Is Nothing Then Return Date.MinValue
-        Return XmlConvert.ToDateTime(s, XmlDateTimeSerializationMode.RoundtripKind)
-    End Function
-    ''' <summary>
-    ''' Reads SessionEvents: each Event with EventType, Date and Parameters/Parameter is made by
-    ''' TTSessionEvent.Create.
-    ''' </summary>
+    ''' <summary>Reads SessionEvents: each Event element (as TTSessionEvent.Save writes it) becomes its event.</summary>
     Public Sub LoadSessionEvents(ByVal srData As System.Xml.XmlReader)
         Dim x As XElement = ReadElement(srData)
         For Each e As XElement In x.Elements(XMLTags.kEvent)
-            Dim t As TTSessionEvent.SessionEventType
-            If Not [Enum].TryParse(If(Value(e, XMLTags.EVENT_TYPE), ""), t) Then t = TTSessionEvent.SessionEventType.LEGACY
-            Dim ev As TTSessionEvent = TryCast(TTSessionEvent.Create(t, EventParameters(e), EventTime(e)), TTSessionEvent)
+            Dim ev As TTSessionEvent = TryCast(TTSessionEvent.Load(ReaderOf(e)), TTSessionEvent)
             If ev IsNot Nothing Then TTSessionEvents.Add(ev)
         Next
     End Sub
-    ''' <summary>Reads ParticipantEvents: as session events, with the DeviceID of each event.</summary>
+    ''' <summary>Reads ParticipantEvents: each Event element (with its DeviceID) becomes its event.</summary>
     Public Sub LoadParticipantEvents(ByVal srData As System.Xml.XmlReader)
         Dim x As XElement = ReadElement(srData)
         For Each e As XElement In x.Elements(XMLTags.kEvent)
-            Dim t As TTParticipantEvent.ParticipantEventType
-            If Not [Enum].TryParse(If(Value(e, XMLTags.EVENT_TYPE), ""), t) Then t = TTParticipantEvent.ParticipantEventType.LEGACY
-            Dim ev As TTParticipantEvent = TryCast(TTParticipantEvent.Create(t, Value(e, XMLTags.kDeviceID), EventParameters(e), EventTime(e)), TTParticipantEvent)
+            Dim ev As TTParticipantEvent = TryCast(TTParticipantEvent.Load(ReaderOf(e)), TTParticipantEvent)
             If ev IsNot Nothing Then TTParticipantEvents.Add(ev)
         Next
     End Sub
@@ -1997,9 +1981,9 @@ Public Class TTSession
     Public Sub LoadFeedback(ByVal srData As System.Xml.XmlReader)
         Dim x As XElement = ReadElement(srData)
         For Each m As XElement In x.Elements()
-            Dim o As Object = New TTMessage()
-            o.Load(ReaderOf(m))
-            _userFeedBack.Add(CType(o, TTMessage))
+            Dim msg As New TTMessage()
+            msg.Load(ReaderOf(m))
+            _userFeedBack.Add(msg)
         Next
     End Sub
     ''' <summary>Reads a Messages section (messages sent through the session) into the feedback.</summary>
@@ -2184,9 +2168,8 @@ Public Class TTSession
     ''' <summary>Messages sent from or to the original device now name the new device.</summary>
     Public Sub MergeMessages(ByRef originalParticipantDevice As String, ByRef newParticipantDevice As String)
         For Each m As TTMessage In _userFeedBack
-            Dim o As Object = m
-            If o.SourceDeviceID = originalParticipantDevice Then o.SourceDeviceID = newParticipantDevice
-            If o.RecipientDeviceID = originalParticipantDevice Then o.RecipientDeviceID = newParticipantDevice
+            If m.SourceDeviceID = originalParticipantDevice Then m.SourceDeviceID = newParticipantDevice
+            If m.RecipientDeviceID = originalParticipantDevice Then m.RecipientDeviceID = newParticipantDevice
         Next
         MakeDirty()
     End Sub
