@@ -105,7 +105,7 @@ Public Class HotSpotQuestion
     End Function
     ''' <summary>One result per region (1, 2, ...) and one for points outside them, each with its points.</summary>
     Public Overrides Function GetResults(ByVal participants As ICollection(Of TTParticipant)) As TTResults
-        Dim given As List(Of TTResponse) = If(participants Is Nothing, MyBase.Responses.ToList(), GetRestrictedResponseSet(participants))
+        Dim given As List(Of TTResponse) = GetRestrictedResponseSet(participants)
         Dim results As New TTResults()
         Dim list As New List(Of TTResult)
         For i As Integer = 0 To _areas.Count

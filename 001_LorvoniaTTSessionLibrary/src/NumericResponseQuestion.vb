@@ -106,7 +106,7 @@ Public Class NumericResponseQuestion
     End Function
     ''' <summary>One result per value given, sorted by value, with mean, median, variance and deviation.</summary>
     Public Overrides Function GetResults(ByVal participants As ICollection(Of TTParticipant)) As TTResults
-        Dim given As List(Of TTResponse) = If(participants Is Nothing, MyBase.Responses.ToList(), GetRestrictedResponseSet(participants))
+        Dim given As List(Of TTResponse) = GetRestrictedResponseSet(participants)
         Dim values As List(Of Double) = given.Select(Function(r) GetKeywordValue(r)).Where(Function(d) Not Double.IsNaN(d)).OrderBy(Function(d) d).ToList()
         Dim results As New TTResults()
         Dim correct As Integer = 0

@@ -29,7 +29,7 @@ Public Class UnknownQuestion
     Private _nodeName As String = UNKNOWN
     Public Overrides Function AddResponse(ByVal deviceID As String, ByVal response As String, ByVal timeStamp As DateTime) As TTResponse
         Dim r As TTResponse = MyBase.AddResponse(deviceID, response, timeStamp)
-        r.State = TTValueType.NoValue
+        If r IsNot Nothing Then r.State = TTValueType.NoValue
         Return r
     End Function
     Public Overrides Function GetResults() As TTResults

@@ -2,6 +2,8 @@ Imports System.IO
 Imports Lorvonia.Repository
 Imports Lorvonia.TTSessionLibrary
 
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Lorvonia.Tests")>
+
 ''' <summary>
 ''' The program's start: loads a session file with the library's own loading, then exports it to
 ''' RTF or opens the hot-spot editor on one of its questions and saves the session after Save.

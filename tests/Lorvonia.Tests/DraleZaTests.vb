@@ -48,3 +48,46 @@ Public Class DraleZaTests
         Assert.Contains(messages, Function(m) m.Contains("quiz"))
     End Sub
 End Class
+
+Public Class HotSpotEditorTests
+    <Fact>
+    Public Sub SaveWritesImageAndRegionsBackAndScores()
+        Dim q As New HotSpotQuestion()
+        q.SaveHotSpotImage(New Drawing.Bitmap(200, 100))
+        q.AddResponse("101", "100,50", Date.Now)
+        Using editor As New frmHotSpotEditor(q, False)
+            editor.Show()
+            editor.btnAddSpot.PerformClick()
+            Assert.Equal(1, editor.hotSpotCanvas.Areas.Shapes.Count)
+            Assert.True(editor.hotSpotCanvas.HandleKeyDown(editor, Windows.Forms.Keys.Right, True, False, False))
+            editor.btnSave.PerformClick()
+            Assert.Equal(Windows.Forms.DialogResult.OK, editor.DialogResult)
+        End Using
+        Assert.Single(q.Areas)
+        Assert.Single(q.Areas(0).Shapes)
+        Assert.Equal(200, q.LoadHotSpotImage().Width)
+        Assert.True(q.Responses("101").Points > 0)
+    End Sub
+
+    <Fact>
+    Public Sub ClearedRegionsLeaveTheQuestionWithoutAreasAndOversizedImagesBecomeJpeg()
+        Dim q As New HotSpotQuestion()
+        Using editor As New frmHotSpotEditor(q, True)
+            editor.Show()
+            Assert.False(editor.btnChangeImage.Visible)
+            editor.btnAddSpot.PerformClick()
+            editor.btnClearSpots.PerformClick()
+            Assert.Equal(0, editor.hotSpotCanvas.Areas.Shapes.Count)
+            editor.btnSave.PerformClick()
+        End Using
+        Assert.Empty(q.Areas)
+        Dim noise As New Drawing.Bitmap(900, 900)
+        Dim rnd As New Random(1)
+        For x As Integer = 0 To 899
+            For y As Integer = 0 To 899
+                noise.SetPixel(x, y, Drawing.Color.FromArgb(rnd.Next(256), rnd.Next(256), rnd.Next(256)))
+            Next
+        Next
+        Assert.True(HotSpotQuestion.CompressImage(noise).RawFormat.Equals(Drawing.Imaging.ImageFormat.Jpeg))
+    End Sub
+End Class
