@@ -27,6 +27,8 @@ Module Program
             receiver.Send(parts(0), parts(1))
         Next
         TTResponseWare.ControlModule.m_oShowbar.EndPolling()
+        ' Results count only the responses within the session's licensed seats.
+        Console.WriteLine("responses: " & session.CurrentQuestion.ResponseCount & ", seats: " & session.SeatCount)
         For Each r As TTResult In session.CurrentQuestion.GetResults().Results
             Console.WriteLine(r.Name & ": " & r.Count)
         Next
