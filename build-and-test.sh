@@ -13,7 +13,7 @@ dotnet build Lorvonia.sln -c Release -nologo -v q 2>&1 | grep -E "error|Warn|Err
 runner=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472" -name xunit.console.exe | head -n 1)
 passed=0; failed=0; rc=0
 for dll in tests/*/bin/Release/net48/*.Tests.dll; do
-  out=$(xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none 2>&1); r=$?
+  out=$(xvfb-run -a -s "-screen 0 1280x1024x24 -noreset" mono "$runner" "$dll" -noshadow -parallel none -appdomains denied 2>&1); r=$?
   echo "$out" | grep -vE "^\s*$" | tail -n 40
   line=$(echo "$out" | grep -E "Total: [0-9]+" | tail -n 1)
   t=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/'); f=$(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/')
