@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Text.RegularExpressions
 Imports DraleZa
 
 Public Class DraleZaTests
@@ -46,6 +47,30 @@ Public Class DraleZaTests
         Assert.Contains("ANS: 3.14", rtf)
         Assert.Contains("NARRBEGIN:Story", rtf)
         Assert.Contains(messages, Function(m) m.Contains("quiz"))
+    End Sub
+
+    <Fact>
+    Public Sub ExportRulesBulletsNarrativeOnceAndFailedQuestionStillNumbered()
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+        Dim s As New TTSession() With {.FileName = Path.Combine(dir, "rules.xml"), .WorkingDirectory = dir & Path.DirectorySeparatorChar}
+        Dim story As New TTNarrative() With {.Title = "Story", .HTML = "<p>Told once</p>"}
+        s.AddNarrative(story)
+        For Each style As TTBulletStyle In {TTBulletStyle.NUMERIC_ZERO, TTBulletStyle.ALPHA_UPPER, TTBulletStyle.ROMAN_UPPER, TTBulletStyle.NUMERIC}
+            Dim q As MultiChoiceQuestion = CType(s.AddQuestion(TTQuestionType.SingleResponse), MultiChoiceQuestion)
+            q.Text = "Q " & style.ToString() : q.HTML = "<p>Q " & style.ToString() & "</p>" : q.BulletStyle = style
+            q.NarrativeGUID = story.GUID
+            q.AddAnswer("wrong", TTValueType.Incorrect) : q.AddAnswer("right", TTValueType.Correct)
+        Next
+        Dim rtfFile As String = Path.Combine(dir, "rules.rtf")
+        GemBoxRTFConverter.StartRTFExport(s, rtfFile)
+        Dim plain As String = Regex.Replace(File.ReadAllText(rtfFile), "\\[a-z0-9]+ ?|[{}]", "")
+        Assert.Single(Regex.Matches(plain, "NARRBEGIN:Story"))
+        Assert.Contains("ANS: 1", plain)
+        Assert.Contains("B. right", plain)
+        Assert.Contains("ANS: B", plain)
+        Assert.Contains("3. This question could not be exported.", plain)
+        Assert.Matches("4\.\s+Q NUMERIC\s", plain)
+        Assert.Contains("ANS: 2", plain)
     End Sub
 End Class
 
