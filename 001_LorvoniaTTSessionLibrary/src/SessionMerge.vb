@@ -21,6 +21,7 @@ Public Class SessionMerge
         _sourceSessions = If(sessions Is Nothing, New List(Of TTSession), sessions.ToList())
         _courseId = courseId
         takenDeviceIds = New SortedList(Of String, Integer)
+        _deviceMaps = _sourceSessions.Select(Function(s) New Dictionary(Of String, String)).ToList()
     End Sub
 
     Public ReadOnly Property CourseId() As Guid
@@ -40,7 +41,7 @@ Public Class SessionMerge
     Protected _sourceSessions As System.Collections.Generic.List(Of TTSession)
     Protected _tempPath As String
     ''' <summary>Per source session: its device ID -> the device ID it has in the merged session (when different).</summary>
-    Private _deviceMaps As New List(Of Dictionary(Of String, String))
+    Private _deviceMaps As List(Of Dictionary(Of String, String))
     Public takenDeviceIds As System.Collections.Generic.SortedList(Of String, Integer)
 
     ''' <summary>
