@@ -75,6 +75,13 @@ Public Class TTParticipant
         _values(newHeader) = v
     End Sub
 
+    ''' <summary>The header names this participant has a value under.</summary>
+    Public ReadOnly Property ValueNames() As IEnumerable(Of String)
+        Get
+            Return _values.Keys.ToList()
+        End Get
+    End Property
+
     Public Property FirstName() As String
         Get
             Return Value(TTParticipantList.FIRST_NAME)
