@@ -1685,6 +1685,14 @@ Public Class TTSession
             If Not String.IsNullOrEmpty(r.Email) Then xWriter.WriteAttributeString(XMLTags.DEVICE_EMAIL, r.Email)
             xWriter.WriteAttributeString(XMLTags.kTestState, r.TestState.ToString())
             If r.Version IsNot Nothing Then xWriter.WriteAttributeString(XMLTags.kVersion, r.Version.Code)
+            ' The polls this device checked in to, with its offset into each.
+            For Each poll As TTAttendance In AttendanceList()
+                If Not r.Attended(poll) Then Continue For
+                xWriter.WriteStartElement(XMLTags.ATTENDANCE_POLL)
+                xWriter.WriteAttributeString(XMLTags.kGUID, poll.Id)
+                xWriter.WriteAttributeString(XMLTags.kElapsed, XmlConvert.ToString(r.AttendanceOffset(poll)))
+                xWriter.WriteEndElement()
+            Next
             xWriter.WriteEndElement()
         Next
         xWriter.WriteEndElement()
@@ -2004,6 +2012,10 @@ Public Class TTSession
             If r IsNot Nothing AndAlso [Enum].TryParse(If(Value(e, XMLTags.kTestState), ""), state) Then r.TestState = state
             Dim v As TTVersion = Version(Value(e, XMLTags.kVersion))
             If r IsNot Nothing AndAlso v IsNot Nothing Then r.SetVersion(v)
+            If r Is Nothing Then Continue For
+            For Each poll As XElement In e.Elements(XMLTags.ATTENDANCE_POLL)
+                r.AttendanceOffset(Value(poll, XMLTags.kGUID)) = XmlConvert.ToInt64(Value(poll, XMLTags.kElapsed))
+            Next
         Next
         _acceptNewDevices = accept
     End Sub
