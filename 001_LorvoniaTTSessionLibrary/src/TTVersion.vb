@@ -15,7 +15,6 @@ Public Class TTVersion
     Implements ITTQuestionList
 
     Private _code As String = ""
-    Private ReadOnly _baseOf As New Dictionary(Of TTVersionedQuestion, TTQuestion)
 
     Public Sub New()
         Me.New(Nothing, "")
@@ -191,7 +190,7 @@ Public Class TTVersion
     ''' <summary>The versioned question whose session question has this GUID (Nothing if none).</summary>
     Public ReadOnly Property TTQuestion(ByVal key As String) As ITTQuestion Implements ITTQuestionList.Question
         Get
-            Dim vq As TTVersionedQuestion = _questions.FirstOrDefault(Function(q) BaseOf(q) IsNot Nothing AndAlso String.Equals(BaseOf(q).GUID.ToString(), key, StringComparison.OrdinalIgnoreCase))
+            Dim vq As TTVersionedQuestion = _questions.FirstOrDefault(Function(q) q.Base IsNot Nothing AndAlso String.Equals(q.Base.GUID.ToString(), key, StringComparison.OrdinalIgnoreCase))
             Return If(vq Is Nothing, Nothing, DirectCast(CObj(vq), ITTQuestion))
         End Get
     End Property
@@ -209,15 +208,7 @@ Public Class TTVersion
         If question Is Nothing Then Throw New ArgumentNullException("question")
         Dim existing As Integer = IndexOf(question)
         If existing >= 0 Then Return _questions(existing)
-        Dim vq As TTVersionedQuestion
-        If TypeOf question Is MultiChoiceQuestion Then
-            Dim mc As New TTVersionedMultiChoiceQuestion()
-            mc.multichoiceBase = DirectCast(question, MultiChoiceQuestion)
-            vq = mc
-        Else
-            vq = New TTVersionedQuestion()
-        End If
-        _baseOf(vq) = question
+        Dim vq As TTVersionedQuestion = TTVersionedQuestion.Create(question, Me)
         _questions.Add(vq)
         MakeDirty()
         Return vq
@@ -226,6 +217,7 @@ Public Class TTVersion
     Public Function AddQuestion(ByVal question As TTVersionedQuestion) As TTVersionedQuestion
         If question Is Nothing Then Throw New ArgumentNullException("question")
         If Not _questions.Contains(question) Then
+            If question.Version Is Nothing Then question.Version = Me
             _questions.Add(question)
             MakeDirty()
         End If
@@ -248,7 +240,7 @@ Public Class TTVersion
 
     Public Function ContainsQuestion(ByVal question As ITTQuestion) As Boolean Implements ITTQuestionList.ContainsQuestion
         If question Is Nothing Then Return False
-        Return _questions.Any(Function(q) CObj(q) Is question OrElse CObj(BaseOf(q)) Is question)
+        Return _questions.Any(Function(q) CObj(q) Is question OrElse CObj(q.Base) Is question)
     End Function
 
     ''' <summary>The session's participant-list demographics (the version has the same participants).</summary>
@@ -264,7 +256,7 @@ Public Class TTVersion
     ''' <summary>Place of a session question in this version (-1 if not in it).</summary>
     Public Function IndexOf(ByVal question As TTQuestion) As Integer
         For i As Integer = 0 To _questions.Count - 1
-            If BaseOf(_questions(i)) Is question Then Return i
+            If _questions(i).Base Is question Then Return i
         Next
         Return -1
     End Function
@@ -295,18 +287,9 @@ Public Class TTVersion
 
     ''' <summary>Reads one Question reference and adds that session question (with its answer map).</summary>
     Public Sub LoadQuestion(ByVal reader As XmlReader)
-        reader.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
         If _Session Is Nothing Then Throw New InvalidOperationException("A version finds its questions in its session, and it has none.")
-        Dim id As String = CStr(x.Attribute(XMLTags.kQuestionID))
-        If String.IsNullOrEmpty(id) Then Throw New XmlException("A version question without ID.")
-        Dim q As TTQuestion = _Session.FindQuestionByID(New Guid(id))
-        If q Is Nothing Then Return
-        Dim vq As TTVersionedQuestion = AddQuestion(q)
-        Dim map As XElement = x.Element(XMLTags.kAnswerMap)
-        If map IsNot Nothing AndAlso TypeOf vq Is TTVersionedMultiChoiceQuestion AndAlso map.Value <> "" Then
-            DirectCast(vq, TTVersionedMultiChoiceQuestion).MapAnswers(map.Value.Split(","c).Select(Function(s) XmlConvert.ToInt32(s)).ToArray())
-        End If
+        Dim vq As TTVersionedQuestion = TTVersionedQuestion.Load(reader, Me)
+        If vq IsNot Nothing AndAlso IndexOf(vq.Base) < 0 Then _questions.Add(vq)
     End Sub
 
     ''' <summary>Reads a Questions element of Question references.</summary>
@@ -373,15 +356,7 @@ Public Class TTVersion
     Public Sub SaveQuestions(ByRef xWriter As XmlWriter)
         xWriter.WriteStartElement(XMLTags.kQuestions)
         For Each vq As TTVersionedQuestion In _questions
-            Dim q As TTQuestion = BaseOf(vq)
-            If q Is Nothing Then Continue For
-            xWriter.WriteStartElement(XMLTags.kVersionQuestion)
-            xWriter.WriteAttributeString(XMLTags.kQuestionID, q.GUID.ToString())
-            Dim mc As TTVersionedMultiChoiceQuestion = TryCast(vq, TTVersionedMultiChoiceQuestion)
-            If mc IsNot Nothing AndAlso mc.AnswerMap IsNot Nothing Then
-                xWriter.WriteElementString(XMLTags.kAnswerMap, String.Join(",", mc.AnswerMap.Select(Function(i) XmlConvert.ToString(i))))
-            End If
-            xWriter.WriteEndElement()
+            If vq.Base IsNot Nothing Then vq.Save(xWriter)
         Next
         xWriter.WriteEndElement()
     End Sub
@@ -410,16 +385,8 @@ Public Class TTVersion
         _responders.Remove(responder)
     End Sub
 
-    ''' <summary>The session question a versioned question stands for.</summary>
-    Friend Function BaseOf(ByVal vq As TTVersionedQuestion) As TTQuestion
-        Dim q As TTQuestion = Nothing
-        If _baseOf.TryGetValue(vq, q) Then Return q
-        Dim mc As TTVersionedMultiChoiceQuestion = TryCast(vq, TTVersionedMultiChoiceQuestion)
-        Return If(mc Is Nothing, Nothing, mc.multichoiceBase)
-    End Function
-
     Private Function BaseQuestions() As IEnumerable(Of TTQuestion)
-        Return _questions.Select(Function(q) BaseOf(q)).Where(Function(q) q IsNot Nothing)
+        Return _questions.Select(Function(q) q.Base).Where(Function(q) q IsNot Nothing)
     End Function
 
     ''' <summary>A responder's points on the questions of this version.</summary>

@@ -191,6 +191,65 @@ Public Class MetadataTests
         Assert.Throws(Of ArgumentException)(Sub() t.Font("Colour") = "red")
     End Sub
 
+    <Fact>
+    Public Sub VersionSavesItsQuestionsAndAnswerOrderAndRandomizesUntilAnswered()
+        Dim s As New TTSession()
+        Dim mc As MultiChoiceQuestion = CType(s.AddQuestion(TTQuestionType.SingleResponse), MultiChoiceQuestion)
+        mc.AddAnswer("A", TTValueType.Correct, 5)
+        mc.AddAnswer("B")
+        mc.AddAnswer("C")
+        Dim essay As TTQuestion = s.AddQuestion(TTQuestionType.Essay)
+        Dim v As TTVersion = s.AddVersion("A")
+        Dim a As TTVersion_Accessor = TTVersion_Accessor.AttachShadow(v)
+        a.AddQuestion(essay)
+        CType(a.AddQuestion(mc), TTVersionedMultiChoiceQuestion).MapAnswers(New Integer() {2, 0, 1})
+        Assert.Same(s, a.BaseSession)
+        Assert.Equal(1, a.QuestionCountByType(TTQuestionType.Essay))
+        Assert.Equal(mc.MaxPoints + essay.MaxPoints, a.CalculatedPoints)
+        Dim loaded As TTVersion_Accessor = TTVersion_Accessor.AttachShadow(New TTVersion(s, ""))
+        loaded.Load(Xml(Sub(w) a.Save(w)))
+        Assert.Equal("A", loaded.Code)
+        Assert.Equal(0, loaded.IndexOf(essay))
+        Assert.Equal(1, loaded.IndexOf(mc))
+        Assert.Equal(New Integer() {2, 0, 1}, CType(loaded.Questions(1), TTVersionedMultiChoiceQuestion).AnswerMap)
+        ' answers are shuffled while nobody has answered on the version, then left alone
+        Assert.True(a.Randomize(False, True))
+        Assert.Equal(New Integer() {0, 1, 2}, CType(a.Questions(1), TTVersionedMultiChoiceQuestion).AnswerMap.OrderBy(Function(i) i).ToArray())
+        s.AddResponder("D1").SetVersion(v)
+        mc.AddResponse("D1", "1", DateTime.Now)
+        Assert.True(a.HasResponses)
+        Assert.Equal(1, a.Responders.Count())
+        Assert.False(a.Randomize(True, True))
+    End Sub
+
+    <Fact>
+    Public Sub MetadataTakesScoresFromTheSession()
+        Dim s As New TTSession()
+        s.Name = "Week 1"
+        Dim mc As MultiChoiceQuestion = CType(s.AddQuestion(TTQuestionType.SingleResponse), MultiChoiceQuestion)
+        mc.AddAnswer("A", TTValueType.Correct, 5)
+        mc.AddAnswer("B")
+        mc.AddResponse("D1", "1", DateTime.Now)
+        mc.AddResponse("D2", "2", DateTime.Now)
+        Dim md As New TTSessionMetaData()
+        Dim m As TTSessionMetaData_Accessor = TTSessionMetaData_Accessor.AttachShadow(md)
+        Dim known As New TTGradeEntry()
+        known.ParticipantID = "p1"
+        known.AssignedDevice = "D2"
+        m.AddGradeEntry(known)
+        m.Update(s)
+        Assert.Equal("Week 1", m.Name)
+        Assert.Equal(1, m.QuestionCount)
+        Assert.Equal(2, m.GradeEntryCount)
+        Assert.Equal(5.0, m.FindUnassignedGradeEntry("D1").CalculatedScore)
+        Assert.Equal(1, known.ResponseCount)
+        Assert.Equal(0.0, known.CalculatedScore)
+        Assert.Equal(2, m.ResponderCount)
+        ' no seats: no grade is shown or waits for upload
+        Assert.Equal(0, m.UpdateableScores)
+        Assert.Equal(0, m.ActiveParticipantsCount)
+    End Sub
+
     Private Class XMLTagsNames
         Public Const QuestionFont As String = "QuestionFont"
     End Class
