@@ -187,4 +187,25 @@ Public Class ResultsTests
         Assert.False(loaded.IsParticipationOverriden)
         Assert.False(loaded.IsLicensedInSession)
     End Sub
+    <Fact>
+    Public Sub SeatsGoToMasterListParticipantsWithoutTheirOwnLicence()
+        Dim list As New TTParticipantList()
+        Dim own As TTParticipant = list.AddParticipant()
+        own.Value(TTParticipantList.ACTIVE_LICENSE) = "true"
+        Dim seated As TTParticipant = list.AddParticipant()
+        Dim md As New TTSessionMetaData()
+        Dim m As TTSessionMetaData_Accessor = TTSessionMetaData_Accessor.AttachShadow(md)
+        Dim eOwn As TTGradeEntry = m.AddGradeEntry(own)
+        Dim eSeated As TTGradeEntry = m.AddGradeEntry(seated)
+        Dim offList As New TTGradeEntry()
+        offList.ParticipantID = "nobody"
+        m.AddGradeEntry(offList)
+        m.AllocateInstructorSeats(list, 1)
+        Assert.True(eOwn.IsLicensedInSession)
+        Assert.False(eOwn.UseInstructorLicense)
+        Assert.True(eSeated.UseInstructorLicense)
+        Assert.False(offList.IsLicensedInSession)
+        Assert.Equal(1, md.instructorSeatList.Count)
+        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() m.AllocateInstructorSeats(list, -1))
+    End Sub
 End Class
