@@ -65,7 +65,7 @@ Public Class TTQuestionGroup
     End Property
     Public ReadOnly Property QuestionCount() As Integer
         Get
-            Return _questions.Count
+            Return CurrentQuestions().Count
         End Get
     End Property
     Private _files As System.Collections.Generic.List(Of String)
@@ -80,14 +80,33 @@ Public Class TTQuestionGroup
         If Not _files.Contains(path, StringComparer.OrdinalIgnoreCase) Then _files.Add(path)
     End Sub
 
-    ''' <summary>Adds a question to the group once (the question's own Group is left to the question).</summary>
+    ''' <summary>Adds a question to the group once and makes the group the question's Group.</summary>
     Friend Sub AddQuestion(ByVal question As TTQuestion)
-        If question IsNot Nothing AndAlso Not _questions.Contains(question) Then _questions.Add(question)
+        If question Is Nothing Then Return
+        If Not _questions.Contains(question) Then _questions.Add(question)
+        question.Group = Me
     End Sub
 
+    ''' <summary>Takes a question out of the group (it then has no Group).</summary>
     Friend Sub RemoveQuestion(ByVal question As TTQuestion)
+        If question Is Nothing Then Return
         _questions.Remove(question)
+        If question.Group Is Me Then question.Group = Nothing
     End Sub
+
+    ''' <summary>
+    ''' The group's questions, brought in line with its session: a session question whose Group is
+    ''' this group belongs to it, one whose Group is another (or none) does not.
+    ''' </summary>
+    Private Function CurrentQuestions() As List(Of TTQuestion)
+        If _Session IsNot Nothing Then
+            For Each q As TTQuestion In _Session.Questions
+                If q.Group Is Me AndAlso Not _questions.Contains(q) Then _questions.Add(q)
+            Next
+            _questions.RemoveAll(Function(q) q.Group IsNot Me)
+        End If
+        Return _questions
+    End Function
 
     ''' <summary>Reads a QuestionGroup element (reader on its start tag, left after its end tag).</summary>
     Public Sub Load(ByVal reader As System.Xml.XmlReader)
@@ -171,7 +190,7 @@ Public Class TTQuestionGroup
 
     Public Sub SaveQuestions(ByVal xWriter As System.Xml.XmlWriter)
         xWriter.WriteStartElement(XMLTags.kQuestions)
-        For Each id As Guid In _questions.Select(Function(q) q.GUID).Concat(_unresolvedIDs)
+        For Each id As Guid In CurrentQuestions().Select(Function(q) q.GUID).Concat(_unresolvedIDs)
             xWriter.WriteStartElement(XMLTags.kQuestion)
             xWriter.WriteAttributeString(XMLTags.kGUID, id.ToString())
             xWriter.WriteEndElement()

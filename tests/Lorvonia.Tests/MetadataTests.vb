@@ -163,6 +163,23 @@ Public Class MetadataTests
     End Sub
 
     <Fact>
+    Public Sub QuestionGroupFindsItsQuestionsInTheSession()
+        Dim s As New TTSession()
+        Dim q As TTQuestion = s.AddQuestion(TTQuestionType.Essay)
+        s.AddQuestion(TTQuestionType.Essay)
+        Dim g As TTQuestionGroup = s.AddGroup()
+        q.Group = g
+        Dim a As TTQuestionGroup_Accessor = TTQuestionGroup_Accessor.AttachShadow(g)
+        Assert.Equal(1, a.QuestionCount)
+        Dim loaded As New TTQuestionGroup(s)
+        TTQuestionGroup_Accessor.AttachShadow(loaded).Load(Xml(Sub(w) a.Save(w)))
+        Assert.Equal(1, loaded.QuestionCount)
+        Assert.Same(loaded, q.Group)
+        ' the question went over to the loaded group, so it left the first one
+        Assert.Equal(0, a.QuestionCount)
+    End Sub
+
+    <Fact>
     Public Sub NarrativeAndTemplateSaveAndLoad()
         Dim n As New TTNarrative()
         n.Title = "Story"
