@@ -375,16 +375,6 @@ Public Class TTVersion
         Return _responders
     End Function
 
-    ''' <summary>Records a responder who takes this version (for TTResponder.SetVersion).</summary>
-    Friend Sub AddResponder(ByVal responder As TTResponder)
-        If responder IsNot Nothing AndAlso Not _responders.Contains(responder) Then _responders.Add(responder)
-    End Sub
-
-    ''' <summary>Forgets a responder (for TTResponder.ClearVersion).</summary>
-    Friend Sub RemoveResponder(ByVal responder As TTResponder)
-        _responders.Remove(responder)
-    End Sub
-
     Private Function BaseQuestions() As IEnumerable(Of TTQuestion)
         Return _questions.Select(Function(q) q.Base).Where(Function(q) q IsNot Nothing)
     End Function

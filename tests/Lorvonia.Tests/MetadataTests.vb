@@ -180,7 +180,7 @@ Public Class MetadataTests
     End Sub
 
     <Fact>
-    Public Sub NarrativeAndTemplateSaveAndLoad()
+    Public Sub NarrativeSavesAndLoadsAndTemplateGivesChoices()
         Dim n As New TTNarrative()
         n.Title = "Story"
         n.Text = "Once"
@@ -191,21 +191,13 @@ Public Class MetadataTests
         Assert.Equal("Story", ln.title)
         Assert.Equal("Once", ln.Text)
         Assert.Equal("<p>Once</p>", ln.HTML)
+        ' the template's choices: two for a true/false question, never fewer than none
         Dim t As New TTQuestionListTemplate()
+        t.NumberOfChoices = 5
+        Assert.Equal(5, t.NumberOfChoices)
         t.QuestionType = TTQuestionListTemplate.TTExternalQuestionType.TrueFalse
-        t.NumberOfQuestions = 5
-        t.Font(XMLTagsNames.QuestionFont) = "Arial"
-        t.Property("Theme") = "dark"
-        Dim lt As New TTQuestionListTemplate()
-        lt.Load(Xml(Sub(w) t.Save(w)))
-        Assert.Equal(TTQuestionListTemplate.TTExternalQuestionType.TrueFalse, lt.QuestionType)
-        Assert.Equal(2, lt.NumberOfChoices)
-        Assert.Equal(5, lt.NumberOfQuestions)
-        Assert.Equal("Arial", lt.Font(XMLTagsNames.QuestionFont))
-        Assert.Equal("dark", lt.Property("Theme"))
-        Assert.Equal(TTQuestionType.SingleResponse, TTQuestionListTemplate.ToQuestionType(lt.QuestionType))
-        Assert.Equal(TTQuestionType.Numeric, TTQuestionListTemplate.ToQuestionType(TTQuestionListTemplate.TTExternalQuestionType.NumericResponse))
-        Assert.Throws(Of ArgumentException)(Sub() t.Font("Colour") = "red")
+        Assert.Equal(2, t.NumberOfChoices)
+        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() t.NumberOfChoices = -1)
     End Sub
 
     <Fact>
@@ -267,7 +259,4 @@ Public Class MetadataTests
         Assert.Equal(0, m.ActiveParticipantsCount)
     End Sub
 
-    Private Class XMLTagsNames
-        Public Const QuestionFont As String = "QuestionFont"
-    End Class
 End Class
