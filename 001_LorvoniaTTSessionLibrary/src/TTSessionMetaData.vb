@@ -363,7 +363,7 @@ Public Class TTSessionMetaData
         If unassigned Is Nothing Then Throw New ArgumentNullException("unassigned")
         If participantEntry Is Nothing Then Throw New ArgumentNullException("participantEntry")
         If Not String.IsNullOrEmpty(unassigned.ParticipantID) Then Throw New ArgumentException("The entry is already assigned to a participant.", "unassigned")
-        AddGradeEntry(participantEntry)
+        participantEntry = AddGradeEntry(participantEntry)
         Dim seat As LicenseSeat = SeatOf(unassigned)
         RemoveEntry(unassigned)
         participantEntry.AssignedDevice = unassigned.AssignedDevice
