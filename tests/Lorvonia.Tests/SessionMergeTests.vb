@@ -182,5 +182,9 @@ Public Class SessionMergeTests
         m.MergeResponderAttendancePolls(r, nr, src, polls)
         Assert.False(nr.Attended(polls(0)))
         Assert.Equal(30L, nr.AttendanceOffset(polls(1)))
+        Dim reloaded As New TTSession()
+        Assert.True(reloaded.Load(target.Save(), Nothing))
+        Assert.Equal(30L, reloaded.Responder("N1").AttendanceOffset(polls(1).Id))
+        Assert.False(reloaded.Responder("N1").Attended(reloaded.Attendance(0)))
     End Sub
 End Class
