@@ -64,12 +64,16 @@ Public Class TTParticipant
         End Set
     End Property
 
-    ''' <summary>The header names this participant has a value under.</summary>
-    Public ReadOnly Property ValueNames() As IEnumerable(Of String)
-        Get
-            Return _values.Keys.ToList()
-        End Get
-    End Property
+    Friend Sub RemoveValue(ByVal header As String)
+        _values.Remove(header)
+    End Sub
+
+    Friend Sub RenameValue(ByVal oldHeader As String, ByVal newHeader As String)
+        Dim v As String = Nothing
+        If Not _values.TryGetValue(oldHeader, v) Then Return
+        _values.Remove(oldHeader)
+        _values(newHeader) = v
+    End Sub
 
     Public Property FirstName() As String
         Get
@@ -242,7 +246,9 @@ Public Class TTParticipant
             If session Is Nothing Then Return result
             For Each d As String In DeviceIDs
                 Dim r As TTResponder = session.Responder(d)
-                If r IsNot Nothing Then result.Add(r)
+                If r Is Nothing Then Continue For
+                r.AttachSession(session)
+                result.Add(r)
             Next
             Return result
         End Get
