@@ -56,6 +56,37 @@ Public Class ValueAndEventTests
     End Sub
 
     <Fact>
+    Public Sub AttendanceRecordsWhoAttendedThroughTheSession()
+        Dim session As New TTSession()
+        Dim people As New List(Of TTParticipant)
+        For Each id As String In {"D1", "D2", "D3"}
+            Dim p As TTParticipant = session.ParticipantList.AddParticipant()
+            p.DeviceID = id
+            people.Add(p)
+        Next
+        Dim poll = TTAttendance_Accessor.AttachShadow(session.AddAttendance())
+        poll("D1") = True
+        poll("D3") = True
+        poll("D3") = False
+        poll("D2") = False ' no responder is made to record an absence
+        Assert.True(poll("D1"))
+        Assert.False(poll("D2"))
+        Assert.Null(session.Responder("D2"))
+        Assert.False(poll("D3"))
+        Assert.Equal({people(0)}, poll.Attendees)
+        Assert.Equal({people(1), people(2)}, poll.Absentees)
+        ' Each poll keeps its own record; cancelling takes the poll's attendance back and ends it.
+        Dim other = TTAttendance_Accessor.AttachShadow(session.AddAttendance())
+        other("D3") = True
+        Assert.False(other("D1"))
+        poll.Cancel()
+        Assert.False(poll("D1"))
+        Assert.Empty(poll.Attendees)
+        Assert.False(poll.ClosePolling())
+        Assert.True(other("D3"))
+    End Sub
+
+    <Fact>
     Public Sub QuestionTypeCountsCountByTypeAndNumberSkipped()
         Dim counts = QuestionTypeCounts_Accessor.AttachShadow(New QuestionTypeCounts())
         counts.AddAccepted(TTQuestionType.SingleResponse)
