@@ -45,6 +45,7 @@ Public Class DraleZaTests
         Assert.Contains("Capital of France?", rtf)
         Assert.Contains("ANS: Paris", rtf)
         Assert.Contains("ANS: 3.14", rtf)
+        Assert.Matches("1\. ANS: b[^a-z].*2\. ANS: a[^a-z]", rtf.Replace(vbCr, "").Replace(vbLf, " "))
         Assert.Contains("NARRBEGIN:Story", rtf)
         Assert.Contains(messages, Function(m) m.Contains("quiz"))
     End Sub
