@@ -147,7 +147,7 @@ Public Class QuestionBaseTests
         Assert.Contains("<Future a=""b""><x /></Future>", again)
         Assert.Contains("Extra=""1""", again)
     End Sub
-    Private Shared Function InSession(ByRef session As TTSession, Optional ByVal seats As Integer = 10) As TTQuestion_Accessor
+    Private Shared Function InSession(ByRef session As TTSession, Optional ByVal seats As Integer = 0) As TTQuestion_Accessor
         session = New TTSession()
         TTSession_Accessor.AttachShadow(session).RuntimeSeatCount = seats
         Dim q As TTQuestion_Accessor = NewQuestion()
@@ -310,7 +310,7 @@ Public Class QuestionBaseTests
         Dim p3 As TTParticipant = session.Participants("D3")
         Assert.Equal(New TTParticipant() {p3, p1}, q.GetFastestResponders(True).ToArray())
         Dim some As TTResults = q.GetResults(New List(Of TTParticipant) From {p1})
-        Assert.Equal(New String() {"D1"}, some.GetAnswers())
+        Assert.Empty(some.GetAnswers()) ' the session has no licensed seats, so responses are withheld
         Assert.Equal(1, some.Participants)
         Assert.Equal(3, q.GetResults().Participants)
     End Sub

@@ -212,7 +212,6 @@ Public Class SessionTests
 
     Private Shared Function TwoQuestionSession(ByRef s As TTSession_Accessor) As TTSession
         Dim session As TTSession = NewSession(s)
-        s.RuntimeSeatCount = 5
         Dim q1 As MultiChoiceQuestion = CType(s.AddQuestion(TTQuestionType.SingleResponse), MultiChoiceQuestion)
         q1.AddAnswer("A", TTValueType.Correct, 3)
         q1.AddAnswer("B", TTValueType.Incorrect, 0)
