@@ -50,7 +50,7 @@ Public Class EssayQuestion
     End Sub
     Public Overrides Function LoadChild(ByVal reader As XmlReader) As Boolean
         If reader.LocalName <> XMLTags.kEssay Then Return MyBase.LoadChild(reader)
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         _correctValue = XmlConvert.ToDouble(If(CStr(x.Attribute(XMLTags.kCorrectValue)), "0"))
         Return True
     End Function

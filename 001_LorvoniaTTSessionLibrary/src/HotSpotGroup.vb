@@ -30,16 +30,14 @@ Public Class HotSpotGroup
     End Sub
     ''' <summary>Reads a Group element (reader on its start tag); shapes of unknown kinds are skipped.</summary>
     Public Sub Load(ByVal reader As XmlReader)
-        reader.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         _shapes.Clear()
         Dim shapes As XElement = x.Element(XMLTags.kShapes)
         If shapes Is Nothing Then Return
         For Each e As XElement In shapes.Elements()
             If e.Name.LocalName = XMLTags.kRectangle Then
                 Dim r As New HotSpotRectangle()
-                Dim sr As XmlReader = e.CreateReader()
-                sr.MoveToContent()
+                Dim sr As XmlReader = XMLMethods.ElementReader(e)
                 r.Load(sr)
                 _shapes.Add(r)
             End If

@@ -136,7 +136,7 @@ Public Class HotSpotQuestion
     End Function
     Public Overrides Function LoadChild(ByVal reader As XmlReader) As Boolean
         If reader.LocalName <> XMLTags.kHotSpot Then Return MyBase.LoadChild(reader)
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         Dim img As XElement = x.Element(XMLTags.kHotSpotImage)
         _imageData = If(img Is Nothing OrElse img.Value.Length = 0, Nothing, Convert.FromBase64String(img.Value))
         _areas.Clear()
@@ -144,8 +144,7 @@ Public Class HotSpotQuestion
         If areas IsNot Nothing Then
             For Each g As XElement In areas.Elements(XMLTags.kGroup)
                 Dim group As New HotSpotGroup()
-                Dim gr As XmlReader = g.CreateReader()
-                gr.MoveToContent()
+                Dim gr As XmlReader = XMLMethods.ElementReader(g)
                 group.Load(gr)
                 _areas.Add(group)
             Next

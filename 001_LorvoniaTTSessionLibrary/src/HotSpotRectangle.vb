@@ -24,8 +24,7 @@ Public Class HotSpotRectangle
         xWriter.WriteEndElement()
     End Sub
     Public Sub Load(ByVal srData As XmlReader) Implements HotSpotShape.Load
-        srData.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         Dim edge = Function(name As String) XmlConvert.ToSingle(If(CStr(x.Attribute(name)), "0"))
         Bounds = RectangleF.FromLTRB(edge(XMLTags.kLeft), edge(XMLTags.kTop), edge(XMLTags.kRight), edge(XMLTags.kBottom))
     End Sub

@@ -202,7 +202,7 @@ Public Class M2MQuestion
             Return True
         End If
         If reader.LocalName <> XMLTags.kM2M Then Return MyBase.LoadChild(reader)
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         _periodLength = XmlConvert.ToInt32(If(CStr(x.Attribute(XMLTags.kPeriodLength)), "1000"))
         PeriodCount = XmlConvert.ToInt32(If(CStr(x.Attribute(XMLTags.kPeriodCount)), "0"))
         _tags.Clear()
@@ -223,8 +223,7 @@ Public Class M2MQuestion
     ''' entries, or a legacy question's text.
     ''' </summary>
     Public Sub LoadM2MHistory(ByVal reader As Xml.XmlReader)
-        reader.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         If Not x.HasElements Then
             _legacyData = x.Value
             Return

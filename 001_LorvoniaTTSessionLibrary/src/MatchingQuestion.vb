@@ -256,8 +256,7 @@ Public Class MatchingQuestion
     ''' number of its answer, so the answers are paired once they are read as well.
     ''' </summary>
     Public Sub LoadMatches(ByVal srData As System.Xml.XmlReader)
-        srData.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         For Each e As XElement In x.Elements(XMLTags.kMatch)
             Dim m As New MatchAnswer(Me)
             m.Text = CStr(e.Element(XMLTags.kMatchText))
@@ -265,7 +264,7 @@ Public Class MatchingQuestion
             If e.Attribute(XMLTags.kAnswer) IsNot Nothing Then m.AnswerNumber = XmlConvert.ToInt32(CStr(e.Attribute(XMLTags.kAnswer)))
             If e.Element(XMLTags.kManualValue) IsNot Nothing Then m.SetOverride(XmlConvert.ToDouble(e.Element(XMLTags.kManualValue).Value))
             If e.Element(XMLTags.kFiles) IsNot Nothing Then
-                For Each f As String In LoadFiles(ElementReader(e.Element(XMLTags.kFiles)))
+                For Each f As String In LoadFiles(XMLMethods.ElementReader(e.Element(XMLTags.kFiles)))
                     m.AddFile(f)
                 Next
             End If

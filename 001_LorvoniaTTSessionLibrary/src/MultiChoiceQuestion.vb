@@ -457,8 +457,7 @@ Public Class MultiChoiceQuestion
 
     ''' <summary>Reads an &lt;Answers&gt; element (reader on it): every &lt;Answer&gt; in it is appended.</summary>
     Public Sub LoadAnswers(ByVal srData As System.Xml.XmlReader)
-        srData.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         For Each e As XElement In x.Elements(XMLTags.kAnswer)
             Dim a As New TTAnswer(Me, CStr(e.Element(XMLTags.kAnswerText)), TTValueType.Incorrect)
             If e.Attribute(XMLTags.kGUID) IsNot Nothing Then a.ID = New System.Guid(CStr(e.Attribute(XMLTags.kGUID)))
@@ -466,7 +465,7 @@ Public Class MultiChoiceQuestion
             If e.Element(XMLTags.kAnswerHTML) IsNot Nothing Then a.HTML = e.Element(XMLTags.kAnswerHTML).Value
             If e.Element(XMLTags.kManualValue) IsNot Nothing Then a.SetPoints(XmlConvert.ToDouble(e.Element(XMLTags.kManualValue).Value))
             If e.Element(XMLTags.kFiles) IsNot Nothing Then
-                For Each f As String In LoadFiles(ElementReader(e.Element(XMLTags.kFiles)))
+                For Each f As String In LoadFiles(XMLMethods.ElementReader(e.Element(XMLTags.kFiles)))
                     a.AddFile(f)
                 Next
             End If
@@ -479,12 +478,6 @@ Public Class MultiChoiceQuestion
         Next
     End Sub
 
-    Friend Shared Function ElementReader(ByVal x As XElement) As XmlReader
-        Dim r As XmlReader = x.CreateReader()
-        r.MoveToContent()
-        Return r
-    End Function
-
     ''' <summary>Takes the &lt;Answers&gt; and &lt;MultiChoice&gt; (settings) sections; others go to the base.</summary>
     Public Overrides Function LoadChild(ByVal srData As System.Xml.XmlReader) As Boolean
         srData.MoveToContent()
@@ -493,7 +486,7 @@ Public Class MultiChoiceQuestion
             Return True
         End If
         If srData.LocalName = XMLTags.kMultiChoice Then
-            Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
+            Dim x As XElement = XMLMethods.ReadElement(srData)
             For Each e As XElement In x.Elements()
                 Select Case e.Name.LocalName
                     Case XMLTags.kResponseLimit : _responseLimit = Math.Max(1, XmlConvert.ToInt32(e.Value))
@@ -511,8 +504,7 @@ Public Class MultiChoiceQuestion
 
     ''' <summary>Reads a &lt;Files&gt; element: paths given as a Path attribute or as the &lt;File&gt; text.</summary>
     Public Overrides Function LoadFiles(ByVal srdata As System.Xml.XmlReader) As System.Collections.Generic.List(Of String)
-        srdata.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(srdata), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(srdata)
         Return x.Elements(XMLTags.kFile).Select(Function(e) If(CStr(e.Attribute(XMLTags.kPath)), e.Value)).Where(Function(p) Not String.IsNullOrEmpty(p)).ToList()
     End Function
 

@@ -153,7 +153,7 @@ Public Class NumericResponseQuestion
     End Sub
     Public Overrides Function LoadChild(ByVal reader As XmlReader) As Boolean
         If reader.LocalName <> XMLTags.kNumeric Then Return MyBase.LoadChild(reader)
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         _acceptableValue = XmlConvert.ToDouble(If(CStr(x.Attribute(XMLTags.kAcceptableValue)), "0"))
         _minimumValue = XmlConvert.ToDouble(If(CStr(x.Attribute(XMLTags.kMinValue)), "0"))
         _maximumValue = XmlConvert.ToDouble(If(CStr(x.Attribute(XMLTags.kMaxValue)), "0"))

@@ -32,22 +32,19 @@ Public Class OriginalWager
         _points.Remove(deviceID)
     End Sub
     Public Overrides Sub Load(ByVal reader As System.Xml.XmlReader)
-        reader.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         Text = CStr(x.Attribute(XMLTags.kText))
         _wagers.Clear()
         _points.Clear()
         Dim wagers As XElement = x.Element(XMLTags.kWagers)
         If wagers IsNot Nothing Then
-            Dim r As XmlReader = wagers.CreateReader()
-            r.MoveToContent()
+            Dim r As XmlReader = XMLMethods.ElementReader(wagers)
             LoadWagers(r)
         End If
     End Sub
     ''' <summary>Reads a Wagers element (reader on its start tag): each device's stake and points.</summary>
     Public Sub LoadWagers(ByVal reader As System.Xml.XmlReader)
-        reader.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         For Each w As XElement In x.Elements(XMLTags.kWager)
             Dim device As String = CStr(w.Attribute(XMLTags.kDeviceID))
             _wagers(device) = XmlConvert.ToDouble(If(CStr(w.Attribute(XMLTags.kValue)), "0"))

@@ -94,8 +94,7 @@ Public Class PriorityRankingQuestion
     End Function
     ''' <summary>Reads &lt;ResponseWeights&gt; (reader on it): one &lt;Weight&gt; a rank.</summary>
     Public Sub LoadWeights(ByVal srData As System.Xml.XmlReader)
-        srData.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         iaWeights = x.Elements(XMLTags.kWeight).Select(Function(e) Math.Max(MinWeight, Math.Min(MaxWeight, XmlConvert.ToInt32(e.Value)))).ToArray()
     End Sub
     ''' <summary>The highest weight a rank may have.</summary>

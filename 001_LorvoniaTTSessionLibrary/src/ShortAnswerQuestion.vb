@@ -149,22 +149,20 @@ Public Class ShortAnswerQuestion
     End Sub
     Public Overrides Function LoadChild(ByVal reader As XmlReader) As Boolean
         If reader.LocalName <> XMLTags.kShortAnswer Then Return MyBase.LoadChild(reader)
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         _caseSensitive = XmlConvert.ToBoolean(If(CStr(x.Attribute(XMLTags.kCaseSensitive)), "false"))
         _wordCloud = XmlConvert.ToBoolean(If(CStr(x.Attribute(XMLTags.kWordCloud)), "false"))
         Dim kw As XElement = x.Element(XMLTags.kKeywords)
         _keywords.Clear()
         If kw IsNot Nothing Then
-            Dim r As XmlReader = kw.CreateReader()
-            r.MoveToContent()
+            Dim r As XmlReader = XMLMethods.ElementReader(kw)
             LoadKeywords(r)
         End If
         Return True
     End Function
     ''' <summary>Reads a Keywords element (reader on its start tag) into the keyword list.</summary>
     Public Sub LoadKeywords(ByVal reader As XmlReader)
-        reader.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         For Each k As XElement In x.Elements(XMLTags.kKeyword)
             AddKeyword(k.Value)
         Next

@@ -65,8 +65,7 @@ Public Class TTAttendance
     End Function
     Public EndTime As Date
     Public Sub Load(ByVal srData As System.Xml.XmlReader)
-        srData.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         _Id = CStr(x.Attribute(XMLTags.kGUID))
         Name = CStr(x.Attribute(XMLTags.kName))
         StartTime = ReadDate(x, XMLTags.kStartTime)

@@ -185,8 +185,7 @@ Public Class TTGradeEntry
 
     ''' <summary>Reads a GradeEntry element (reader on its start tag, left after its end).</summary>
     Public Sub Load(ByVal reader As System.Xml.XmlReader)
-        reader.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         _participantID = If(CStr(x.Element(XMLTags.kParticipantId)), "")
         _assignedDevice = If(CStr(x.Element(XMLTags.kAssignedDevice)), "")
         _firstName = If(CStr(x.Element(XMLTags.DEVICE_FIRST_NAME)), "")

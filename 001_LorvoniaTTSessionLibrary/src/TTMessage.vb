@@ -41,8 +41,7 @@ Public Class TTMessage
 
     ''' <summary>Reads a UserFeedback element (reader on its start tag) and leaves the reader after it.</summary>
     Public Sub Load(ByVal reader As XmlReader)
-        reader.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         MessageType = If(CStr(x.Element(XMLTags.MESSAGE_TYPE)), XMLTags.kUserFeedback)
         SourceDeviceID = If(CStr(x.Element(XMLTags.kDeviceID)), "")
         RecipientDeviceID = If(CStr(x.Element(XMLTags.RECIPIENT_DEVICE_ID)), "")

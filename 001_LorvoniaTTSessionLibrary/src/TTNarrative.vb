@@ -64,8 +64,7 @@ Public Class TTNarrative
 
     ''' <summary>Reads a Narrative element; the reader is on its start tag and is left after its end.</summary>
     Public Sub Load(ByVal reader As XmlReader)
-        reader.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         Dim g As XElement = x.Element(XMLTags.kNarrativeGuid)
         If g IsNot Nothing Then _guid = New Guid(g.Value)
         _title = If(CType(x.Element(XMLTags.kNarrativeTitle), String), "")

@@ -332,8 +332,7 @@ Public Class TTParticipant
 
     ''' <summary>Reads a Participant element as Save writes it (reader on its start tag; left after it).</summary>
     Public Sub Load(ByVal reader As XmlReader)
-        reader.MoveToContent()
-        Load(CType(XNode.ReadFrom(reader), XElement))
+        Load(XMLMethods.ReadElement(reader))
     End Sub
 
     Friend Sub Load(ByVal x As XElement)

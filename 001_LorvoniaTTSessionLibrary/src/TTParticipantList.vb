@@ -384,7 +384,7 @@ Public Class TTParticipantList
     ''' </summary>
     Public Function Load(ByVal srData As System.Xml.XmlReader, Optional ByVal sNodeName As String = Nothing) As Boolean
         If srData.MoveToContent() <> XmlNodeType.Element OrElse srData.LocalName <> If(sNodeName, XMLTags.kParticipantList) Then Return False
-        Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         Clear()
         ClearHeaders()
         GUID = If(x.Attribute(XMLTags.kGUID) Is Nothing, System.Guid.NewGuid(), New Guid(x.Attribute(XMLTags.kGUID).Value))
@@ -395,21 +395,14 @@ Public Class TTParticipantList
         If x.Attribute(XMLTags.kCreated) IsNot Nothing Then CreationDate = XmlConvert.ToDateTime(x.Attribute(XMLTags.kCreated).Value, XmlDateTimeSerializationMode.RoundtripKind)
         If x.Attribute(XMLTags.kModified) IsNot Nothing Then ModifiedDate = XmlConvert.ToDateTime(x.Attribute(XMLTags.kModified).Value, XmlDateTimeSerializationMode.RoundtripKind)
         _autoList = x.Attribute(XMLTags.kAuto) IsNot Nothing AndAlso XmlConvert.ToBoolean(x.Attribute(XMLTags.kAuto).Value)
-        If x.Element(XMLTags.kHeaders) IsNot Nothing Then LoadHeaders(ReaderOn(x.Element(XMLTags.kHeaders)))
-        If x.Element(XMLTags.kParticipants) IsNot Nothing Then LoadParticipants(ReaderOn(x.Element(XMLTags.kParticipants)))
+        If x.Element(XMLTags.kHeaders) IsNot Nothing Then LoadHeaders(XMLMethods.ElementReader(x.Element(XMLTags.kHeaders)))
+        If x.Element(XMLTags.kParticipants) IsNot Nothing Then LoadParticipants(XMLMethods.ElementReader(x.Element(XMLTags.kParticipants)))
         Return True
-    End Function
-
-    Private Shared Function ReaderOn(ByVal x As XElement) As XmlReader
-        Dim r As XmlReader = x.CreateReader()
-        r.MoveToContent()
-        Return r
     End Function
 
     ''' <summary>Reads one column element (reader on it) as the column headerName: flags, and the choices of a group column.</summary>
     Public Sub LoadHeader(ByVal srData As System.Xml.XmlReader, ByVal headerName As String)
-        srData.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         Dim h As TTParticipantHeader
         If x.Name.LocalName = XMLTags.kDemographic Then
             h = AddGroupHeader(headerName, x.Attribute(XMLTags.kTeam) IsNot Nothing AndAlso XmlConvert.ToBoolean(x.Attribute(XMLTags.kTeam).Value))
@@ -427,18 +420,16 @@ Public Class TTParticipantList
 
     ''' <summary>Reads the Headers element (reader on it): each Custom or Demographic child is a column named by its Name.</summary>
     Public Sub LoadHeaders(ByVal srData As System.Xml.XmlReader)
-        srData.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         For Each e As XElement In x.Elements()
             Dim headerName As String = If(CStr(e.Attribute(XMLTags.kName)), e.Name.LocalName)
-            LoadHeader(ReaderOn(e), headerName)
+            LoadHeader(XMLMethods.ElementReader(e), headerName)
         Next
     End Sub
 
     ''' <summary>Reads the Participants element (reader on it), adding each participant.</summary>
     Public Sub LoadParticipants(ByVal srData As System.Xml.XmlReader)
-        srData.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         For Each e As XElement In x.Elements(XMLTags.kParticipant)
             Dim p As New TTParticipant(Nothing)
             p.Load(e)

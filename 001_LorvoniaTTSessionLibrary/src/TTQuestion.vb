@@ -881,15 +881,6 @@ Public Class TTQuestion
     Private Shared Function Bool(ByVal value As Boolean) As String
         Return XmlConvert.ToString(value)
     End Function
-    Private Shared Function ElementReader(ByVal x As XElement) As XmlReader
-        Dim r As XmlReader = x.CreateReader()
-        r.MoveToContent()
-        Return r
-    End Function
-    Private Shared Function ReadElement(ByVal reader As XmlReader) As XElement
-        reader.MoveToContent()
-        Return CType(XNode.ReadFrom(reader), XElement)
-    End Function
 
     ''' <summary>
     ''' Writes one &lt;Question QuestionType GUID&gt; element: texts, rationale, properties, files,
@@ -997,7 +988,7 @@ Public Class TTQuestion
     End Sub
     ''' <summary>Reads a &lt;Files&gt; element and gives its paths.</summary>
     Public Overridable Function LoadFiles(ByVal srData As XmlReader) As System.Collections.Generic.List(Of String)
-        Return ReadElement(srData).Elements(XMLTags.kFile).Select(Function(e) CStr(e.Attribute(XMLTags.kPath))).Where(Function(p) p IsNot Nothing).ToList()
+        Return XMLMethods.ReadElement(srData).Elements(XMLTags.kFile).Select(Function(e) CStr(e.Attribute(XMLTags.kPath))).Where(Function(p) p IsNot Nothing).ToList()
     End Function
 
     ''' <summary>&lt;Standards&gt; with &lt;Standard ID Source State&gt;text&lt;/Standard&gt; entries.</summary>
@@ -1015,7 +1006,7 @@ Public Class TTQuestion
     End Sub
     Public Sub LoadStandards(ByVal srData As XmlReader)
         _standards.Clear()
-        For Each e As XElement In ReadElement(srData).Elements(XMLTags.kStandard)
+        For Each e As XElement In XMLMethods.ReadElement(srData).Elements(XMLTags.kStandard)
             Dim s As New TTStandard()
             s.ID = CStr(e.Attribute(XMLTags.kQuestionID))
             s.Source = CStr(e.Attribute(XMLTags.kSource))
@@ -1039,11 +1030,11 @@ Public Class TTQuestion
     End Sub
     ''' <summary>Reads the &lt;Metadata&gt; entries only.</summary>
     Public Sub LoadMetaData(ByVal srData As XmlReader)
-        ReadMetadata(ReadElement(srData), False)
+        ReadMetadata(XMLMethods.ReadElement(srData), False)
     End Sub
     ''' <summary>Reads the &lt;Metadata&gt; entries and the standards inside.</summary>
     Public Sub LoadMetaDataAndStandards(ByVal srData As XmlReader)
-        ReadMetadata(ReadElement(srData), True)
+        ReadMetadata(XMLMethods.ReadElement(srData), True)
     End Sub
     Private Sub ReadMetadata(ByVal x As XElement, ByVal withStandards As Boolean)
         For Each e As XElement In x.Elements(XMLTags.kValue)
@@ -1051,18 +1042,18 @@ Public Class TTQuestion
             If k IsNot Nothing Then _properties(k) = e.Value
         Next
         Dim st As XElement = x.Element(XMLTags.kStandards)
-        If withStandards AndAlso st IsNot Nothing Then LoadStandards(ElementReader(st))
+        If withStandards AndAlso st IsNot Nothing Then LoadStandards(XMLMethods.ElementReader(st))
     End Sub
 
     ''' <summary>&lt;Rationales&gt;: rationale text, HTML and files.</summary>
     Public Sub LoadRationale(ByVal srData As XmlReader)
-        Dim x As XElement = ReadElement(srData)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         Dim t As XElement = x.Element(XMLTags.kRationaleText)
         If t IsNot Nothing Then _textRationale = t.Value
         Dim h As XElement = x.Element(XMLTags.kRationaleHTML)
         If h IsNot Nothing Then _htmlRationale = h.Value
         Dim f As XElement = x.Element(XMLTags.kFiles)
-        If f IsNot Nothing Then _filesRationale = LoadFiles(ElementReader(f))
+        If f IsNot Nothing Then _filesRationale = LoadFiles(XMLMethods.ElementReader(f))
     End Sub
 
     ''' <summary>
@@ -1086,7 +1077,7 @@ Public Class TTQuestion
         xWriter.WriteEndElement()
     End Sub
     Public Sub LoadResponses(ByVal srData As XmlReader)
-        For Each e As XElement In ReadElement(srData).Elements(XMLTags.kResponse)
+        For Each e As XElement In XMLMethods.ReadElement(srData).Elements(XMLTags.kResponse)
             Dim device As String = CStr(e.Attribute(XMLTags.kDeviceID))
             If String.IsNullOrEmpty(device) Then Continue For
             Dim r As TTResponse = NewResponse(CStr(e.Element(XMLTags.kResponseString)), XmlConvert.ToDateTime(CStr(e.Attribute(XMLTags.kTime)), XmlDateTimeSerializationMode.RoundtripKind))
@@ -1122,7 +1113,7 @@ Public Class TTQuestion
         xWriter.WriteEndElement()
     End Sub
     Public Sub LoadResponseHistory(ByVal srData As XmlReader)
-        For Each d As XElement In ReadElement(srData).Elements(XMLTags.kDevice)
+        For Each d As XElement In XMLMethods.ReadElement(srData).Elements(XMLTags.kDevice)
             Dim device As String = CStr(d.Attribute(XMLTags.kDeviceID))
             If String.IsNullOrEmpty(device) Then Continue For
             For Each e As XElement In d.Elements(XMLTags.kEntry)
@@ -1144,7 +1135,7 @@ Public Class TTQuestion
     ''' common children here, every other child through LoadChild.
     ''' </summary>
     Public Overridable Sub Load(ByVal srData As XmlReader)
-        Dim x As XElement = ReadElement(srData)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         For Each a As XAttribute In x.Attributes()
             Select Case a.Name.LocalName
                 Case XMLTags.kQuestionType
@@ -1157,17 +1148,17 @@ Public Class TTQuestion
             Select Case c.Name.LocalName
                 Case XMLTags.kQuestionText : _text = c.Value
                 Case XMLTags.kQuestionHTML : _html = c.Value
-                Case XMLTags.kRationales : LoadRationale(ElementReader(c))
+                Case XMLTags.kRationales : LoadRationale(XMLMethods.ElementReader(c))
                 Case XMLTags.kProperties : LoadProperties(c)
-                Case XMLTags.kFiles : _files = LoadFiles(ElementReader(c))
-                Case XMLTags.kMetadata : LoadMetaDataAndStandards(ElementReader(c))
-                Case XMLTags.kStandards : LoadStandards(ElementReader(c))
-                Case XMLTags.kResponses : LoadResponses(ElementReader(c))
-                Case XMLTags.kResponseHistory : LoadResponseHistory(ElementReader(c))
+                Case XMLTags.kFiles : _files = LoadFiles(XMLMethods.ElementReader(c))
+                Case XMLTags.kMetadata : LoadMetaDataAndStandards(XMLMethods.ElementReader(c))
+                Case XMLTags.kStandards : LoadStandards(XMLMethods.ElementReader(c))
+                Case XMLTags.kResponses : LoadResponses(XMLMethods.ElementReader(c))
+                Case XMLTags.kResponseHistory : LoadResponseHistory(XMLMethods.ElementReader(c))
                 Case XMLTags.kWagering
                     Dim w As XElement = c.Elements().FirstOrDefault()
-                    If w IsNot Nothing Then SetWager(TTWager.LoadWager(ElementReader(w)))
-                Case Else : LoadChild(ElementReader(c))
+                    If w IsNot Nothing Then SetWager(TTWager.LoadWager(XMLMethods.ElementReader(w)))
+                Case Else : LoadChild(XMLMethods.ElementReader(c))
             End Select
         Next
         _scored = _responses.Count > 0

@@ -142,7 +142,7 @@ Public Class TTQuestionGroup
     End Function
 
     Public Sub LoadFiles(ByVal reader As System.Xml.XmlReader)
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         _files.Clear()
         For Each f As XElement In x.Elements(XMLTags.kFile)
             AddFile(f.Value)
@@ -154,7 +154,7 @@ Public Class TTQuestionGroup
     ''' it cannot find there (or without a session) are kept by GUID and saved again.
     ''' </summary>
     Public Sub LoadQuestions(ByVal reader As System.Xml.XmlReader)
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         _questions.Clear()
         _unresolvedIDs.Clear()
         For Each e As XElement In x.Elements(XMLTags.kQuestion)

@@ -11,13 +11,11 @@ Imports System.IO
 ''' </summary>
 Public Class TTRankingItem
     Public Shared Function Create(ByVal xReader As System.Xml.XmlReader) As TTRankingItem
-        xReader.MoveToContent()
-        Return FromElement(CType(XNode.ReadFrom(xReader), XElement))
+        Return FromElement(XMLMethods.ReadElement(xReader))
     End Function
     Public ID As System.Guid
     Public Shared Function Load(ByVal srData As System.Xml.XmlReader) As System.Collections.Generic.List(Of TTRankingItem)
-        srData.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         Return x.Elements(XMLTags.kItem).Select(AddressOf FromElement).ToList()
     End Function
     Public Shared Function LoadText(ByVal sData As String) As System.Collections.Generic.List(Of TTRankingItem)

@@ -11,15 +11,13 @@ Imports System.IO
 ''' </summary>
 Public Class TTRankingQuestionInfo
     Public Shared Function Create(ByVal xReader As System.Xml.XmlReader, ByVal oData As TTRankingData) As TTRankingQuestionInfo
-        xReader.MoveToContent()
-        Return FromElement(CType(XNode.ReadFrom(xReader), XElement), oData)
+        Return FromElement(XMLMethods.ReadElement(xReader), oData)
     End Function
     Public Criteria As Integer
     Public FirstItem As TTRankingItem
     Public GUID As String
     Public Shared Function Load(ByVal srData As System.Xml.XmlReader, ByVal oData As TTRankingData) As System.Collections.Generic.List(Of TTRankingQuestionInfo)
-        srData.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         Return x.Elements(XMLTags.kQuestion).Select(Function(e) FromElement(e, oData)).ToList()
     End Function
     Public Sub Save(ByVal xWriter As System.Xml.XmlWriter)

@@ -1724,15 +1724,6 @@ Public Class TTSession
 #End Region
 
 #Region "Load"
-    Private Shared Function ReaderOf(ByVal x As XElement) As XmlReader
-        Dim r As XmlReader = x.CreateReader()
-        r.MoveToContent()
-        Return r
-    End Function
-    Private Shared Function ReadElement(ByVal reader As XmlReader) As XElement
-        reader.MoveToContent()
-        Return CType(XNode.ReadFrom(reader), XElement)
-    End Function
     Private Shared Function Value(ByVal x As XElement, ByVal name As String) As String
         Dim c As XElement = x.Element(name)
         If c IsNot Nothing Then Return c.Value
@@ -1762,7 +1753,7 @@ Public Class TTSession
         RaiseProgressMessage(TTSessionCode.LoadingSessionFile, _fileName)
         Reset()
         For Each child As XElement In root.Elements()
-            Dim r As XmlReader = ReaderOf(child)
+            Dim r As XmlReader = XMLMethods.ElementReader(child)
             Select Case child.Name.LocalName
                 Case XMLTags.kProperties : LoadProperties(r)
                 Case XMLTags.kQuestions
@@ -1836,30 +1827,30 @@ Public Class TTSession
             RaiseErrorMessage(TTSessionCode.NotSessionFile, If(root Is Nothing, "", root.Name.LocalName))
             Return False
         End If
-        LoadQuestionList(ReaderOf(root), counts, allowAnonymousQuestions)
+        LoadQuestionList(XMLMethods.ElementReader(root), counts, allowAnonymousQuestions)
         MakeDirty()
         Return True
     End Function
     ''' <summary>Reads the questions, narratives and groups of a QuestionList (or Session) element; no responses.</summary>
     Public Sub LoadQuestionList(ByVal srData As System.Xml.XmlReader, ByVal oCounts As QuestionTypeCounts, ByVal allowAnonymousQuestions As Boolean)
-        Dim root As XElement = ReadElement(srData)
+        Dim root As XElement = XMLMethods.ReadElement(srData)
         Dim props As XElement = root.Element(XMLTags.kProperties)
         If props IsNot Nothing AndAlso _questions.Count = 0 Then
-            LoadProperties(ReaderOf(props))
+            LoadProperties(XMLMethods.ElementReader(props))
             _sessionType = TTSessionType.QuestionList
         End If
         Dim narratives As XElement = root.Element(XMLTags.kNarratives)
-        If narratives IsNot Nothing Then LoadNarratives(ReaderOf(narratives))
+        If narratives IsNot Nothing Then LoadNarratives(XMLMethods.ElementReader(narratives))
         Dim qs As XElement = root.Element(XMLTags.kQuestions)
         If qs IsNot Nothing Then
             Dim before As Integer = _questions.Count
-            LoadQuestions(ReaderOf(qs), oCounts, allowAnonymousQuestions)
+            LoadQuestions(XMLMethods.ElementReader(qs), oCounts, allowAnonymousQuestions)
             For i As Integer = before To _questions.Count - 1
                 _questions(i).ClearResponses()
             Next
         End If
         Dim groups As XElement = root.Element(XMLTags.kQuestionGroups)
-        If groups IsNot Nothing Then LoadQuestionGroups(ReaderOf(groups))
+        If groups IsNot Nothing Then LoadQuestionGroups(XMLMethods.ElementReader(groups))
     End Sub
     ''' <summary>
     ''' Reads the Questions section: each question's class is picked by its QuestionType. Unknown
@@ -1867,7 +1858,7 @@ Public Class TTSession
     ''' anonymity unless allowAnonymousQuestions.
     ''' </summary>
     Public Sub LoadQuestions(ByVal srData As System.Xml.XmlReader, ByVal counts As QuestionTypeCounts, ByVal allowAnonymousQuestions As Boolean)
-        Dim section As XElement = ReadElement(srData)
+        Dim section As XElement = XMLMethods.ReadElement(srData)
         For Each qx As XElement In section.Elements(XMLTags.kQuestion)
             Dim typeName As String = If(CStr(qx.Attribute(XMLTags.kQuestionType)), "")
             Dim type As TTQuestionType
@@ -1879,7 +1870,7 @@ Public Class TTSession
             Dim q As TTQuestion = NewQuestion(type)
             q.Parent = Me
             Try
-                q.Load(ReaderOf(qx))
+                q.Load(XMLMethods.ElementReader(qx))
             Catch ex As Exception When TypeOf ex Is XmlException OrElse TypeOf ex Is FormatException
                 RaiseErrorMessage(TTSessionCode.InvalidQuestionStructure, ex.Message)
                 If counts IsNot Nothing Then counts.AddSkipped(type)
@@ -1894,7 +1885,7 @@ Public Class TTSession
         Next
     End Sub
     Public Sub LoadProperties(ByVal srData As System.Xml.XmlReader)
-        Dim x As XElement = ReadElement(srData)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         Dim s As String
         s = Value(x, XMLTags.kGUID) : If s IsNot Nothing Then Guid.TryParse(s, _sessionID)
         s = Value(x, XMLTags.kName) : If s IsNot Nothing Then _name = s
@@ -1931,10 +1922,10 @@ Public Class TTSession
         End If
     End Sub
     Public Sub LoadVersions(ByVal srData As System.Xml.XmlReader)
-        Dim x As XElement = ReadElement(srData)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         For Each vx As XElement In x.Elements(XMLTags.kVersion)
             Dim v As TTVersion = NewVersion(Nothing)
-            v.Load(ReaderOf(vx))
+            v.Load(XMLMethods.ElementReader(vx))
             If String.IsNullOrEmpty(v.Code) OrElse _versions.ContainsKey(v.Code) Then Continue For
             _versions.Add(v.Code, v)
             _versionList.Add(v)
@@ -1943,31 +1934,31 @@ Public Class TTSession
     Private Sub LoadEventsSection(ByVal x As XElement)
         For Each child As XElement In x.Elements()
             Select Case child.Name.LocalName
-                Case XMLTags.SESSION_EVENTS : LoadSessionEvents(ReaderOf(child))
-                Case XMLTags.PARTICIPANT_EVENTS : LoadParticipantEvents(ReaderOf(child))
-                Case XMLTags.ATTENDANCE_TAG : LoadAttendance(ReaderOf(child))
+                Case XMLTags.SESSION_EVENTS : LoadSessionEvents(XMLMethods.ElementReader(child))
+                Case XMLTags.PARTICIPANT_EVENTS : LoadParticipantEvents(XMLMethods.ElementReader(child))
+                Case XMLTags.ATTENDANCE_TAG : LoadAttendance(XMLMethods.ElementReader(child))
             End Select
         Next
     End Sub
     ''' <summary>Reads SessionEvents: each Event element (as TTSessionEvent.Save writes it) becomes its event.</summary>
     Public Sub LoadSessionEvents(ByVal srData As System.Xml.XmlReader)
-        Dim x As XElement = ReadElement(srData)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         For Each e As XElement In x.Elements(XMLTags.kEvent)
-            Dim ev As TTSessionEvent = TryCast(TTSessionEvent.Load(ReaderOf(e)), TTSessionEvent)
+            Dim ev As TTSessionEvent = TryCast(TTSessionEvent.Load(XMLMethods.ElementReader(e)), TTSessionEvent)
             If ev IsNot Nothing Then TTSessionEvents.Add(ev)
         Next
     End Sub
     ''' <summary>Reads ParticipantEvents: each Event element (with its DeviceID) becomes its event.</summary>
     Public Sub LoadParticipantEvents(ByVal srData As System.Xml.XmlReader)
-        Dim x As XElement = ReadElement(srData)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         For Each e As XElement In x.Elements(XMLTags.kEvent)
-            Dim ev As TTParticipantEvent = TryCast(TTParticipantEvent.Load(ReaderOf(e)), TTParticipantEvent)
+            Dim ev As TTParticipantEvent = TryCast(TTParticipantEvent.Load(XMLMethods.ElementReader(e)), TTParticipantEvent)
             If ev IsNot Nothing Then TTParticipantEvents.Add(ev)
         Next
     End Sub
     ''' <summary>Old Events sections: Event elements with Description, Date and Time become legacy session events.</summary>
     Public Sub LoadLegacyEvents(ByVal srData As System.Xml.XmlReader)
-        Dim x As XElement = ReadElement(srData)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         For Each e As XElement In x.Elements(XMLTags.kEvent)
             Dim stamp As Date = Date.MinValue
             Dim d As String = Value(e, XMLTags.kDate)
@@ -1978,19 +1969,19 @@ Public Class TTSession
         Next
     End Sub
     Public Sub LoadAttendance(ByVal srData As System.Xml.XmlReader)
-        Dim x As XElement = ReadElement(srData)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         For Each a As XElement In x.Elements(XMLTags.ATTENDANCE_POLL)
             Dim att As New TTAttendance(Me)
-            att.Load(ReaderOf(a))
+            att.Load(XMLMethods.ElementReader(a))
             _attendance.Add(att)
         Next
     End Sub
     ''' <summary>Reads the Feedback section's messages.</summary>
     Public Sub LoadFeedback(ByVal srData As System.Xml.XmlReader)
-        Dim x As XElement = ReadElement(srData)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         For Each m As XElement In x.Elements()
             Dim msg As New TTMessage()
-            msg.Load(ReaderOf(m))
+            msg.Load(XMLMethods.ElementReader(m))
             _userFeedBack.Add(msg)
         Next
     End Sub
@@ -1999,7 +1990,7 @@ Public Class TTSession
         LoadFeedback(srData)
     End Sub
     Public Sub LoadResponders(ByVal srData As System.Xml.XmlReader)
-        Dim x As XElement = ReadElement(srData)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         Dim accept As Boolean = _acceptNewDevices
         _acceptNewDevices = True
         For Each e As XElement In x.Elements(XMLTags.kResponder)
@@ -2020,10 +2011,10 @@ Public Class TTSession
         _acceptNewDevices = accept
     End Sub
     Public Sub LoadNarratives(ByVal srData As System.Xml.XmlReader)
-        Dim x As XElement = ReadElement(srData)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         For Each n As XElement In x.Elements(XMLTags.kNarrative)
             Dim narrative As New TTNarrative()
-            narrative.Load(ReaderOf(n))
+            narrative.Load(XMLMethods.ElementReader(n))
             If FindNarrative(narrative.GUID) Is Nothing Then
                 _narratives.Add(narrative)
                 _narrativesLookup(NarrativeKey(narrative)) = narrative
@@ -2031,10 +2022,10 @@ Public Class TTSession
         Next
     End Sub
     Public Sub LoadQuestionGroups(ByVal srData As System.Xml.XmlReader)
-        Dim x As XElement = ReadElement(srData)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         For Each g As XElement In x.Elements(XMLTags.kQuestionGroup)
             Dim grp As New TTQuestionGroup(Me)
-            grp.Load(ReaderOf(g))
+            grp.Load(XMLMethods.ElementReader(g))
             _groups.Add(grp)
         Next
     End Sub
@@ -2044,7 +2035,7 @@ Public Class TTSession
             Dim id As Guid
             If Guid.TryParse(CStr(d.Attribute(XMLTags.kGUID)), id) Then data.ID = id
             Dim items As XElement = d.Element(XMLTags.kItems)
-            If items IsNot Nothing Then data.Items = TTRankingItem.Load(ReaderOf(items))
+            If items IsNot Nothing Then data.Items = TTRankingItem.Load(XMLMethods.ElementReader(items))
             If Not _rankingDatas.ContainsKey(RankingID(data)) Then _rankingDatas.Add(RankingID(data), data)
         Next
     End Sub

@@ -403,8 +403,7 @@ Public Class TTSessionMetaData
 
     ''' <summary>Reads a SessionMetadata element (reader on its start tag, left after its end).</summary>
     Public Sub Load(ByVal reader As Xml.XmlReader)
-        reader.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         _name = Text(x, XMLTags.kName)
         _description = Text(x, XMLTags.kLMSDescription)
         _courseID = ReadGuid(x, "CourseID")
@@ -431,8 +430,7 @@ Public Class TTSessionMetaData
         instructorSeatList.Clear()
         For Each e As XElement In x.Elements(XMLTags.kGradeEntries).Elements(XMLTags.kGradeEntry)
             Dim g As New TTGradeEntry()
-            Dim r As XmlReader = e.CreateReader()
-            r.MoveToContent()
+            Dim r As XmlReader = XMLMethods.ElementReader(e)
             g.Load(r)
             g.SetParent(Me)
             _gradeEntries.Add(g)

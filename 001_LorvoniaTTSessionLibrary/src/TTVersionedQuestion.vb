@@ -228,8 +228,7 @@ Public Class TTVersionedQuestion
     ''' for a multiple-choice question; Nothing when the session has no such question.
     ''' </summary>
     Public Shared Function Load(ByVal srData As XmlReader, ByVal oVersion As TTVersion) As TTVersionedQuestion
-        srData.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(srData), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(srData)
         Dim sID As String = CStr(x.Attribute(XMLTags.kQuestionID))
         If String.IsNullOrEmpty(sID) OrElse oVersion Is Nothing OrElse oVersion.BaseSession Is Nothing Then Return Nothing
         Dim oBase As TTQuestion = oVersion.BaseSession.FindQuestionByID(New System.Guid(sID))

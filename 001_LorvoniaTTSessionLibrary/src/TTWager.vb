@@ -48,8 +48,7 @@ Public Class TTWager
     End Sub
     ''' <summary>Reads the wager's element (reader on its start tag) and keeps it whole.</summary>
     Public Overridable Sub Load(ByVal reader As System.Xml.XmlReader)
-        reader.MoveToContent()
-        Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+        Dim x As XElement = XMLMethods.ReadElement(reader)
         _wagerXML = x.ToString(SaveOptions.DisableFormatting)
         _name = x.Name.LocalName
         _text = CStr(x.Attribute(XMLTags.kText))

@@ -19,6 +19,19 @@ Public Class XMLMethods
         Return sInputString.Replace("&lt;", "<").Replace("&gt;", ">").Replace("&quot;", """").Replace("&apos;", "'").Replace("&amp;", "&")
     End Function
 
+    ''' <summary>Reads the element the reader is on (after any whitespace) and moves past its end tag.</summary>
+    Friend Shared Function ReadElement(ByVal reader As XmlReader) As XElement
+        reader.MoveToContent()
+        Return CType(XNode.ReadFrom(reader), XElement)
+    End Function
+
+    ''' <summary>A reader on x's start tag, for handing x to another object's Load.</summary>
+    Friend Shared Function ElementReader(ByVal x As XElement) As XmlReader
+        Dim r As XmlReader = x.CreateReader()
+        r.MoveToContent()
+        Return r
+    End Function
+
     ''' <summary>Skips whitespace and comments so the reader rests on the next element or end tag.</summary>
     Public Shared Sub EatWhiteSpace(ByVal srData As XmlReader)
         While srData.NodeType = XmlNodeType.Whitespace OrElse srData.NodeType = XmlNodeType.SignificantWhitespace OrElse

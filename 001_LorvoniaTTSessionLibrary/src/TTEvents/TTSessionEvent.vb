@@ -95,8 +95,7 @@ Namespace TTEvents
             xWriter.WriteEndElement()
         End Sub
         Friend Shared Function ReadEvent(ByVal reader As XmlReader, ByRef typeName As String, ByRef deviceId As String, ByRef time As Date) As List(Of String)
-            reader.MoveToContent()
-            Dim x As XElement = CType(XNode.ReadFrom(reader), XElement)
+            Dim x As XElement = XMLMethods.ReadElement(reader)
             typeName = CStr(x.Attribute(XMLTags.EVENT_TYPE))
             deviceId = CStr(x.Attribute(XMLTags.kDeviceID))
             Dim stamp As String = CStr(x.Attribute(XMLTags.kDate))
