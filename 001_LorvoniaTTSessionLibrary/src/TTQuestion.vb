@@ -801,33 +801,12 @@ Public Class TTQuestion
         Return results
     End Function
 
-    Private Shared Function DisplayName(ByVal responder As TTResponder, ByVal display As Integer) As String
-        Select Case CType(display, TTParticipantDisplay)
-            Case TTParticipantDisplay.DEVICE_ID : Return responder.DeviceID
-            Case TTParticipantDisplay.USER_ID : Return responder.UserID
-            Case Else
-                Dim name As String = (responder.FirstName & " " & responder.LastName).Trim()
-                Return If(name = "", responder.DeviceID, name)
-        End Select
-    End Function
-
-    Private Shared Function ToResults(ByVal rows As IEnumerable(Of KeyValuePair(Of String, Double)), ByVal top As Integer) As TTResults
-        Dim results As New TTResults()
-        Dim n As Integer = 0
-        For Each row As KeyValuePair(Of String, Double) In rows
-            If top > 0 AndAlso n >= top Then Exit For
-            results.AddResult(row.Key, New TTResult(row.Key, row.Value))
-            n += 1
-        Next
-        Return results
-    End Function
-
     ''' <summary>The responders' points on this question, highest first, the top ones (all when top &lt;= 0).</summary>
     Public Function GetParticipantLeaderboard(ByVal top As Integer, ByVal iParticipantDisplay As Integer) As TTResults
         Dim rows = _responses.Values.Where(Function(r) r.Responder IsNot Nothing AndAlso Not r.Invalid) _
             .OrderByDescending(Function(r) r.Points).ThenBy(Function(r) r.Time) _
-            .Select(Function(r) New KeyValuePair(Of String, Double)(DisplayName(r.Responder, iParticipantDisplay), r.Points))
-        Return ToResults(rows, top)
+            .Select(Function(r) New KeyValuePair(Of String, Double)(r.Responder.DisplayName(iParticipantDisplay), r.Points))
+        Return TTResults.FromRows(rows, top)
     End Function
 
     Private Function FastestResponses(ByVal correctOnly As Boolean) As List(Of TTResponse)
@@ -844,9 +823,9 @@ Public Class TTQuestion
     ''' <summary>The fastest responders by name with their seconds since the question started.</summary>
     Public Function GetFastestResponders2(ByVal top As Integer, ByVal bCorrectOnly As Boolean, ByVal iParticipantDisplay As Integer) As TTResults
         Dim rows = FastestResponses(bCorrectOnly).Where(Function(r) r.Responder IsNot Nothing) _
-            .Select(Function(r) New KeyValuePair(Of String, Double)(DisplayName(r.Responder, iParticipantDisplay),
+            .Select(Function(r) New KeyValuePair(Of String, Double)(r.Responder.DisplayName(iParticipantDisplay),
                 If(_startTime = DateTime.MinValue, 0, (r.Time - _startTime).TotalSeconds)))
-        Return ToResults(rows, top)
+        Return TTResults.FromRows(rows, top)
     End Function
 
     ''' <summary>The session's teams by their score on this question, highest first.</summary>
@@ -859,7 +838,7 @@ Public Class TTQuestion
             If points < 1 AndAlso Not includePointsLessThanOne Then Continue For
             rows.Add(New KeyValuePair(Of String, Double)(team.TeamName, points))
         Next
-        Return ToResults(rows.OrderByDescending(Function(r) r.Value), top)
+        Return TTResults.FromRows(rows.OrderByDescending(Function(r) r.Value), top)
     End Function
 
     ''' <summary>Each team's best participant on this question ("team: name") with his points, highest first.</summary>
@@ -871,9 +850,9 @@ Public Class TTQuestion
             If mvp Is Nothing Then Continue For
             Dim r As TTResponse = _responses.Values.FirstOrDefault(Function(x) x.Responder IsNot Nothing AndAlso x.Responder.Participant Is mvp)
             If r Is Nothing OrElse (r.Points < 1 AndAlso Not includePointsLessThanOne) Then Continue For
-            rows.Add(New KeyValuePair(Of String, Double)(team.TeamName & ": " & DisplayName(r.Responder, iParticipantDisplay), r.Points))
+            rows.Add(New KeyValuePair(Of String, Double)(team.TeamName & ": " & r.Responder.DisplayName(iParticipantDisplay), r.Points))
         Next
-        Return ToResults(rows.OrderByDescending(Function(x) x.Value), top)
+        Return TTResults.FromRows(rows.OrderByDescending(Function(x) x.Value), top)
     End Function
 #End Region
 

@@ -102,6 +102,17 @@ Public Class TTResponder
             _deviceTestIndex = value
         End Set
     End Property
+    ''' <summary>How leaderboards show this device (a TTParticipantDisplay); the device ID when the user ID or name is empty.</summary>
+    Friend Function DisplayName(ByVal display As Integer) As String
+        Select Case CType(display, TTParticipantDisplay)
+            Case TTParticipantDisplay.DEVICE_ID : Return DeviceID
+            Case TTParticipantDisplay.USER_ID
+                Return If(String.IsNullOrEmpty(UserID), DeviceID, UserID)
+            Case Else
+                Dim n As String = ((If(FirstName, "")) & " " & (If(LastName, ""))).Trim()
+                Return If(n = "", DeviceID, n)
+        End Select
+    End Function
     Public ReadOnly Property Email() As String
         Get
             Return UserValue(Function(u) u.Email, Function(p) p.Email)

@@ -174,6 +174,18 @@ Public Class TTResults
     Private _results As List(Of TTResult)
 
     ''' <summary>Adds a result at the end under the given key (its name too when it has none).</summary>
+    ''' <summary>Results from (name, count) rows in their order, the first top ones (all when top &lt;= 0).</summary>
+    Friend Shared Function FromRows(ByVal rows As IEnumerable(Of KeyValuePair(Of String, Double)), ByVal top As Integer) As TTResults
+        Dim results As New TTResults()
+        Dim n As Integer = 0
+        For Each row As KeyValuePair(Of String, Double) In rows
+            If top > 0 AndAlso n >= top Then Exit For
+            results.AddResult(row.Key, New TTResult(row.Key, row.Value))
+            n += 1
+        Next
+        Return results
+    End Function
+
     Public Sub AddResult(ByVal sKey As String, ByVal oResult As TTResult)
         InsertResult(sKey, oResult, _results.Count)
     End Sub

@@ -1396,32 +1396,12 @@ Public Class TTSession
         If count > 0 AndAlso list.Count > count Then list = list.Take(count).ToList()
         Return list.ToArray()
     End Function
-    Private Shared Function DisplayName(ByVal r As TTResponder, ByVal display As Integer) As String
-        Select Case CType(display, TTParticipantDisplay)
-            Case TTParticipantDisplay.DEVICE_ID : Return r.DeviceID
-            Case TTParticipantDisplay.USER_ID
-                Return If(String.IsNullOrEmpty(r.UserID), r.DeviceID, r.UserID)
-            Case Else
-                Dim n As String = ((If(r.FirstName, "")) & " " & (If(r.LastName, ""))).Trim()
-                Return If(n = "", r.DeviceID, n)
-        End Select
-    End Function
-    Private Shared Function ToResults(ByVal rows As IEnumerable(Of KeyValuePair(Of String, Double)), ByVal top As Integer) As TTResults
-        Dim results As New TTResults()
-        Dim n As Integer = 0
-        For Each row As KeyValuePair(Of String, Double) In rows
-            If top > 0 AndAlso n >= top Then Exit For
-            results.AddResult(row.Key, New TTResult(row.Key, row.Value))
-            n += 1
-        Next
-        Return results
-    End Function
     ''' <summary>The responders by their points over the session, highest first, the top ones (all when top &lt;= 0).</summary>
     Public Function GetParticipantLeaderboard(ByVal top As Integer, ByVal iParticipantDisplay As Integer) As TTResults
         Dim rows = _responders.Values.Where(Function(r) ResponseCountOf(r.DeviceID) > 0) _
-            .Select(Function(r) New KeyValuePair(Of String, Double)(DisplayName(r, iParticipantDisplay), PointsOf(r.DeviceID, Nothing))) _
+            .Select(Function(r) New KeyValuePair(Of String, Double)(r.DisplayName(iParticipantDisplay), PointsOf(r.DeviceID, Nothing))) _
             .OrderByDescending(Function(kv) kv.Value).ThenBy(Function(kv) kv.Key, StringComparer.Ordinal).ToList()
-        Return ToResults(rows, top)
+        Return TTResults.FromRows(rows, top)
     End Function
     ''' <summary>The teams by their score, highest first; teams under one point left out unless asked.</summary>
     Public Function GetTeamLeaderboard(ByVal top As Integer, ByVal includePointsLessThanOne As Boolean, ByVal includeNonResponders As Boolean) As TTResults
@@ -1433,7 +1413,7 @@ Public Class TTSession
             If score < 1 AndAlso Not includePointsLessThanOne Then Continue For
             rows.Add(New KeyValuePair(Of String, Double)(t.TeamName, score))
         Next
-        Return ToResults(rows, top)
+        Return TTResults.FromRows(rows, top)
     End Function
     ''' <summary>Each team's best participant ("team: name") with his session points, highest first.</summary>
     Public Function GetTeamMVP(ByVal top As Integer, ByVal iParticipantDisplay As Integer, ByVal includePointsLessThanOne As Boolean) As TTResults
@@ -1445,9 +1425,9 @@ Public Class TTSession
             If r Is Nothing Then Continue For
             Dim points As Double = ParticipantPoints(mvp, Nothing)
             If points < 1 AndAlso Not includePointsLessThanOne Then Continue For
-            rows.Add(New KeyValuePair(Of String, Double)(t.TeamName & ": " & DisplayName(r, iParticipantDisplay), points))
+            rows.Add(New KeyValuePair(Of String, Double)(t.TeamName & ": " & r.DisplayName(iParticipantDisplay), points))
         Next
-        Return ToResults(rows.OrderByDescending(Function(kv) kv.Value), top)
+        Return TTResults.FromRows(rows.OrderByDescending(Function(kv) kv.Value), top)
     End Function
 #End Region
 
