@@ -45,18 +45,12 @@ Public Class EssayQuestion
         response.State = If(answered, TTValueType.Correct, TTValueType.Incorrect)
         Return If(answered, _correctValue, 0.0)
     End Function
-    Public Overrides Sub Load(ByVal reader As System.Xml.XmlReader)
-        MyBase.Load(reader)
-    End Sub
     Public Overrides Function LoadChild(ByVal reader As XmlReader) As Boolean
         If reader.LocalName <> XMLTags.kEssay Then Return MyBase.LoadChild(reader)
         Dim x As XElement = XMLMethods.ReadElement(reader)
         _correctValue = XmlConvert.ToDouble(If(CStr(x.Attribute(XMLTags.kCorrectValue)), "0"))
         Return True
     End Function
-    Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter, ByVal bQuestionList As Boolean)
-        MyBase.Save(xWriter, bQuestionList)
-    End Sub
     Public Overrides Sub SaveChildren(ByRef xWriter As XmlWriter, ByVal bQuestionList As Boolean)
         MyBase.SaveChildren(xWriter, bQuestionList)
         xWriter.WriteStartElement(XMLTags.kEssay)

@@ -255,9 +255,6 @@ Public Class M2MQuestion
         If _m2mResponses.Count > 0 OrElse StartTime <> Date.MinValue Then PeriodCount = Math.Max(PeriodCount, PeriodOf(Date.Now) + 1)
         CalcResults()
     End Sub
-    Public Overrides Sub Save(ByRef xWriter As Xml.XmlWriter, ByVal bQuestionList As Boolean)
-        MyBase.Save(xWriter, bQuestionList)
-    End Sub
     Public Overrides Sub SaveChildren(ByRef xWriter As XmlWriter, ByVal bQuestionList As Boolean)
         MyBase.SaveChildren(xWriter, bQuestionList)
         xWriter.WriteStartElement(XMLTags.kM2M)

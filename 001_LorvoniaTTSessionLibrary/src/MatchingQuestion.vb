@@ -276,9 +276,6 @@ Public Class MatchingQuestion
     Public oResponseLock As System.Threading.Semaphore
 
     ''' <summary>The whole question; the matches are written by SaveChildren after the answers.</summary>
-    Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter, ByVal bQuestionList As Boolean)
-        MyBase.Save(xWriter, bQuestionList)
-    End Sub
     Public Overrides Sub SaveChildren(ByRef xWriter As XmlWriter, ByVal bQuestionList As Boolean)
         MyBase.SaveChildren(xWriter, bQuestionList)
         SaveMatches(xWriter)

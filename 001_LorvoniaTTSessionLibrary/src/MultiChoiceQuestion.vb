@@ -527,9 +527,6 @@ Public Class MultiChoiceQuestion
     End Sub
 
     ''' <summary>The whole question, with its answers written by SaveChildren.</summary>
-    Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter, ByVal bQuestionList As Boolean)
-        MyBase.Save(xWriter, bQuestionList)
-    End Sub
 
     ''' <summary>After the base's sections: the &lt;MultiChoice&gt; settings and the &lt;Answers&gt;.</summary>
     Public Overrides Sub SaveChildren(ByRef xWriter As XmlWriter, ByVal bQuestionList As Boolean)

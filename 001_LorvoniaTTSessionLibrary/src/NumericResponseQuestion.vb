@@ -148,9 +148,6 @@ Public Class NumericResponseQuestion
         response.State = If(ok, TTValueType.Correct, TTValueType.Incorrect)
         Return If(ok, ScoringInfo.Correct, ScoringInfo.Incorrect)
     End Function
-    Public Overrides Sub Load(ByVal reader As XmlReader)
-        MyBase.Load(reader)
-    End Sub
     Public Overrides Function LoadChild(ByVal reader As XmlReader) As Boolean
         If reader.LocalName <> XMLTags.kNumeric Then Return MyBase.LoadChild(reader)
         Dim x As XElement = XMLMethods.ReadElement(reader)
@@ -161,9 +158,6 @@ Public Class NumericResponseQuestion
         If t IsNot Nothing Then _numericValueType = CType([Enum].Parse(GetType(NumericResponseValueType), t), NumericResponseValueType)
         Return True
     End Function
-    Public Overrides Sub Save(ByRef xWriter As XmlWriter, ByVal bQuestionList As Boolean)
-        MyBase.Save(xWriter, bQuestionList)
-    End Sub
     Public Overrides Sub SaveChildren(ByRef xWriter As XmlWriter, ByVal bQuestionList As Boolean)
         MyBase.SaveChildren(xWriter, bQuestionList)
         xWriter.WriteStartElement(XMLTags.kNumeric)

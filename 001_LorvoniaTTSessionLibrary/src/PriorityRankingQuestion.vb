@@ -102,9 +102,6 @@ Public Class PriorityRankingQuestion
     ''' <summary>The lowest weight a rank may have.</summary>
     Public Shared MinWeight As Integer
     ''' <summary>The whole question; the weights are written by SaveChildren after the answers.</summary>
-    Public Overrides Sub Save(ByRef xWriter As System.Xml.XmlWriter, ByVal bQuestionList As Boolean)
-        MyBase.Save(xWriter, bQuestionList)
-    End Sub
     Public Overrides Sub SaveChildren(ByRef xWriter As XmlWriter, ByVal bQuestionList As Boolean)
         MyBase.SaveChildren(xWriter, bQuestionList)
         SaveWeights(xWriter)

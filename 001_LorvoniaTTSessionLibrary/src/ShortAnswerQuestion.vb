@@ -144,9 +144,6 @@ Public Class ShortAnswerQuestion
         response.State = If(response.GoodMatches > 0, TTValueType.Correct, TTValueType.Incorrect)
         Return If(response.GoodMatches > 0, ScoringInfo.Correct, ScoringInfo.Incorrect)
     End Function
-    Public Overrides Sub Load(ByVal reader As XmlReader)
-        MyBase.Load(reader)
-    End Sub
     Public Overrides Function LoadChild(ByVal reader As XmlReader) As Boolean
         If reader.LocalName <> XMLTags.kShortAnswer Then Return MyBase.LoadChild(reader)
         Dim x As XElement = XMLMethods.ReadElement(reader)
@@ -169,9 +166,6 @@ Public Class ShortAnswerQuestion
     End Sub
     Public Sub RemoveKeyword(ByVal index As Integer)
         _keywords.RemoveAt(index)
-    End Sub
-    Public Overrides Sub Save(ByRef xWriter As XmlWriter, ByVal bQuestionList As Boolean)
-        MyBase.Save(xWriter, bQuestionList)
     End Sub
     Public Overrides Sub SaveChildren(ByRef xWriter As XmlWriter, ByVal bQuestionList As Boolean)
         MyBase.SaveChildren(xWriter, bQuestionList)

@@ -165,9 +165,6 @@ Public Class TTVersionedMultiChoiceQuestion
     Public Overrides Function GetResponseWareQuestionHTML(ByVal showCorrectAnswer As Boolean) As String
         Return multichoiceBase.GenerateResponseWareQuestionHTML(Synced().ToArray(), showCorrectAnswer)
     End Function
-    Public Overrides Function GetResults() As TTResults
-        Return MyBase.GetResults()
-    End Function
     ''' <summary>The base question's results, one an answer in the version's order with the version's keys and bullets.</summary>
     Public Overrides Function GetResults(ByVal oList As System.Collections.Generic.ICollection(Of TTParticipant)) As TTResults
         Dim results As TTResults = multichoiceBase.GetResults(oList)
