@@ -1,8 +1,5 @@
 Imports System.Xml
 Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
 
 ''' <summary>
 ''' One region of a hot-spot image, made of shapes. A point inside any of its shapes is inside the

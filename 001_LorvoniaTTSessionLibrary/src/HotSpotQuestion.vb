@@ -1,8 +1,6 @@
 Imports System.Xml
 Imports System.Drawing
 Imports System.Drawing.Imaging
-Imports System.Text
-Imports System.Threading
 Imports System.IO
 
 ''' <summary>

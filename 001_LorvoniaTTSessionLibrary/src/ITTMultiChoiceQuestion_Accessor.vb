@@ -1,5 +1,3 @@
-Imports System.Xml
-
 Public Interface ITTMultiChoiceQuestion_Accessor
     ReadOnly Property AnswerCount() As Integer
     Default ReadOnly Property Answers(ByVal answerIndex As Integer) As TTAnswer

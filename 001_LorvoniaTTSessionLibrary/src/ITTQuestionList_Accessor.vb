@@ -1,5 +1,3 @@
-Imports System.Xml
-
 Public Interface ITTQuestionList_Accessor
     ReadOnly Property Text() As String
     ReadOnly Property QuestionListType() As ITTQuestionList.TTQuestionListType

@@ -1,5 +1,3 @@
-Imports System.Xml
-
 Public Interface ITTQuestion_Accessor
     Property Text() As String
     Property HTML() As String

@@ -1,5 +1,3 @@
-Imports System.Xml
-
 Public Interface ITTSessionWatcher_Accessor
     Sub NewQuestion(ByVal question As TTQuestion)
     Sub NewParticipant(ByVal participant As TTParticipant)

@@ -1,8 +1,4 @@
 Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
 
 ''' <summary>
 ''' A moment-to-moment question: while polling runs, each device keeps sending a value (a digit of

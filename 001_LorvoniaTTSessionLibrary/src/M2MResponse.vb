@@ -1,9 +1,3 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
-
 ''' <summary>
 ''' A moment-to-moment response: the chain of a device's changes of value, each from a period on.
 ''' A value holds until the next change; with dFade above 0 it fades toward 0 by that share each

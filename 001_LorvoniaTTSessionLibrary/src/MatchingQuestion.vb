@@ -1,8 +1,6 @@
 Imports System.Xml
-Imports System.Drawing
 Imports System.Text
 Imports System.Threading
-Imports System.IO
 
 ''' <summary>
 ''' A question whose matches (items a, b, c..) are each paired with one of its answers. A response

@@ -1,8 +1,6 @@
 Imports System.Xml
-Imports System.Drawing
 Imports System.Text
 Imports System.Threading
-Imports System.IO
 
 ''' <summary>
 ''' A question answered by picking answers from a list (single or multiple response, true/false).

@@ -1,8 +1,4 @@
 Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
 
 ''' <summary>
 ''' The plain wager: each device stakes points; a correct response wins its stake, any other loses

@@ -1,8 +1,4 @@
-Imports System.Xml
 Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
 
 ''' <summary>A point a device picked on a hot-spot image (results list these).</summary>
 Public Class PointResponse

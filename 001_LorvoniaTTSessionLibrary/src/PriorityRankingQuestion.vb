@@ -1,8 +1,4 @@
 Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
 
 ''' <summary>
 ''' A question whose responses rank answers: the first key of a response is the first choice, the

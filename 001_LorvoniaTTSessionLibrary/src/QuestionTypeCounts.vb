@@ -1,9 +1,3 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
-
 ''' <summary>
 ''' Counts the questions of a load by type: the ones taken in and the ones skipped, with the
 ''' numbers (1-based, in load order) of the skipped ones.

@@ -1,9 +1,3 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
-
 ''' <summary>One earlier response of a device to a question, with its time.</summary>
 Public Class ResponseEntry
     Public ReadOnly Response As String

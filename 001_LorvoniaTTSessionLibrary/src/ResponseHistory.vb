@@ -1,9 +1,3 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
-
 ''' <summary>Every response one device gave to one question, oldest first.</summary>
 Public Class ResponseHistory
     Public Sub New(Optional ByVal deviceID As String = Nothing)

@@ -1,9 +1,3 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
-
 ''' <summary>
 ''' One answer of a multiple-choice question: its text and HTML, whether it is correct, and its
 ''' points (from the question's scoring unless set by hand), with attached files and properties.

@@ -1,8 +1,4 @@
 Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
 
 ''' <summary>
 ''' One attendance poll of a session. It is open from StartTime until ClosePolling sets EndTime.

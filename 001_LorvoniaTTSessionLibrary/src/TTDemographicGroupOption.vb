@@ -1,9 +1,3 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
-
 ''' <summary>One group of a demographic: its name, its participants and whether it is selected (as a filter).</summary>
 Public Class TTDemographicGroupOption
     Public Sub New(ByVal demographic As TTDemographic, ByVal name As String, ByVal participants As System.Collections.Generic.List(Of TTParticipant))

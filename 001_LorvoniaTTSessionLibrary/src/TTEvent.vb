@@ -1,9 +1,3 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
-
 ''' <summary>A plain record of an event: what happened (Description), on which device, and when.</summary>
 Public Class TTEvent
     Public Property Description() As System.String

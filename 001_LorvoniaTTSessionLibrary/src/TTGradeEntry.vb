@@ -1,9 +1,5 @@
 Imports System.Xml
 Imports System.Xml.Linq
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
 
 ''' <summary>
 ''' One participant's (or one not yet assigned device's) grade in a session's metadata: the

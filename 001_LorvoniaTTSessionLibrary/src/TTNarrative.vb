@@ -1,9 +1,5 @@
 Imports System.Xml
 Imports System.Xml.Linq
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
 
 ''' <summary>
 ''' A narrative (a passage shared by several questions, which point at it by NarrativeGUID).

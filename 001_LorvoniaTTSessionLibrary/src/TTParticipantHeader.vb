@@ -1,8 +1,3 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
 Imports System.Linq
 
 ''' <summary>

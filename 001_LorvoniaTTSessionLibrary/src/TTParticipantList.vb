@@ -1,7 +1,4 @@
 Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
 Imports System.IO
 Imports System.Linq
 Imports System.Xml.Linq

@@ -1,7 +1,5 @@
 Imports System.Xml
-Imports System.Drawing
 Imports System.Text
-Imports System.Threading
 Imports System.IO
 Imports System.Text.RegularExpressions
 

@@ -1,9 +1,5 @@
 Imports System.Xml
 Imports System.Xml.Linq
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
 
 ''' <summary>
 ''' A group of the session's questions that share a content file, a message and files. Saved as

@@ -1,9 +1,3 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
-
 ''' <summary>
 ''' The defaults for questions added from a template (TTSession.AddQuestionFromTemplate): the
 ''' question type as outside tools name it, the number of choices and the countdown.

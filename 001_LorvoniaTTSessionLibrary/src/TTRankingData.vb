@@ -1,9 +1,3 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
-
 ''' <summary>
 ''' A ranking's data: its ID (the session keeps ranking data by it) and its items, which the
 ''' paired questions (TTRankingQuestionInfo) refer to by item ID.

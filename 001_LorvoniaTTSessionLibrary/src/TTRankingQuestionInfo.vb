@@ -1,8 +1,4 @@
 Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
 
 ''' <summary>
 ''' A paired ranking question: the question's GUID, the criterion it asks about and the two items

@@ -1,9 +1,3 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
-
 ''' <summary>
 ''' One participant's response to a question. The question creates it (GetNewResponseObject), sets
 ''' Question, Responder, Time and Response, and scores it; subclasses parse their own response forms.

@@ -1,9 +1,3 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
-
 Public Class TTResult
     Private _name As String = ""
     Private _key As String = ""

@@ -1,9 +1,6 @@
 Imports System.Xml
 Imports System.Xml.Linq
 Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
 
 ''' <summary>
 ''' The counts of a question's answers (one TTResult an answer) with the figures of the poll

@@ -1,9 +1,3 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
-
 ''' <summary>
 ''' The points of one question: Correct for a correct answer, Incorrect otherwise, whether speed
 ''' counts, and the value of keywords (short answer) with the kind of value they carry.

@@ -1,8 +1,6 @@
 Imports System.Xml
 Imports System.Xml.Linq
-Imports System.Drawing
 Imports System.Text
-Imports System.Threading
 Imports System.IO
 Imports System.Linq
 Imports Lorvonia.TTSessionLibrary.TTEvents

@@ -1,9 +1,3 @@
-Imports System.Xml
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
-
 ''' <summary>
 ''' A learning standard a question is aligned to: its ID within its Source (a standards provider
 ''' such as AcademicBenchmarks, or Custom), the State it belongs to and its Text. Two standards

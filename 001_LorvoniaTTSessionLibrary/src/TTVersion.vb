@@ -1,9 +1,5 @@
 Imports System.Xml
 Imports System.Xml.Linq
-Imports System.Drawing
-Imports System.Text
-Imports System.Threading
-Imports System.IO
 
 ''' <summary>
 ''' A version of a session (a test form such as "A"): the session's questions in its own order,

@@ -1,8 +1,5 @@
 Imports System.Xml
-Imports System.Drawing
 Imports System.Text
-Imports System.Threading
-Imports System.IO
 
 ''' <summary>
 ''' A multiple-choice question as one version shows it: the base question's answers in the
