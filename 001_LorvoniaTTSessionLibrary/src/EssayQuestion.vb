@@ -26,6 +26,12 @@ Public Class EssayQuestion
         End Get
     End Property
     Private _correctValue As Double
+    ''' <summary>An answered essay earns CorrectValue.</summary>
+    Public Overrides ReadOnly Property MaxPoints() As Double
+        Get
+            Return Math.Max(0, _correctValue)
+        End Get
+    End Property
     Public Overrides Function AddResponse(ByVal deviceID As String, ByVal response As String, ByVal timeStamp As Date) As TTResponse
         Return MyBase.AddResponse(deviceID, If(response, "").Trim(), timeStamp)
     End Function

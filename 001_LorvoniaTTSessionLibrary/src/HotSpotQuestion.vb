@@ -129,6 +129,7 @@ Public Class HotSpotQuestion
         Next
         results.Responses = given.Count
         results.Responders = given.Count
+        results.Participants = GetParticipantListCount(participants)
         results.TotalCorrect = correct
         Return results
     End Function

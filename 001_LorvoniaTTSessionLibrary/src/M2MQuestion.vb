@@ -128,8 +128,13 @@ Public Class M2MQuestion
     End Sub
     ''' <summary>Results(p) = mean value of all responses in period p, for every period up to HighestPeriod.</summary>
     Public Sub CalcResults()
-        Results = PeriodMeans(_m2mResponses.Values)
+        Results = PeriodMeans(CountedResponses(Nothing))
     End Sub
+    ''' <summary>The responses of the given participants (all when Nothing) that the results count (GetRestrictedResponseSet).</summary>
+    Private Function CountedResponses(ByVal participants As Generic.ICollection(Of TTParticipant)) As List(Of M2MResponse)
+        Dim devices As New HashSet(Of String)(GetRestrictedResponseSet(participants).Select(Function(r) r.DeviceID))
+        Return _m2mResponses.Where(Function(kv) devices.Contains(kv.Key)).Select(Function(kv) kv.Value).ToList()
+    End Function
     Private Function PeriodMeans(ByVal responses As ICollection(Of M2MResponse)) As List(Of Double)
         Dim means As New List(Of Double)
         For p As Integer = 0 To HighestPeriod
@@ -157,11 +162,7 @@ Public Class M2MQuestion
     End Function
     ''' <summary>One result per period: its name the period, its count the mean value then.</summary>
     Public Overrides Function GetResults(ByVal participants As Generic.ICollection(Of TTParticipant)) As TTResults
-        Dim responses As ICollection(Of M2MResponse) = _m2mResponses.Values
-        If participants IsNot Nothing Then
-            Dim devices As New HashSet(Of String)(GetRestrictedResponseSet(participants).Select(Function(r) r.DeviceID))
-            responses = _m2mResponses.Where(Function(kv) devices.Contains(kv.Key)).Select(Function(kv) kv.Value).ToList()
-        End If
+        Dim responses As ICollection(Of M2MResponse) = CountedResponses(participants)
         Dim means As List(Of Double) = PeriodMeans(responses)
         Dim results As New TTResults()
         For p As Integer = 0 To means.Count - 1
@@ -176,6 +177,7 @@ Public Class M2MQuestion
         Next
         results.Responses = responses.Count
         results.Responders = responses.Count
+        results.Participants = GetParticipantListCount(participants)
         If means.Count > 0 Then results.Mean = means.Average()
         Return results
     End Function

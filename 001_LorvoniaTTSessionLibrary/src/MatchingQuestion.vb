@@ -205,7 +205,7 @@ Public Class MatchingQuestion
     ''' <summary>Whether the response pairs match matchIndex with that match's answer.</summary>
     Private Function IsMatched(ByVal sResponse As String, ByVal matchIndex As Integer) As Boolean
         Dim m As MatchAnswer = _matches(matchIndex)
-        If m.Answer Is Nothing OrElse matchIndex >= sResponse.Length Then Return False
+        If m.Answer Is Nothing OrElse matchIndex >= sResponse.Length OrElse sResponse(matchIndex) = "-"c Then Return False
         Return AnswerLookup(KeyNumber(sResponse(matchIndex))) Is m.Answer
     End Function
 

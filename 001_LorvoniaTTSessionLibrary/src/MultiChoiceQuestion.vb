@@ -234,7 +234,7 @@ Public Class MultiChoiceQuestion
     ''' Checks the response (VerifyResponse): an unusable one is dealt with as invalid, a usable
     ''' one is stored in its checked form and scored. Responses are taken one at a time.
     ''' </summary>
-    Public Overridable Function AddResponse(ByVal deviceID As String, ByVal response As String, ByVal timeStamp As Date) As TTResponse
+    Public Overrides Function AddResponse(ByVal deviceID As String, ByVal response As String, ByVal timeStamp As Date) As TTResponse
         ' bInBlock: a response is being added. A second call on the same thread (a handler of the
         ' session's response event adding a response) already holds the lock and must not wait for it.
         Static bInBlock As Boolean = False
@@ -366,7 +366,9 @@ Public Class MultiChoiceQuestion
         Return GenerateQuestionHTML(showCorrectAnswer, _answers.ToArray())
     End Function
     Public Overrides Function GetResponseWareQuestionHTML(ByVal showCorrectAnswer As Boolean) As String
-        Return GenerateResponseWareQuestionHTML(_answers.ToArray(), showCorrectAnswer)
+        Dim html As String = GenerateResponseWareQuestionHTML(_answers.ToArray(), showCorrectAnswer)
+        If Parent Is Nothing Then Return html
+        Return Parent.ProcessHTMLForResponseWare(html)
     End Function
 
     Public Overrides Function GetResults() As TTResults
@@ -451,6 +453,7 @@ Public Class MultiChoiceQuestion
     Public Overrides Sub Load(ByVal srData As System.Xml.XmlReader)
         _answers.Clear()
         MyBase.Load(srData)
+        NoteHighestResponses()
     End Sub
 
     ''' <summary>Reads an &lt;Answers&gt; element (reader on it): every &lt;Answer&gt; in it is appended.</summary>
@@ -572,6 +575,9 @@ Public Class MultiChoiceQuestion
     ''' <summary>Scores every response and renotes the highest answer picked.</summary>
     Public Overrides Sub Score()
         MyBase.Score()
+        NoteHighestResponses()
+    End Sub
+    Private Sub NoteHighestResponses()
         _highestResponse = 0
         For Each r As TTResponse In Responses
             If Not r.Invalid AndAlso r.Response IsNot Nothing Then NoteHighest(r.Response)

@@ -117,6 +117,7 @@ Public Class NumericResponseQuestion
         Next
         results.Responses = given.Count
         results.Responders = given.Count
+        results.Participants = GetParticipantListCount(participants)
         results.TotalCorrect = correct
         If values.Count > 0 Then
             Dim mean As Double = values.Average()

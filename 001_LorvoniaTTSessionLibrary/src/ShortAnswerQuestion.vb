@@ -107,7 +107,7 @@ Public Class ShortAnswerQuestion
     ''' isCorrect decides each text's value type (Nothing: not graded).
     ''' </summary>
     Friend Shared Function TextResults(ByVal q As TTQuestion, ByVal participants As ICollection(Of TTParticipant), ByVal caseSensitive As Boolean, ByVal isCorrect As Func(Of String, Boolean)) As TTResults
-        Dim responses As List(Of TTResponse) = If(participants Is Nothing, q.Responses.ToList(), q.GetRestrictedResponseSet(participants))
+        Dim responses As List(Of TTResponse) = q.GetRestrictedResponseSet(participants)
         Dim byText As New Dictionary(Of String, TTResult)(If(caseSensitive, StringComparer.Ordinal, StringComparer.OrdinalIgnoreCase))
         Dim results As New TTResults()
         results.IsCaseSensitive = caseSensitive
@@ -128,6 +128,7 @@ Public Class ShortAnswerQuestion
         Next
         results.Responses = responses.Count
         results.Responders = responses.Count
+        results.Participants = q.GetParticipantListCount(participants)
         results.TotalCorrect = correct
         Return results
     End Function

@@ -799,17 +799,16 @@ Public Class TTQuestion
         Return results
     End Function
 
-    ''' <summary>The responders' points on this question, highest first, the top ones (all when top &lt;= 0).</summary>
+    ''' <summary>The responders' points on this question (counted responses only), highest first, the top ones (all when top &lt;= 0).</summary>
     Public Function GetParticipantLeaderboard(ByVal top As Integer, ByVal iParticipantDisplay As Integer) As TTResults
-        Dim rows = _responses.Values.Where(Function(r) r.Responder IsNot Nothing AndAlso Not r.Invalid) _
+        Dim rows = GetRestrictedResponseSet(Nothing).Where(Function(r) r.Responder IsNot Nothing AndAlso Not r.Invalid) _
             .OrderByDescending(Function(r) r.Points).ThenBy(Function(r) r.Time) _
             .Select(Function(r) New KeyValuePair(Of String, Double)(r.Responder.DisplayName(iParticipantDisplay), r.Points))
         Return TTResults.FromRows(rows, top)
     End Function
 
     Private Function FastestResponses(ByVal correctOnly As Boolean) As List(Of TTResponse)
-        Return _responses.Values.Where(Function(r) Not r.Invalid AndAlso (Not correctOnly OrElse r.State = TTValueType.Correct)) _
-            .OrderBy(Function(r) r.Time).ToList()
+        Return GetRestrictedResponseSet(Nothing).Where(Function(r) Not r.Invalid AndAlso (Not correctOnly OrElse r.State = TTValueType.Correct)).ToList()
     End Function
 
     ''' <summary>The participants in response order, earliest first (correct responses only if asked).</summary>
@@ -826,28 +825,36 @@ Public Class TTQuestion
         Return TTResults.FromRows(rows, top)
     End Function
 
-    ''' <summary>The session's teams by their score on this question, highest first.</summary>
+    ''' <summary>The counted responses (GetRestrictedResponseSet) of the session's participants, by participant.</summary>
+    Private Function CountedByParticipant() As ILookup(Of TTParticipant, TTResponse)
+        Return GetRestrictedResponseSet(Nothing).Where(Function(r) r.Responder IsNot Nothing AndAlso r.Responder.Participant IsNot Nothing).ToLookup(Function(r) r.Responder.Participant)
+    End Function
+
+    ''' <summary>The session's teams by their members' mean points on this question (counted responses only), highest first.</summary>
     Public Function GetTeamLeaderboard(ByVal top As Integer, ByVal includePointsLessThanOne As Boolean, ByVal includeNonResponders As Boolean) As TTResults
         If _parent Is Nothing Then Return New TTResults()
+        Dim counted As ILookup(Of TTParticipant, TTResponse) = CountedByParticipant()
         Dim rows As New List(Of KeyValuePair(Of String, Double))
         For Each team As TTTeam In _parent.BuildTeams().Values
-            If Not includeNonResponders AndAlso team.ResponseCountForQuestion(Me) = 0 Then Continue For
-            Dim points As Double = team.TeamScoreForQuestion(Me, includeNonResponders)
+            Dim members As List(Of TTParticipant) = team.Participants.Where(Function(p) includeNonResponders OrElse counted.Contains(p)).ToList()
+            If members.Count = 0 Then Continue For
+            Dim points As Double = members.Average(Function(p) counted(p).Sum(Function(r) r.Points))
             If points < 1 AndAlso Not includePointsLessThanOne Then Continue For
             rows.Add(New KeyValuePair(Of String, Double)(team.TeamName, points))
         Next
         Return TTResults.FromRows(rows.OrderByDescending(Function(r) r.Value), top)
     End Function
 
-    ''' <summary>Each team's best participant on this question ("team: name") with his points, highest first.</summary>
+    ''' <summary>Each team's best participant on this question ("team: name") with his points (counted responses only), highest first.</summary>
     Public Function GetTeamMVP(ByVal top As Integer, ByVal iParticipantDisplay As Integer, ByVal includePointsLessThanOne As Boolean) As TTResults
         If _parent Is Nothing Then Return New TTResults()
+        Dim counted As ILookup(Of TTParticipant, TTResponse) = CountedByParticipant()
         Dim rows As New List(Of KeyValuePair(Of String, Double))
         For Each team As TTTeam In _parent.BuildTeams().Values
-            Dim mvp As TTParticipant = team.GetTeamMVP(Me)
+            Dim mvp As TTParticipant = team.Participants.Where(Function(p) counted.Contains(p)).OrderByDescending(Function(p) counted(p).Sum(Function(x) x.Points)).FirstOrDefault()
             If mvp Is Nothing Then Continue For
-            Dim r As TTResponse = _responses.Values.FirstOrDefault(Function(x) x.Responder IsNot Nothing AndAlso x.Responder.Participant Is mvp)
-            If r Is Nothing OrElse (r.Points < 1 AndAlso Not includePointsLessThanOne) Then Continue For
+            Dim r As TTResponse = counted(mvp).First()
+            If r.Points < 1 AndAlso Not includePointsLessThanOne Then Continue For
             rows.Add(New KeyValuePair(Of String, Double)(team.TeamName & ": " & r.Responder.DisplayName(iParticipantDisplay), r.Points))
         Next
         Return TTResults.FromRows(rows.OrderByDescending(Function(x) x.Value), top)
@@ -1113,6 +1120,7 @@ Public Class TTQuestion
     ''' </summary>
     Public Overridable Sub Load(ByVal srData As XmlReader)
         Dim x As XElement = XMLMethods.ReadElement(srData)
+        Dim oWager As TTWager = Nothing
         For Each a As XAttribute In x.Attributes()
             Select Case a.Name.LocalName
                 Case XMLTags.kQuestionType
@@ -1134,10 +1142,12 @@ Public Class TTQuestion
                 Case XMLTags.kResponseHistory : LoadResponseHistory(XMLMethods.ElementReader(c))
                 Case XMLTags.kWagering
                     Dim w As XElement = c.Elements().FirstOrDefault()
-                    If w IsNot Nothing Then SetWager(TTWager.LoadWager(XMLMethods.ElementReader(w)))
+                    If w IsNot Nothing Then oWager = TTWager.LoadWager(XMLMethods.ElementReader(w))
                 Case Else : LoadChild(XMLMethods.ElementReader(c))
             End Select
         Next
+        ' the wager scores with the answers and keywords, which are read after it
+        If oWager IsNot Nothing Then SetWager(oWager)
         _scored = _responses.Count > 0
         _asked = _asked OrElse _responses.Count > 0
     End Sub

@@ -151,7 +151,7 @@ Public Class TTSession
             g.RemoveQuestion(question)
         Next
         For Each v As TTVersion In _versionList
-            If v.ContainsQuestion(question) Then v.MakeDirty()
+            v.RemoveQuestion(question)
         Next
         If _currentQuestion Is question Then _currentQuestion = Nothing
         MakeDirty()
@@ -1290,10 +1290,10 @@ Public Class TTSession
             Return _questions.Sum(Function(q) q.MaxPoints)
         End Get
     End Property
-    ''' <summary>Points for performance: the metadata's when set there, else the questions' total points.</summary>
+    ''' <summary>Points for performance: the metadata's override when set, else the questions' total points.</summary>
     Public ReadOnly Property PerformancePoints() As Double
         Get
-            If _metaData IsNot Nothing AndAlso _metaData.PerformancePoints > 0 Then Return _metaData.PerformancePoints
+            If _metaData IsNot Nothing AndAlso _metaData.IsOverriden Then Return _metaData.Points
             Return TotalPoints
         End Get
     End Property
@@ -1504,10 +1504,10 @@ Public Class TTSession
         Return System.Text.RegularExpressions.Regex.Replace(incoming, "(src|href)\s*=\s*""(?![a-zA-Z][a-zA-Z0-9+.-]*:|/|\\)([^""]+)""",
             Function(m) m.Groups(1).Value & "=""" & IO.Path.Combine(dir, m.Groups(2).Value) & """", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
     End Function
-    ''' <summary>File references reduced to their file names, as the response web app serves them flat.</summary>
+    ''' <summary>File references reduced to their file names, local files too, as the response web app serves them flat.</summary>
     Public Function ProcessHTMLForResponseWare(ByVal incoming As String) As String
         If String.IsNullOrEmpty(incoming) Then Return incoming
-        Return System.Text.RegularExpressions.Regex.Replace(incoming, "(src)\s*=\s*""(?![a-zA-Z][a-zA-Z0-9+.-]*://|data:)([^""]+)""",
+        Return System.Text.RegularExpressions.Regex.Replace(incoming, "(src)\s*=\s*""(?!(?!file:)[a-zA-Z][a-zA-Z0-9+.-]*://|data:)([^""]+)""",
             Function(m) m.Groups(1).Value & "=""" & IO.Path.GetFileName(m.Groups(2).Value.Replace("\"c, "/"c).Replace("/"c, IO.Path.DirectorySeparatorChar)) & """", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
     End Function
 #End Region

@@ -210,6 +210,11 @@ Public Class TTVersion
         Return vq
     End Function
 
+    ''' <summary>Takes a removed session question out of the version.</summary>
+    Friend Sub RemoveQuestion(ByVal question As TTQuestion)
+        If _questions.RemoveAll(Function(q) q.Base Is question) > 0 Then MakeDirty()
+    End Sub
+
     Public Function AddQuestion(ByVal question As TTVersionedQuestion) As TTVersionedQuestion
         If question Is Nothing Then Throw New ArgumentNullException("question")
         If Not _questions.Contains(question) Then

@@ -207,6 +207,20 @@ Public Class MultiChoiceTests
     End Sub
 
     <Fact>
+    Public Sub AnOpenMatchMatchesNoAnswer()
+        Dim q As New MatchingQuestion()
+        Dim acc = MatchingQuestion_Accessor.AttachShadow(q)
+        For i As Integer = 1 To 10
+            q.AddAnswer("a" & i)
+        Next
+        acc.SetMatch(0, "x", Nothing, q.AnswerLookup(10))
+        acc.SetMatch(1, "y", Nothing, q.AnswerLookup(1))
+        Dim r As TTResponse = acc.AddResponse("d1", "-1", DateTime.Now)
+        Assert.Equal(1, r.GoodMatches)
+        Assert.Equal(TTValueType.Incorrect, r.State)
+    End Sub
+
+    <Fact>
     Public Sub MatchesSurviveSaveAndLoad()
         Dim q As New MatchingQuestion()
         Dim acc = MatchingQuestion_Accessor.AttachShadow(q)

@@ -289,7 +289,7 @@ Public Class QuestionBaseTests
     <Fact>
     Public Sub TeamsParticipantSetsAndParticipantList()
         Dim session As TTSession = Nothing
-        Dim q As TTQuestion_Accessor = InSession(session)
+        Dim q As TTQuestion_Accessor = InSession(session, 3) ' a seat for every responder: all responses count
         Dim tq As TTQuestion_Accessor = TTQuestion_Accessor.AttachShadow(session.AddQuestion(TTQuestionType.Unknown))
         tq.Team = True
         tq.AddResponse("D1", "Red", T0)
@@ -310,7 +310,7 @@ Public Class QuestionBaseTests
         Dim p3 As TTParticipant = session.Participants("D3")
         Assert.Equal(New TTParticipant() {p3, p1}, q.GetFastestResponders(True).ToArray())
         Dim some As TTResults = q.GetResults(New List(Of TTParticipant) From {p1})
-        Assert.Empty(some.GetAnswers()) ' the session has no licensed seats, so responses are withheld
+        Assert.Equal(New String() {"D1"}, some.GetAnswers())
         Assert.Equal(1, some.Participants)
         Assert.Equal(3, q.GetResults().Participants)
     End Sub

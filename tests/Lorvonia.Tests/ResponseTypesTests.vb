@@ -316,6 +316,20 @@ Public Class ResponseTypesTests
     End Sub
 
     <Fact>
+    Public Sub LoadedWagerScoresWithTheLoadedAnswers()
+        Dim q As New MultiChoiceQuestion()
+        q.AddAnswer("A", TTValueType.Correct)
+        q.AddAnswer("B")
+        Dim w As New OriginalWager()
+        q.Wager = w
+        OriginalWager_Accessor.AttachShadow(w).Wager("d1") = 4
+        Assert.Equal(4.0, q.AddResponse("d1", "1", T0).Points)
+        Dim back As MultiChoiceQuestion = RoundTrip(Of MultiChoiceQuestion)(TTQuestion_Accessor.AttachShadow(q))
+        Assert.Equal(4.0, back.Responses("d1").Points)
+        Assert.Equal(TTValueType.Correct, back.Responses("d1").State)
+    End Sub
+
+    <Fact>
     Public Sub UnknownWagerIsWrittenBackAsReadAndTakesNoStakes()
         Dim xml As String = "<DoubleOrNothing Text=""t""><Odds>3</Odds></DoubleOrNothing>"
         Dim w As TTWager = TTWager_Accessor.LoadWager(XmlReader.Create(New StringReader(xml)))

@@ -210,6 +210,31 @@ Public Class SessionTests
     End Sub
     Private Shared ReadOnly T0 As New DateTime(2026, 1, 2, 10, 0, 0, DateTimeKind.Utc)
 
+    <Fact>
+    Public Sub WithoutSeatsNoQuestionTypeShowsResultsOrLeaderboards()
+        Dim s As TTSession_Accessor = Nothing
+        Dim session As TTSession = NewSession(s)
+        Dim tq As TTQuestion = s.AddQuestion(TTQuestionType.Unknown)
+        tq.Team = True
+        tq.AddResponse("D1", "Red", T0)
+        tq.AddToParticipantList()
+        Dim some As New List(Of TTParticipant) From {session.Participants("D1")}
+        For Each kind As TTQuestionType In New TTQuestionType() {TTQuestionType.SingleResponse, TTQuestionType.Matching, TTQuestionType.PriorityRanking,
+                TTQuestionType.M2M, TTQuestionType.Numeric, TTQuestionType.ShortAnswer, TTQuestionType.Essay, TTQuestionType.HotSpot, TTQuestionType.Unknown}
+            Dim q As TTQuestion = s.AddQuestion(kind)
+            q.StartTime = T0
+            q.AddResponse("D1", "1", T0)
+            Assert.Equal(0, q.GetResults().Responses)
+            Assert.Equal(0.0, q.GetResults().GetCounts().Sum())
+            Assert.Equal(1, q.GetResults(some).Participants)
+            Assert.Empty(q.GetParticipantLeaderboard(0, TTParticipantDisplay.DEVICE_ID).Results)
+            Assert.Empty(q.GetFastestResponders2(0, False, TTParticipantDisplay.DEVICE_ID).Results)
+            Assert.Empty(q.GetTeamLeaderboard(0, True, False).Results)
+            Assert.Empty(q.GetTeamMVP(0, TTParticipantDisplay.DEVICE_ID, True).Results)
+            If TypeOf q Is M2MQuestion Then Assert.Equal(0.0, CType(q, M2MQuestion).GetM2MResults().Sum())
+        Next
+    End Sub
+
     Private Shared Function TwoQuestionSession(ByRef s As TTSession_Accessor) As TTSession
         Dim session As TTSession = NewSession(s)
         Dim q1 As MultiChoiceQuestion = CType(s.AddQuestion(TTQuestionType.SingleResponse), MultiChoiceQuestion)

@@ -39,6 +39,20 @@ Public Class ShowbarTests
     End Sub
 
     <Fact>
+    Public Sub ReceivedResponsesAreCheckedByTheQuestion()
+        Call New PPTAddInShowbar.ThisAddIn().ThisAddIn_Startup(Nothing, EventArgs.Empty)
+        Dim question As New MultiChoiceQuestion()
+        question.AddAnswer("Yes") : question.AddAnswer("No")
+        ControlModule.m_oSession.CurrentQuestion = question
+        ResponseDevices.StartPolling()
+        ResponseDevices.ReceiveResponse("101", "b")
+        ResponseDevices.ReceiveResponse("102", "Z")
+        ResponseDevices.EndPolling(True)
+        Assert.Equal("2", question.Responses("101").Response)
+        Assert.True(question.Responses("102").Invalid)
+    End Sub
+
+    <Fact>
     Public Sub ScreenShotCoversAllScreens()
         Dim form As New PPTAddInShowbar.frmMain()
         Dim all As Drawing.Rectangle = Drawing.Rectangle.Empty
