@@ -108,6 +108,7 @@ Public Class TTAnswer
         Set(ByVal value As TTValueType)
             _valueType = value
             NotifyPropertyChanged("ValueType")
+            If _question IsNot Nothing Then _question.NotifyPropertyChanged("Answers")
         End Set
     End Property
     Private _files As System.Collections.Generic.List(Of String)

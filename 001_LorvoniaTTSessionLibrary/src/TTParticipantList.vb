@@ -7,7 +7,8 @@ Imports System.Xml.Linq
 ''' A session's participant list: its columns (headers), its participants with their values and
 ''' devices, lookups by ID, device and user ID, the demographics its group columns make, and the
 ''' ParticipantList XML it is saved to and loaded (imported) from. Adding, removing and changing
-''' participants raise AddedParticipant, RemovedParticipant and ParticipantInfoChanged.
+''' participants raise AddedParticipant, RemovedParticipant and ParticipantInfoChanged; the session's
+''' own list hands them on to its session.
 ''' </summary>
 Public Class TTParticipantList
     Public Sub New()
@@ -470,12 +471,15 @@ Public Class TTParticipantList
 
     Public Sub RaiseEventParticipantAdded(ByVal oParticipant As TTParticipant)
         RaiseEvent AddedParticipant(oParticipant)
+        If _session IsNot Nothing AndAlso _session.ParticipantList Is Me Then _session.RaiseParticipantAdded(oParticipant)
     End Sub
     Public Sub RaiseEventParticipantInfoChanged(ByVal participant As TTParticipant)
         RaiseEvent ParticipantInfoChanged(participant)
+        If _session IsNot Nothing AndAlso _session.ParticipantList Is Me Then _session.RaiseParticipantInfoChanged(participant)
     End Sub
     Public Sub RaiseEventRemovedParticipant(ByVal participant As TTParticipant)
         RaiseEvent RemovedParticipant(participant)
+        If _session IsNot Nothing AndAlso _session.ParticipantList Is Me Then _session.RaiseParticipantRemoved()
     End Sub
 
     ''' <summary>Rebuilds one demographic a group column from the participants.</summary>

@@ -409,10 +409,11 @@ Public Class TTQuestion
         End Get
     End Property
 
-    ''' <summary>Raises PropertyChanged and TTPropertyChanged for the named property.</summary>
+    ''' <summary>Raises PropertyChanged and TTPropertyChanged for the named property; changed Answers of a question of the session also tell the session.</summary>
     Public Sub NotifyPropertyChanged(ByVal info As String)
         RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(info))
         RaiseEvent TTPropertyChanged(info)
+        If info = "Answers" AndAlso _parent IsNot Nothing AndAlso _parent.ContainsQuestion(Me) Then _parent.RaiseQuestionChanged(Me)
     End Sub
     Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
     Public Event TTPropertyChanged(ByVal name As String)

@@ -417,6 +417,25 @@ Public Class SessionTests
     End Sub
 
     <Fact>
+    Public Sub ParticipantAndAnswerChangesRaiseTheSessionsEvents()
+        Dim s As TTSession_Accessor = Nothing
+        Dim session As TTSession = NewSession(s)
+        Dim seen As New List(Of String)
+        AddHandler session.ParticipantAdded, Sub(x) seen.Add("added")
+        AddHandler session.ParticipantInfoChanged, Sub(x) seen.Add("changed " & x.DeviceID)
+        AddHandler session.ParticipantRemoved, Sub() seen.Add("removed")
+        AddHandler session.AnswersChanged, Sub(x) seen.Add("answers")
+        Dim p As TTParticipant = s.ParticipantList.AddParticipant()
+        p.DeviceID = "D1"
+        s.ParticipantList.RemoveParticipant(p)
+        Dim q As MultiChoiceQuestion = CType(s.AddQuestion(TTQuestionType.SingleResponse), MultiChoiceQuestion)
+        Dim a As TTAnswer = q.AddAnswer("4")
+        a.ValueType = TTValueType.Correct
+        q.RemoveAnswer(a)
+        Assert.Equal({"added", "changed D1", "removed", "answers", "answers", "answers"}, seen)
+    End Sub
+
+    <Fact>
     Public Sub CopiesParticipantListsAndMergingSuggestions()
         Dim s As TTSession_Accessor = Nothing
         Dim session As TTSession = TwoQuestionSession(s)
