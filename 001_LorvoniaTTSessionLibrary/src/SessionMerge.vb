@@ -151,6 +151,16 @@ Public Class SessionMerge
         Return target
     End Function
 
+    ''' <summary>Gives each device of the source participant that has no responder in its session a free ID, recorded as MergeResponder records a responder's.</summary>
+    Friend Sub MapParticipantDevices(ByVal sessionIndex As Integer, ByVal source As TTParticipant)
+        Dim s As TTSession = _sourceSessions(sessionIndex)
+        For Each d As String In source.DeviceIDs.Where(Function(x) s.Responder(x) Is Nothing).ToList()
+            Dim id As String = FindFreeDeviceID(s, d)
+            takenDeviceIds.Add(id, sessionIndex)
+            If id <> d Then _deviceMaps(sessionIndex)(d) = id
+        Next
+    End Sub
+
     ''' <summary>
     ''' Puts the source participant on the merged participant list: into existing when given, else
     ''' as a new participant with its values (and its ID when free); either way with its devices

@@ -35,6 +35,7 @@ Public Class SessionMergeByParticipants
                 MergeResponder(i, r, FindFreeDeviceID(s, r.DeviceID), polls)
             Next
             For Each p As TTParticipant In s.Participants.ToList()
+                MapParticipantDevices(i, p)
                 MergeParticipant(i, p, _merged.ParticipantList.FindParticipantByID(p.ID))
             Next
             Dim qs As List(Of TTQuestion) = s.Questions.ToList()

@@ -45,6 +45,7 @@ Public Class SessionMergeByQuestionAndParticipant
                 End If
             Next
             For Each p As TTParticipant In s.Participants.ToList()
+                MapParticipantDevices(i, p)
                 Dim existing As TTParticipant = If(p.UserID <> "", _merged.ParticipantList.FindParticipantByUserID(p.UserID), Nothing)
                 If existing Is Nothing AndAlso p.DeviceID <> "" Then existing = _merged.ParticipantList.Participants(MappedDevice(i, p.DeviceID))
                 MergeParticipant(i, p, existing)

@@ -2136,11 +2136,12 @@ Public Class TTSession
         Next
         MakeDirty()
     End Sub
-    ''' <summary>An attendance poll the original device attended counts the new device as attending.</summary>
+    ''' <summary>An attendance poll the original device attended counts the new device as attending (at the original's offset unless it already did).</summary>
     Public Sub MergeAttendancePolls(ByRef originalParticipantDevice As String, ByRef newParticipantDevice As String)
         For Each a As TTAttendance In _attendance
             If a.DidAttend(originalParticipantDevice) Then
-                a.DidAttend(newParticipantDevice) = True
+                Dim r As TTResponder = If(a.DidAttend(newParticipantDevice), Nothing, AddResponder(newParticipantDevice))
+                If r IsNot Nothing Then r.AttendanceOffset(a) = Responder(originalParticipantDevice).AttendanceOffset(a)
                 a.DidAttend(originalParticipantDevice) = False
             End If
         Next

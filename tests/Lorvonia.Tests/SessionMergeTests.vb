@@ -187,4 +187,19 @@ Public Class SessionMergeTests
         Assert.Equal(30L, reloaded.Responder("N1").AttendanceOffset(polls(1).Id))
         Assert.False(reloaded.Responder("N1").Attended(reloaded.Attendance(0)))
     End Sub
+
+    <Fact>
+    Public Sub RosterDevicesWithoutResponsesGetAFreeID()
+        Dim a As TTSession = NewSession("Q1"), b As TTSession = NewSession("Q1")
+        a.Question(0).AddResponse("102", "1", Date.Now)
+        a.ParticipantList.AddParticipant().DeviceID = "102"
+        Dim nat As TTParticipant = b.ParticipantList.AddParticipant()
+        nat.DeviceID = "102"
+        nat.UserID = "nat"
+        For Each m As SessionMerge_Accessor In {SessionMergeByParticipants_Accessor.AttachShadow(New SessionMergeByParticipants({a, b})), SessionMergeByQuestionAndParticipant_Accessor.AttachShadow(New SessionMergeByQuestionAndParticipant({a, b}))}
+            Dim merged As TTSession = Merge(m)
+            Assert.Equal({"102", "102-1"}, merged.Participants.Select(Function(p) p.DeviceID))
+            Assert.True(merged.ParticipantList.IsValid)
+        Next
+    End Sub
 End Class
