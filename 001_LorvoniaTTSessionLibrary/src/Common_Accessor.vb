@@ -95,8 +95,8 @@ Public Class Common_Accessor
     End Function
 
     '''<summary>
-    '''ReadBoolean shadow: BUGBUG: the event writers and the presentation application use different values to represent Boolean data; 
-    '''this is an attempted fix that doesn't yet address the problem of how to convert other chars to 1 and 0
+    '''ReadBoolean shadow: the event writers and the presentation application use different values to represent Boolean data;
+    '''Common.ReadBoolean reads "1", "-1", "true", "t", "y" and "yes" (any case) as True and any other value as False
     '''</summary>
     '''<param name="sValue"></param>
     '''<returns></returns>

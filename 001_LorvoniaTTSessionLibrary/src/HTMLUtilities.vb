@@ -138,6 +138,8 @@ Public Class HTMLUtilities
         Public Sub New(ByVal tagText As String)
             Dim stage As ReadStage = ReadStage.NONE
             Dim key As New StringBuilder(), value As New StringBuilder()
+            ' A name ended by spaces is a bare attribute unless "=" follows.
+            Dim spaced As Boolean
             Dim body As String = tagText.Trim().TrimStart("<"c).TrimEnd(">"c)
             If body.EndsWith("/") Then _selfClosing = True : body = body.Substring(0, body.Length - 1)
             If body.StartsWith("/") Then EndTag = True : body = body.Substring(1)
@@ -151,10 +153,11 @@ Public Class HTMLUtilities
                         End If
                     Case ReadStage.PROPERTY_NAME
                         If c = "="c Then
-                            stage = ReadStage.PLAIN_PROPERTY_VALUE
+                            stage = ReadStage.PLAIN_PROPERTY_VALUE : spaced = False
                         ElseIf Char.IsWhiteSpace(c) Then
-                            If key.Length > 0 Then SetAttribute(key.ToString(), "") : key.Clear()
+                            spaced = key.Length > 0
                         Else
+                            If spaced Then SetAttribute(key.ToString(), "") : key.Clear() : spaced = False
                             key.Append(c)
                         End If
                     Case ReadStage.PLAIN_PROPERTY_VALUE
@@ -175,6 +178,7 @@ Public Class HTMLUtilities
                         End If
                 End Select
             Next
+            If spaced Then SetAttribute(key.ToString(), "")
         End Sub
 
         Private Sub EndProperty(ByVal key As StringBuilder, ByVal value As StringBuilder, ByRef stage As ReadStage)

@@ -23,6 +23,7 @@ Public Class History
     Public Class HistoryEvent
         Public eventType As History.EventType
         Public parameters As New List(Of History.EventParameter)
+        <Newtonsoft.Json.JsonExtensionData>
         Public schemalessData As New Dictionary(Of String, JToken)
         Public timeStamp As Date
         Public version As String = GetType(History).Assembly.GetName().Version.ToString()
@@ -37,6 +38,7 @@ Public Class History
         Public Shared NEW_VALUE As String = "newValue"
         Public internalValue As String
         Public name As String
+        <Newtonsoft.Json.JsonExtensionData>
         Public schemalessData As New Dictionary(Of String, JToken)
         Public value As String
     End Class

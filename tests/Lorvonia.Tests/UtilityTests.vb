@@ -98,6 +98,12 @@ Public Class UtilityTests
     End Sub
 
     <Fact>
+    Public Sub HtmlUtilitiesReadSpacesAroundEquals()
+        Assert.Equal("<img src=""dot.png"" alt="""">", HTMLUtilities_Accessor.HtmlCleanUp("<img src = ""dot.png"" alt>", "", False, False))
+        Assert.Equal("<p style=""font-size: 1rem;"">", HTMLUtilities_Accessor.HtmlCleanUp("<p style = ""font-size: 16px"">", "", True, False))
+    End Sub
+
+    <Fact>
     Public Sub HistoryRecordsEventsWithParameters()
         Dim h As New History()
         Dim acc As History_Accessor = History_Accessor.AttachShadow(h)
