@@ -18,7 +18,7 @@ Public Module Program
             Console.WriteLine("usage: DraleZa export <session> <out.rtf> | DraleZa hotspot <session> <question number>")
             Return 2
         End If
-        Dim session As TTSession = LoadSession(args(1))
+        Dim session As TTSession = If(File.Exists(args(1)), LoadSession(args(1)), Nothing)
         If session Is Nothing Then Console.WriteLine("could not load " & args(1)) : Return 1
         If args(0) = "export" Then
             AddHandler Messages.StartProgress, Sub(message, marquee, cancellable, id) Console.WriteLine(message)
