@@ -62,7 +62,6 @@ Public Class M2MQuestion
             Return _periodLength
         End Get
         Set(ByVal value As Integer)
-            If value <= 0 Then Throw New ArgumentOutOfRangeException("value", "The period length must be above 0.")
             _periodLength = value
         End Set
     End Property

@@ -34,8 +34,6 @@ Public Class M2MResponse
             _head = New M2MChange(period, response)
             _last = _head
             _current = _head
-        ElseIf period < _last.Period Then
-            Throw New ArgumentOutOfRangeException("period", "M2M changes must come in period order.")
         ElseIf period = _last.Period Then
             _last.Response = response
         Else

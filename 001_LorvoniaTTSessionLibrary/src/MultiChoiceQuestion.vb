@@ -222,7 +222,6 @@ Public Class MultiChoiceQuestion
     End Function
     ''' <summary>Appends the answer (it becomes this question's); a question holds at most MaxAnswers.</summary>
     Public Function AddAnswer(ByVal sAnswer As TTAnswer) As TTAnswer
-        If sAnswer Is Nothing Then Throw New ArgumentNullException("sAnswer")
         If _answers.Count >= MaxAnswers Then Throw New InvalidOperationException("A question holds at most " & MaxAnswers & " answers.")
         sAnswer.SetQuestion(Me)
         _answers.Add(sAnswer)
@@ -511,8 +510,6 @@ Public Class MultiChoiceQuestion
 
     ''' <summary>Moves the answer at oldIndex to newIndex (0-based).</summary>
     Public Sub MoveAnswer(ByVal oldIndex As Integer, ByVal newIndex As Integer) Implements ITTMultiChoiceQuestion.MoveAnswer
-        If oldIndex < 0 OrElse oldIndex >= _answers.Count Then Throw New ArgumentOutOfRangeException("oldIndex")
-        If newIndex < 0 OrElse newIndex >= _answers.Count Then Throw New ArgumentOutOfRangeException("newIndex")
         Dim a As TTAnswer = _answers(oldIndex)
         _answers.RemoveAt(oldIndex)
         _answers.Insert(newIndex, a)
@@ -586,7 +583,6 @@ Public Class MultiChoiceQuestion
 
     ''' <summary>Replaces the answers with new ones of these texts.</summary>
     Public Sub SetAnswers(ByVal saAnswers As String())
-        If saAnswers.Length > MaxAnswers Then Throw New ArgumentException("A question holds at most " & MaxAnswers & " answers.", "saAnswers")
         _answers.Clear()
         For Each s As String In saAnswers
             _answers.Add(New TTAnswer(Me, s, TTValueType.Incorrect))

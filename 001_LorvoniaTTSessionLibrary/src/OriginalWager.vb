@@ -17,7 +17,6 @@ Public Class OriginalWager
             Return If(_wagers.TryGetValue(deviceID, d), d, 0.0)
         End Get
         Set(ByVal value As Double)
-            If value < 0 Then Throw New ArgumentOutOfRangeException("value", "A stake cannot be below 0.")
             _wagers(deviceID) = value
         End Set
     End Property

@@ -38,11 +38,9 @@ Public Class PriorityRankingQuestion
     ''' <summary>The weight of the (0-based) rank, kept within MinWeight..MaxWeight.</summary>
     Public Property ResponseWeight(ByVal weightIndex As Integer) As Integer
         Get
-            If weightIndex < 0 OrElse weightIndex >= iaWeights.Length Then Throw New ArgumentOutOfRangeException("weightIndex")
             Return iaWeights(weightIndex)
         End Get
         Set(ByVal value As Integer)
-            If weightIndex < 0 OrElse weightIndex >= iaWeights.Length Then Throw New ArgumentOutOfRangeException("weightIndex")
             iaWeights(weightIndex) = Math.Max(MinWeight, Math.Min(MaxWeight, value))
             NotifyPropertyChanged("ResponseWeight")
         End Set

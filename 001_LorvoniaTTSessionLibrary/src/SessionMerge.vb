@@ -44,10 +44,10 @@ Public Class SessionMerge
     ''' For each attendance poll of the original session, a new poll in newSession with the same
     ''' name, start and end (in the original's order).
     ''' </summary>
-    Public Function CreateMergedAttendancePolls(ByVal p0 As TTSession, ByVal p1 As TTSession) As System.Collections.Generic.List(Of TTAttendance)
+    Public Function CreateMergedAttendancePolls(ByVal originalSession As TTSession, ByVal newSession As TTSession) As System.Collections.Generic.List(Of TTAttendance)
         Dim result As New List(Of TTAttendance)
-        For Each poll As TTAttendance In p0.AttendanceList().ToList()
-            Dim copy As TTAttendance = p1.AddAttendance()
+        For Each poll As TTAttendance In originalSession.AttendanceList().ToList()
+            Dim copy As TTAttendance = newSession.AddAttendance()
             copy.Name = poll.Name
             copy.StartTime = poll.StartTime
             copy.EndTime = poll.EndTime
@@ -60,12 +60,12 @@ Public Class SessionMerge
     ''' The device ID itself when the merged session has not taken it; else the first of
     ''' "ID-1", "ID-2", ... that is neither taken nor a device of the given (source) session.
     ''' </summary>
-    Public Function FindFreeDeviceID(ByVal p0 As TTSession, ByVal p1 As String) As String
-        If Not takenDeviceIds.ContainsKey(p1) Then Return p1
+    Public Function FindFreeDeviceID(ByVal session As TTSession, ByVal deviceId As String) As String
+        If Not takenDeviceIds.ContainsKey(deviceId) Then Return deviceId
         Dim n As Integer = 1
         Do
-            Dim candidate As String = p1 & "-" & n.ToString(Globalization.CultureInfo.InvariantCulture)
-            If Not takenDeviceIds.ContainsKey(candidate) AndAlso (p0 Is Nothing OrElse p0.Responder(candidate) Is Nothing) Then Return candidate
+            Dim candidate As String = deviceId & "-" & n.ToString(Globalization.CultureInfo.InvariantCulture)
+            If Not takenDeviceIds.ContainsKey(candidate) AndAlso (session Is Nothing OrElse session.Responder(candidate) Is Nothing) Then Return candidate
             n += 1
         Loop
     End Function
@@ -74,11 +74,11 @@ Public Class SessionMerge
     ''' The new responder attended the polls of newAttendanceList (made by CreateMergedAttendancePolls
     ''' from originalSession) that the old responder attended, at the same offsets.
     ''' </summary>
-    Public Sub MergeResponderAttendancePolls(ByVal p0 As TTResponder, ByVal p1 As TTResponder, ByVal p2 As TTSession, ByVal p3 As System.Collections.Generic.List(Of TTAttendance))
-        Dim polls As List(Of TTAttendance) = p2.AttendanceList().ToList()
-        For i As Integer = 0 To Math.Min(polls.Count, p3.Count) - 1
-            Dim offset As Long = p0.AttendanceOffset(polls(i))
-            If offset >= 0 Then p1.AttendanceOffset(p3(i)) = offset
+    Public Sub MergeResponderAttendancePolls(ByVal oldResponder As TTResponder, ByVal newResponder As TTResponder, ByVal originalSession As TTSession, ByVal newAttendanceList As System.Collections.Generic.List(Of TTAttendance))
+        Dim polls As List(Of TTAttendance) = originalSession.AttendanceList().ToList()
+        For i As Integer = 0 To Math.Min(polls.Count, newAttendanceList.Count) - 1
+            Dim offset As Long = oldResponder.AttendanceOffset(polls(i))
+            If offset >= 0 Then newResponder.AttendanceOffset(newAttendanceList(i)) = offset
         Next
     End Sub
 
@@ -88,8 +88,8 @@ Public Class SessionMerge
     ''' folder. False (and no merged session) with fewer than two sessions, no working path, or a
     ''' file that cannot be copied. The strategies call this first, then merge their way.
     ''' </summary>
-    Public Overridable Function MergeSessions(ByVal p0 As String) As Boolean
-        Return StartMerge(p0)
+    Public Overridable Function MergeSessions(ByVal workingPath As String) As Boolean
+        Return StartMerge(workingPath)
     End Function
 
     Friend Function StartMerge(ByVal workingPath As String) As Boolean

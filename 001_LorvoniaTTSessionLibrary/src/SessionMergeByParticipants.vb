@@ -16,8 +16,8 @@ Public Class SessionMergeByParticipants
     End Sub
 
     ''' <summary>False when the sessions do not hold the same question list (count and type at each place).</summary>
-    Public Overrides Function MergeSessions(ByVal p0 As String) As Boolean
-        If Not MyBase.MergeSessions(p0) Then Return False
+    Public Overrides Function MergeSessions(ByVal workingPath As String) As Boolean
+        If Not MyBase.MergeSessions(workingPath) Then Return False
         Dim sources As List(Of TTSession) = _sourceSessions
         Dim first As List(Of TTQuestion) = sources(0).Questions.ToList()
         For Each s As TTSession In sources

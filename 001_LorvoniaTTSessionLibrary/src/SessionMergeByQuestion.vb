@@ -33,8 +33,8 @@ Public Class SessionMergeByQuestion
         Next
     End Sub
 
-    Public Overrides Function MergeSessions(ByVal p0 As String) As Boolean
-        If Not MyBase.MergeSessions(p0) Then Return False
+    Public Overrides Function MergeSessions(ByVal workingPath As String) As Boolean
+        If Not MyBase.MergeSessions(workingPath) Then Return False
         MergeParticipants()
         MergeQuestions()
         Return True

@@ -28,20 +28,20 @@ Public Class SessionMergeByQuestionAndParticipant
     ''' usedDeviceIds already holds that ID. Participants join the merged participant with the
     ''' same user ID, else the one holding their (merged) device.
     ''' </summary>
-    Public Sub MergeParticipants(ByVal p0 As System.Collections.Generic.SortedList(Of String, TTResponder), ByVal p1 As System.Collections.Generic.SortedList(Of String, TTResponder))
+    Public Sub MergeParticipants(ByVal idLookup As System.Collections.Generic.SortedList(Of String, TTResponder), ByVal usedDeviceIds As System.Collections.Generic.SortedList(Of String, TTResponder))
         For i As Integer = 0 To _sourceSessions.Count - 1
             Dim s As TTSession = _sourceSessions(i)
             Dim polls As List(Of TTAttendance) = CreateMergedAttendancePolls(s, _merged)
             For Each r As TTResponder In s.Responders.ToList()
                 Dim key As String = PersonKey(r)
                 Dim target As TTResponder = Nothing
-                If p0.TryGetValue(key, target) Then
+                If idLookup.TryGetValue(key, target) Then
                     MergeResponder(i, r, target.DeviceID, polls)
                 Else
-                    Dim id As String = If(p1.ContainsKey(r.DeviceID), FindFreeDeviceID(s, r.DeviceID), r.DeviceID)
+                    Dim id As String = If(usedDeviceIds.ContainsKey(r.DeviceID), FindFreeDeviceID(s, r.DeviceID), r.DeviceID)
                     target = MergeResponder(i, r, id, polls)
-                    p0.Add(key, target)
-                    p1(id) = target
+                    idLookup.Add(key, target)
+                    usedDeviceIds(id) = target
                 End If
             Next
             For Each p As TTParticipant In s.Participants.ToList()
@@ -53,8 +53,8 @@ Public Class SessionMergeByQuestionAndParticipant
         Next
     End Sub
 
-    Public Overrides Function MergeSessions(ByVal p0 As String) As Boolean
-        If Not StartMerge(p0) Then Return False
+    Public Overrides Function MergeSessions(ByVal workingPath As String) As Boolean
+        If Not StartMerge(workingPath) Then Return False
         MergeParticipants(New SortedList(Of String, TTResponder), New SortedList(Of String, TTResponder))
         MergeQuestions()
         Return True

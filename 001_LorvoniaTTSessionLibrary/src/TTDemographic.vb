@@ -96,13 +96,11 @@ Public Class TTDemographic
 
     ''' <summary>The question's results counting only the group's participants.</summary>
     Public Function GetGroupResults(ByVal specificGroupIndex As Integer, ByVal oQuestion As ITTQuestion) As TTResults
-        If oQuestion Is Nothing Then Throw New ArgumentNullException("oQuestion")
         Return oQuestion.GetResults(_participantList(specificGroupIndex))
     End Function
 
     Public Function GetGroupResults(ByVal specificGroupName As String, ByVal oQuestion As ITTQuestion) As TTResults
         Dim i As Integer = IndexOf(specificGroupName)
-        If i < 0 Then Throw New ArgumentException("No group named " & specificGroupName & ".", "specificGroupName")
         Return GetGroupResults(i, oQuestion)
     End Function
 
@@ -116,14 +114,12 @@ Public Class TTDemographic
     End Function
 
     Public Shared Function MakeDemographic(ByVal oList As System.Collections.Generic.List(Of TTParticipant), ByVal oHeader As TTParticipantHeader) As TTDemographic
-        If oHeader Is Nothing Then Throw New ArgumentNullException("oHeader")
         Dim d As New TTDemographic() With {._DemographicType = TTDemographicType.ParticipantListHeader, ._Header = oHeader, ._ParentList = If(oList, New List(Of TTParticipant))}
         d.RefreshData(False)
         Return d
     End Function
 
     Public Shared Function MakeDemographic(ByVal participants As System.Collections.Generic.List(Of TTParticipant), ByVal question As TTQuestion, Optional ByVal suppressGradeGroups As Boolean = False) As TTDemographic
-        If question Is Nothing Then Throw New ArgumentNullException("question")
         Dim d As New TTDemographic() With {._DemographicType = TTDemographicType.Question, ._Question = question, ._ParentList = If(participants, New List(Of TTParticipant))}
         d.RefreshData(suppressGradeGroups)
         Return d

@@ -201,7 +201,6 @@ Public Class TTGradeEntry
 
     ''' <summary>Takes the participant's ID, names, user ID, email and assigned device.</summary>
     Public Sub Load(ByVal participant As TTParticipant)
-        If participant Is Nothing Then Throw New ArgumentNullException("participant")
         _participantID = If(participant.ID, "")
         _firstName = participant.FirstName
         _lastName = participant.LastName

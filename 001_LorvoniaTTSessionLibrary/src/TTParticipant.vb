@@ -54,7 +54,6 @@ Public Class TTParticipant
             Return ""
         End Get
         Set(ByVal value As String)
-            If header Is Nothing Then Throw New ArgumentNullException("header")
             _values(header) = If(value, "")
             Changed()
         End Set

@@ -19,7 +19,6 @@ Public Class TTParticipantHeader
     End Sub
 
     Public Sub New(ByVal name As String, ByVal group As Boolean, ByVal team As Boolean)
-        If String.IsNullOrEmpty(name) Then Throw New ArgumentException("A header needs a name.", "name")
         Me.Name = name
         _group = group OrElse team
         _team = team

@@ -214,7 +214,6 @@ Public Class TTParticipantList
     ''' participant with the device and the responder's names, user ID and email.
     ''' </summary>
     Public Function AddParticipant(ByVal responder As TTResponder, Optional ByVal ignoreMatching As Boolean = False) As TTParticipant
-        If responder Is Nothing Then Throw New ArgumentNullException("responder")
         Dim p As TTParticipant = Participants(responder.DeviceID)
         If p IsNot Nothing Then Return p
         If Not ignoreMatching AndAlso responder.UserID <> "" Then
@@ -288,7 +287,6 @@ Public Class TTParticipantList
 
     ''' <summary>Adds a copy of another list's column (flags and choices); a column of that name gets the missing choices.</summary>
     Public Function CopyHeader(ByVal oSource As TTParticipantHeader) As TTParticipantHeader
-        If oSource Is Nothing Then Throw New ArgumentNullException("oSource")
         Dim h As TTParticipantHeader = Header(oSource.Name)
         If h Is Nothing Then
             h = New TTParticipantHeader(oSource.Name, oSource.Group, oSource.Team) With {.IsHidden = oSource.IsHidden, .IsReadOnly = oSource.IsReadOnly}
@@ -306,7 +304,6 @@ Public Class TTParticipantList
 
     ''' <summary>Leaves the participant only its assigned device; the devices registered to it are dropped.</summary>
     Public Sub DisassociateFromAllButAssignedDeviceID(ByVal oPart As TTParticipant)
-        If oPart Is Nothing Then Throw New ArgumentNullException("oPart")
         oPart.ClearDevices(True)
         OnParticipantChanged(oPart)
     End Sub
@@ -346,7 +343,6 @@ Public Class TTParticipantList
 
     ''' <summary>Inserts an empty participant at the position (0 .. Count).</summary>
     Public Function InsertParticipant(ByVal position As Integer) As TTParticipant
-        If position < 0 OrElse position > _participants.Count Then Throw New ArgumentOutOfRangeException("position")
         Return Add(New TTParticipant(Nothing), position)
     End Function
 
@@ -366,7 +362,6 @@ Public Class TTParticipantList
 
     ''' <summary>Imports a list file (root ParticipantList); False when the stream holds no participant list.</summary>
     Public Function Load(ByVal sData As System.IO.Stream) As Boolean
-        If sData Is Nothing Then Throw New ArgumentNullException("sData")
         Try
             Using reader As XmlReader = XmlReader.Create(sData)
                 Return Load(reader, Nothing)
@@ -452,15 +447,12 @@ Public Class TTParticipantList
 
     ''' <summary>Adds the other list's columns this list lacks (and their missing choices).</summary>
     Public Sub MergeHeaders(ByVal oSource As TTParticipantList)
-        If oSource Is Nothing Then Throw New ArgumentNullException("oSource")
         For Each h As TTParticipantHeader In oSource._headers
             CopyHeader(h)
         Next
     End Sub
 
     Public Sub MoveHeader(ByVal oldIndex As Integer, ByVal newIndex As Integer)
-        If oldIndex < 0 OrElse oldIndex >= _headers.Count Then Throw New ArgumentOutOfRangeException("oldIndex")
-        If newIndex < 0 OrElse newIndex >= _headers.Count Then Throw New ArgumentOutOfRangeException("newIndex")
         Dim h As TTParticipantHeader = _headers(oldIndex)
         _headers.RemoveAt(oldIndex)
         _headers.Insert(newIndex, h)
@@ -536,9 +528,6 @@ Public Class TTParticipantList
     ''' <summary>Renames a column, the participants' values moving with it; the new name must be free.</summary>
     Public Sub RenameHeader(ByVal oldName As String, ByVal newName As String)
         Dim h As TTParticipantHeader = Header(oldName)
-        If h Is Nothing Then Throw New ArgumentException("No column named " & oldName & ".", "oldName")
-        If String.IsNullOrEmpty(newName) Then Throw New ArgumentException("A column needs a name.", "newName")
-        If HeaderExists(newName) AndAlso Not String.Equals(oldName, newName, StringComparison.OrdinalIgnoreCase) Then Throw New ArgumentException("A column named " & newName & " exists.", "newName")
         For Each p As TTParticipant In _participants
             p.RenameValue(h.Name, newName)
         Next

@@ -72,7 +72,6 @@ Public Class TTQuestionGroup
 
     ''' <summary>Adds a file once (paths compared without case).</summary>
     Public Sub AddFile(ByVal path As String)
-        If String.IsNullOrEmpty(path) Then Throw New ArgumentException("No file path given.", "path")
         If Not _files.Contains(path, StringComparer.OrdinalIgnoreCase) Then _files.Add(path)
     End Sub
 

@@ -32,7 +32,6 @@ Public Class TTQuestionListTemplate
             Return If(_questionType = TTExternalQuestionType.TrueFalse, 2, _numberOfChoices)
         End Get
         Set(ByVal value As Integer)
-            If value < 0 Then Throw New ArgumentOutOfRangeException("value")
             _numberOfChoices = value
         End Set
     End Property
@@ -42,7 +41,6 @@ Public Class TTQuestionListTemplate
             Return _countdownTimer
         End Get
         Set(ByVal value As Integer)
-            If value < 0 Then Throw New ArgumentOutOfRangeException("value")
             _countdownTimer = value
         End Set
     End Property

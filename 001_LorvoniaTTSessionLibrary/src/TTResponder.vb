@@ -35,7 +35,6 @@ Public Class TTResponder
             Return -1
         End Get
         Set(ByVal value As Long)
-            If AttendanceId Is Nothing Then Throw New ArgumentNullException("AttendanceId")
             If value < 0 Then _attendance.Remove(AttendanceId) Else _attendance(AttendanceId) = value
         End Set
     End Property
@@ -63,7 +62,6 @@ Public Class TTResponder
     End Property
 
     Private Shared Function PollID(ByVal poll As TTAttendance) As String
-        If poll Is Nothing Then Throw New ArgumentNullException("AttendancePoll")
         Return poll.Id
     End Function
 

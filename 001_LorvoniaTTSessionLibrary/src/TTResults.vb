@@ -189,7 +189,6 @@ Public Class TTResults
 
     ''' <summary>Copies the figures and a copy of every result into oNewResults.</summary>
     Public Sub CopyTo(ByVal oNewResults As TTResults)
-        If oNewResults Is Nothing Then Throw New ArgumentNullException("oNewResults")
         CopyFiguresTo(oNewResults)
         oNewResults._results.Clear()
         For Each r As TTResult In _results
@@ -201,8 +200,6 @@ Public Class TTResults
 
     ''' <summary>A page of the results: at most maximumResults of them, starting at newOffset.</summary>
     Public Function FromOffset(ByVal newOffset As Integer, ByVal maximumResults As Integer) As TTResults
-        If newOffset < 0 Then Throw New ArgumentOutOfRangeException("newOffset")
-        If maximumResults < 0 Then Throw New ArgumentOutOfRangeException("maximumResults")
         Dim page As New TTResults()
         CopyFiguresTo(page)
         page.Offset = newOffset
@@ -219,7 +216,6 @@ Public Class TTResults
     ''' sums the counts of the answers not named.
     ''' </summary>
     Public Function GenerateResultsFor(ByVal answers As String(), ByVal includeOthers As Boolean) As TTResults
-        If answers Is Nothing Then Throw New ArgumentNullException("answers")
         Dim generated As New TTResults()
         CopyFiguresTo(generated)
         Dim used As New List(Of TTResult)
@@ -251,7 +247,6 @@ Public Class TTResults
 
     ''' <summary>Inserts a result at position (0..count) under the given key.</summary>
     Public Sub InsertResult(ByVal sKey As String, ByVal oResult As TTResult, ByVal position As Integer)
-        If oResult Is Nothing Then Throw New ArgumentNullException("oResult")
         oResult.Key = sKey
         If String.IsNullOrEmpty(oResult.Name) Then oResult.Name = sKey
         _results.Insert(position, oResult)
@@ -363,7 +358,6 @@ Public Class TTResults
     ''' result "Others" sums the counts of the rest (added only when some were cut).
     ''' </summary>
     Public Function ShowTopResults(ByVal maximumResults As Integer, ByVal includeOthers As Boolean) As TTResults
-        If maximumResults < 0 Then Throw New ArgumentOutOfRangeException("maximumResults")
         Dim top As New TTResults()
         CopyTo(top)
         top.SortByCount()

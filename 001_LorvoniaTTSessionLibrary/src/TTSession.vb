@@ -77,27 +77,27 @@ Public Class TTSession
     End Sub
 
 #Region "Events"
-    Public Event AnswersChanged(ByVal p0 As TTQuestion)
-    Public Event ApplyInstructorLicense(ByVal p0 As TTSession)
-    Public Event ErrorMessage(ByVal p0 As TTSessionCode, ByVal p1 As String)
-    Public Event FeedbackAdded(ByVal p0 As TTMessage)
+    Public Event AnswersChanged(ByVal oQuestion As TTQuestion)
+    Public Event ApplyInstructorLicense(ByVal oSession As TTSession)
+    Public Event ErrorMessage(ByVal iMessage As TTSessionCode, ByVal data As String)
+    Public Event FeedbackAdded(ByVal oFeedback As TTMessage)
     Public Event MergeProgress()
-    Public Event ParticipantAdded(ByVal p0 As TTParticipant)
-    Public Event ParticipantInfoChanged(ByVal p0 As TTParticipant)
+    Public Event ParticipantAdded(ByVal oParticipant As TTParticipant)
+    Public Event ParticipantInfoChanged(ByVal oParticipant As TTParticipant)
     Public Event ParticipantListChanged()
     Public Event ParticipantRemoved()
-    Public Event ParticipantReset(ByVal p0 As TTParticipant)
-    Public Event ProgressMessage(ByVal p0 As TTSessionCode, ByVal p1 As String)
-    Public Event QuestionAdded(ByVal p0 As TTQuestion)
-    Public Event QuestionRemoved(ByVal p0 As TTQuestion)
-    Public Event ResponseReceived(ByVal p0 As TTResponse)
+    Public Event ParticipantReset(ByVal oParticipant As TTParticipant)
+    Public Event ProgressMessage(ByVal iMessage As TTSessionCode, ByVal data As String)
+    Public Event QuestionAdded(ByVal oQuestion As TTQuestion)
+    Public Event QuestionRemoved(ByVal oQuestion As TTQuestion)
+    Public Event ResponseReceived(ByVal oResponse As TTResponse)
     Public Event ResponsesCleared()
-    Public Event SaveState(ByVal p0 As Boolean)
+    Public Event SaveState(ByVal bSaved As Boolean)
     Public Event SessionLoaded()
-    Public Event VersionAdded(ByVal p0 As TTVersion)
-    Public Event VersionChanged(ByVal p0 As TTVersion)
-    Public Event VersionRemoved(ByVal p0 As TTVersion)
-    Public Event WarningMessage(ByVal p0 As TTSessionCode, ByVal p1 As String)
+    Public Event VersionAdded(ByVal oVersion As TTVersion)
+    Public Event VersionChanged(ByVal oVersion As TTVersion)
+    Public Event VersionRemoved(ByVal oVersion As TTVersion)
+    Public Event WarningMessage(ByVal iMessage As TTSessionCode, ByVal data As String)
 
     Public Sub RaiseApplyInstructorLicense()
         RaiseEvent ApplyInstructorLicense(Me)
@@ -758,8 +758,6 @@ Public Class TTSession
         Return q
     End Function
     Public Sub MoveQuestion(ByVal originalIndex As Integer, ByVal newIndex As Integer) Implements ITTQuestionList.MoveQuestion
-        If originalIndex < 0 OrElse originalIndex >= _questions.Count Then Throw New ArgumentOutOfRangeException("originalIndex")
-        If newIndex < 0 OrElse newIndex >= _questions.Count Then Throw New ArgumentOutOfRangeException("newIndex")
         If originalIndex = newIndex Then Return
         Dim q As TTQuestion = _questions(originalIndex)
         _questions.RemoveAt(originalIndex)

@@ -104,7 +104,6 @@ Public Class TTSessionMetaData
     ''' <summary>The number of seats the instructor's licence gives; seats beyond it are taken back.</summary>
     Public WriteOnly Property InstructorSeatCount() As Integer
         Set(ByVal value As Integer)
-            If value < 0 Then Throw New ArgumentOutOfRangeException("value")
             _instructorSeatCount = value
             Dim inUse As List(Of LicenseSeat) = instructorSeatList.Where(Function(s) s.SeatType <> LicenseSeat.LicenseSeatType.Removed).ToList()
             For i As Integer = value To inUse.Count - 1
@@ -168,11 +167,10 @@ Public Class TTSessionMetaData
     ''' <summary>One LMS property ("" when missing); setting Nothing removes it.</summary>
     Public Property LMSProperty(ByVal name As String) As String
         Get
-            Return If(_lmsProperties.ContainsKey(name), _lmsProperties(name), "")
+            Return PairValue(_lmsProperties, name)
         End Get
         Set(ByVal value As String)
-            If value Is Nothing Then _lmsProperties.Remove(name) Else _lmsProperties(name) = value
-            MakeDirty()
+            SetPairValue(_lmsProperties, name, value)
         End Set
     End Property
     Public Property Name() As String
@@ -199,7 +197,6 @@ Public Class TTSessionMetaData
             Return _participationThreshold
         End Get
         Set(ByVal value As Double)
-            If value < 0 OrElse value > 100 Then Throw New ArgumentOutOfRangeException("value")
             _participationThreshold = value
             MakeDirty()
         End Set
@@ -239,11 +236,10 @@ Public Class TTSessionMetaData
     End Property
     Public Property QuestionListSource(ByVal name As String) As String
         Get
-            Return If(_questionListSource.ContainsKey(name), _questionListSource(name), "")
+            Return PairValue(_questionListSource, name)
         End Get
         Set(ByVal value As String)
-            If value Is Nothing Then _questionListSource.Remove(name) Else _questionListSource(name) = value
-            MakeDirty()
+            SetPairValue(_questionListSource, name, value)
         End Set
     End Property
     Public Property RepositoryGUID() As Guid
@@ -310,7 +306,6 @@ Public Class TTSessionMetaData
 
     ''' <summary>Adds an entry (a participant's existing entry is returned instead of a second one).</summary>
     Public Function AddGradeEntry(ByVal entry As TTGradeEntry) As TTGradeEntry
-        If entry Is Nothing Then Throw New ArgumentNullException("entry")
         If _gradeEntries.Contains(entry) Then Return entry
         If Not String.IsNullOrEmpty(entry.ParticipantID) AndAlso _idLookup.ContainsKey(entry.ParticipantID) Then Return _idLookup(entry.ParticipantID)
         If entry.Parent IsNot Nothing AndAlso entry.Parent IsNot Me Then entry.Parent.RemoveGradeEntry(entry)
@@ -333,7 +328,6 @@ Public Class TTSessionMetaData
     ''' entries without a licence when masterList is Nothing). Entries left over have no seat.
     ''' </summary>
     Public Sub AllocateInstructorSeats(ByVal masterList As TTParticipantList, ByVal seatCount As Integer)
-        If seatCount < 0 Then Throw New ArgumentOutOfRangeException("seatCount")
         RaiseMassChangeStart()
         For Each g As TTGradeEntry In _gradeEntries
             g.SetInstructorLicensed(False)
@@ -358,9 +352,6 @@ Public Class TTSessionMetaData
     ''' entry and removes the unassigned one; its seat goes with it. Returns the participant's entry.
     ''' </summary>
     Public Function AssignDeviceToParticipant(ByVal unassigned As TTGradeEntry, ByVal participantEntry As TTGradeEntry) As TTGradeEntry
-        If unassigned Is Nothing Then Throw New ArgumentNullException("unassigned")
-        If participantEntry Is Nothing Then Throw New ArgumentNullException("participantEntry")
-        If Not String.IsNullOrEmpty(unassigned.ParticipantID) Then Throw New ArgumentException("The entry is already assigned to a participant.", "unassigned")
         participantEntry = AddGradeEntry(participantEntry)
         Dim seat As LicenseSeat = SeatOf(unassigned)
         RemoveEntry(unassigned)
@@ -381,6 +372,14 @@ Public Class TTSessionMetaData
         Return participantEntry
     End Function
 
+    Private Shared Function PairValue(ByVal pairs As SortedList(Of String, String), ByVal name As String) As String
+        Return If(pairs.ContainsKey(name), pairs(name), "")
+    End Function
+    ''' <summary>Sets one of the pairs (LMS properties, question list sources); Nothing removes it.</summary>
+    Private Sub SetPairValue(ByVal pairs As SortedList(Of String, String), ByVal name As String, ByVal value As String)
+        If value Is Nothing Then pairs.Remove(name) Else pairs(name) = value
+        MakeDirty()
+    End Sub
     Public Function CopyQuestionListSource() As SortedList(Of String, String)
         Return New SortedList(Of String, String)(_questionListSource)
     End Function
@@ -464,7 +463,6 @@ Public Class TTSessionMetaData
     Public Event MassChangeStart(ByVal sessionGuid As Guid)
 
     Public Sub OverrideMaxPoints(ByVal points As Double)
-        If points < 0 Then Throw New ArgumentOutOfRangeException("points")
         _isOverriden = True
         _overridenPoints = points
         MakeDirty()
@@ -554,7 +552,6 @@ Public Class TTSessionMetaData
     ''' unassigned entry, which is returned; Nothing when the entry has no device.
     ''' </summary>
     Public Function UnassignDevice(ByVal entry As TTGradeEntry) As TTGradeEntry
-        If entry Is Nothing Then Throw New ArgumentNullException("entry")
         If String.IsNullOrEmpty(entry.AssignedDevice) Then Return Nothing
         Dim device As New TTGradeEntry()
         device.SetCalculated(entry.CalculatedScore, entry.ResponseCount)
@@ -576,7 +573,6 @@ Public Class TTSessionMetaData
     ''' response count into the entry of its device (a new unassigned entry for a new device).
     ''' </summary>
     Public Sub Update(ByVal session As TTSession)
-        If session Is Nothing Then Throw New ArgumentNullException("session")
         RaiseMassChangeStart()
         _name = session.Name
         _questionCount = session.QuestionCount

@@ -42,7 +42,6 @@ Public Class TTTeam
 
     ''' <summary>The question's results counting only this team's members.</summary>
     Public Function GetResults(ByVal question As TTQuestion) As TTResults
-        If question Is Nothing Then Throw New ArgumentNullException("question")
         Return question.GetResults(oParticipants)
     End Function
 
@@ -102,7 +101,6 @@ Public Class TTTeam
 
     ''' <summary>Mean points of the members on the question (of those who responded, unless includeNonResponders).</summary>
     Public Function TeamScoreForQuestion(ByVal question As TTQuestion, Optional ByVal includeNonResponders As Boolean = False) As Double
-        If question Is Nothing Then Throw New ArgumentNullException("question")
         Dim members As List(Of TTParticipant) = oParticipants.Where(Function(p) includeNonResponders OrElse p.Responses(question).Count > 0).ToList()
         Return If(members.Count = 0, 0, members.Average(Function(p) p.Score(question)))
     End Function

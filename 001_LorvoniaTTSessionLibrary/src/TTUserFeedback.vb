@@ -53,16 +53,14 @@ Public Class TTUserFeedback
 
     Private Shared Function Label(ByVal display As FeedbackDisplay) As String
         Select Case display
-            Case FeedbackDisplay.DEVICE_ID : Return "Device ID"
             Case FeedbackDisplay.USER_ID : Return "User ID"
             Case FeedbackDisplay.NAME : Return "Name"
         End Select
-        Throw New ArgumentOutOfRangeException("display")
+        Return "Device ID"
     End Function
 
     ''' <summary>The participant's device ID, user ID or name as display asks.</summary>
     Private Shared Function Identify(ByVal participant As TTParticipant, ByVal display As FeedbackDisplay) As String
-        If participant Is Nothing Then Throw New ArgumentNullException("participant")
         Select Case display
             Case FeedbackDisplay.USER_ID : Return participant.UserID
             Case FeedbackDisplay.NAME : Return participant.DisplayName

@@ -77,7 +77,6 @@ Public Class TTVersion
             Return _code
         End Get
         Set(ByVal value As String)
-            If String.IsNullOrEmpty(value) Then Throw New ArgumentException("A version needs a code.")
             _code = value
             MakeDirty()
         End Set
@@ -201,7 +200,6 @@ Public Class TTVersion
 
     ''' <summary>Adds a session question to the version (once); a multiple-choice one keeps its answer order.</summary>
     Public Function AddQuestion(ByVal question As TTQuestion) As TTVersionedQuestion
-        If question Is Nothing Then Throw New ArgumentNullException("question")
         Dim existing As Integer = IndexOf(question)
         If existing >= 0 Then Return _questions(existing)
         Dim vq As TTVersionedQuestion = TTVersionedQuestion.Create(question, Me)
@@ -216,7 +214,6 @@ Public Class TTVersion
     End Sub
 
     Public Function AddQuestion(ByVal question As TTVersionedQuestion) As TTVersionedQuestion
-        If question Is Nothing Then Throw New ArgumentNullException("question")
         If Not _questions.Contains(question) Then
             If question.Version Is Nothing Then question.Version = Me
             _questions.Add(question)
@@ -318,8 +315,6 @@ Public Class TTVersion
     End Sub
 
     Public Sub MoveQuestion(ByVal originalIndex As Integer, ByVal newIndex As Integer) Implements ITTQuestionList.MoveQuestion
-        If originalIndex < 0 OrElse originalIndex >= _questions.Count Then Throw New ArgumentOutOfRangeException("originalIndex")
-        If newIndex < 0 OrElse newIndex >= _questions.Count Then Throw New ArgumentOutOfRangeException("newIndex")
         Dim q As TTVersionedQuestion = _questions(originalIndex)
         _questions.RemoveAt(originalIndex)
         _questions.Insert(newIndex, q)

@@ -193,9 +193,6 @@ Public Class TTVersionedMultiChoiceQuestion
     ''' </summary>
     Public Sub MapAnswers(ByVal oMap As Integer())
         Dim baseAnswers As List(Of TTAnswer) = multichoiceBase.Answers.ToList()
-        If oMap Is Nothing OrElse oMap.Length <> baseAnswers.Count OrElse oMap.Distinct().Count() <> oMap.Length OrElse oMap.Any(Function(i) i < 0 OrElse i >= baseAnswers.Count) Then
-            Throw New ArgumentException("The map must name every answer of the question once.", "oMap")
-        End If
         _answers = oMap.Select(Function(i) baseAnswers(i)).ToList()
         Synced()
     End Sub

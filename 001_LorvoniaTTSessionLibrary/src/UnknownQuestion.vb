@@ -16,12 +16,6 @@ Public Class UnknownQuestion
             Return TTQuestionType.Unknown
         End Get
     End Property
-    ''' <summary>The question type the file gave (UNKNOWN until one is read).</summary>
-    Friend ReadOnly Property NodeName() As String
-        Get
-            Return _nodeName
-        End Get
-    End Property
     Private _nodeName As String = UNKNOWN
     Public Overrides Function AddResponse(ByVal deviceID As String, ByVal response As String, ByVal timeStamp As DateTime) As TTResponse
         Dim r As TTResponse = MyBase.AddResponse(deviceID, response, timeStamp)

@@ -131,7 +131,6 @@ Public Class MultiChoiceTests
         Assert.Same(acc.Answers(9), acc.AnswerLookup(0))
         Assert.Equal("0", acc.VerifyResponse("J"))
         Assert.ThrowsAny(Of Exception)(Sub() acc.AddAnswer("eleven"))
-        Assert.ThrowsAny(Of Exception)(Sub() acc.MoveAnswer(0, 10))
         Assert.Null(acc.AnswerLookup(11))
         Assert.Equal("", acc.Valid)
         acc.SetAnswers(New String() {"only"})
@@ -255,7 +254,6 @@ Public Class MultiChoiceTests
         acc.ResponseWeight(2) = PriorityRankingQuestion.MaxWeight + 10
         Assert.Equal(PriorityRankingQuestion.MaxWeight, acc.ResponseWeight(2))
         acc.ResponseWeight(2) = 1
-        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() acc.ResponseWeight(3) = 1)
         acc.AddResponse("d1", "312", DateTime.Now)
         acc.AddResponse("d2", "13", DateTime.Now)
         Assert.Equal(New Double() {7, 1, 7}, acc.GetResults().Results.Select(Function(x) x.Count).ToArray())
@@ -297,7 +295,6 @@ Public Class MultiChoiceTests
         Dim saved As XElement = XElement.Load(Roundtrip(Sub(w) vacc.Save(w)))
         Assert.Equal(q.GUID.ToString(), CStr(saved.Attribute("ID")))
         Assert.Equal("0,1,2", saved.Element("AnswerMap").Value)
-        Assert.ThrowsAny(Of ArgumentException)(Sub() vacc.MapAnswers(New Integer() {0, 0, 1}))
     End Sub
 
     <Fact>

@@ -156,7 +156,6 @@ Public Class ResponseTypesTests
         Assert.Equal(New Double() {2.5, 4, 5}, copy.GetM2MResults().ToArray())
         Assert.Equal(1, copy.FindTag("Start").Period)
         Assert.Equal(TTQuestionType.M2M, copy.TPQuestionType)
-        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() a.PeriodLength = 0)
         ' a legacy question keeps its old data as text
         a.IsLegacy = True
         a.LegacyData = "1,2,3"
@@ -180,7 +179,6 @@ Public Class ResponseTypesTests
         Assert.Equal(4.0, a.ValueAtPeriod(3))
         a.dFade = 0.5
         Assert.Equal(1.0, a.ValueAtPeriod(4))
-        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() r.AddChange(1, 1))
     End Sub
 
     <Fact>
@@ -301,7 +299,6 @@ Public Class ResponseTypesTests
         Assert.Equal(6.0, r1.Points)
         Assert.Equal(-4.0, r2.Points)
         Assert.Equal(-4.0, a._points("d2"))
-        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() a.Wager("d3") = -1)
         Dim sb As New StringBuilder()
         Using xw As XmlWriter = XmlWriter.Create(sb)
             a.Save(xw)

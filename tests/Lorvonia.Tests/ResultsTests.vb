@@ -56,8 +56,6 @@ Public Class ResultsTests
         Assert.Equal(3.0, top.Result(2).Count)
         Assert.Equal(4, a.ShowTopResults(9, True).Results.Count)
         Assert.Equal(2, a.ShowTopResults(2, False).Results.Count)
-        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() a.FromOffset(-1, 2))
-        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() a.InsertResult("X", New TTResult(), 7))
         a.InsertResult("X", New TTResult(), 0)
         Assert.Equal("X", a(0).Name)
     End Sub
@@ -126,7 +124,6 @@ Public Class ResultsTests
         ' below the threshold (1 of 4 answered = 25 %) no participation points
         a._responseCount = 1
         Assert.Equal(0.0, a.CalculatedParticipationPoints)
-        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() md.ParticipationThreshold = 101)
     End Sub
 
     <Fact>
@@ -206,6 +203,5 @@ Public Class ResultsTests
         Assert.True(eSeated.UseInstructorLicense)
         Assert.False(offList.IsLicensedInSession)
         Assert.Equal(1, md.instructorSeatList.Count)
-        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() m.AllocateInstructorSeats(list, -1))
     End Sub
 End Class

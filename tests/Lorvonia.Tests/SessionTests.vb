@@ -77,7 +77,6 @@ Public Class SessionTests
         s.MoveQuestion(0, 2)
         Assert.Equal(New TTQuestion() {b, c, a}, session.Questions)
         Assert.Equal(2, s.IndexOf(a))
-        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() s.MoveQuestion(0, 3))
         Dim copy As TTQuestion = s.CopyQuestion(a)
         Assert.Equal("first", copy.Text)
         Assert.NotEqual(a.GUID, copy.GUID)

@@ -91,13 +91,8 @@ Namespace TTEvents
             CLEARED_TEST
             RECOVERED_TEST
         End Enum
-        ''' <summary>Orders participant events by TimeStamp (Nothing first).</summary>
         Public Class TTParticipantEventComparer
-            Implements IComparer(Of TTParticipantEvent)
-            Public Function Compare(ByVal x As TTParticipantEvent, ByVal y As TTParticipantEvent) As Integer Implements IComparer(Of TTParticipantEvent).Compare
-                If x Is Nothing OrElse y Is Nothing Then Return If(x Is Nothing, 0, 1) - If(y Is Nothing, 0, 1)
-                Return x.TimeStamp.CompareTo(y.TimeStamp)
-            End Function
+            Inherits TTEventComparer(Of TTParticipantEvent)
         End Class
     End Class
 End Namespace

@@ -121,13 +121,17 @@ Namespace TTEvents
             BAD_RESPONSE
             BAD_USER_INFO
         End Enum
-        ''' <summary>Orders session events by TimeStamp (Nothing first).</summary>
         Public Class TTSessionEventComparer
-            Implements IComparer(Of TTSessionEvent)
-            Public Function Compare(ByVal x As TTSessionEvent, ByVal y As TTSessionEvent) As Integer Implements IComparer(Of TTSessionEvent).Compare
-                If x Is Nothing OrElse y Is Nothing Then Return If(x Is Nothing, 0, 1) - If(y Is Nothing, 0, 1)
-                Return x.TimeStamp.CompareTo(y.TimeStamp)
-            End Function
+            Inherits TTEventComparer(Of TTSessionEvent)
         End Class
+    End Class
+
+    ''' <summary>Orders session or participant events by TimeStamp (Nothing first).</summary>
+    Public Class TTEventComparer(Of T As {Class, ITTEvent})
+        Implements IComparer(Of T)
+        Public Function Compare(ByVal x As T, ByVal y As T) As Integer Implements IComparer(Of T).Compare
+            If x Is Nothing OrElse y Is Nothing Then Return If(x Is Nothing, 0, 1) - If(y Is Nothing, 0, 1)
+            Return x.TimeStamp.CompareTo(y.TimeStamp)
+        End Function
     End Class
 End Namespace

@@ -39,12 +39,6 @@ Namespace Global.HotSpotCanvas
             End Set
         End Property
 
-        Public ReadOnly Property SelectedIndex As Integer
-            Get
-                Return _selected
-            End Get
-        End Property
-
         Public Sub LoadData(ByVal image As Image, ByVal group As HotSpotGroup)
             HotSpotImage = image
             Areas = group
