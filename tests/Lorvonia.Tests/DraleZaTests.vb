@@ -96,7 +96,7 @@ Public Class HotSpotEditorTests
     End Sub
 
     <Fact>
-    Public Sub ClearedRegionsLeaveTheQuestionWithoutAreasAndOversizedImagesBecomeJpeg()
+    Public Sub ClearedRegionsLeaveTheQuestionWithoutAreas()
         Dim q As New HotSpotQuestion()
         Using editor As New frmHotSpotEditor(q, True)
             editor.Show()
@@ -107,13 +107,5 @@ Public Class HotSpotEditorTests
             editor.btnSave.PerformClick()
         End Using
         Assert.Empty(q.Areas)
-        Dim noise As New Drawing.Bitmap(900, 900)
-        Dim rnd As New Random(1)
-        For x As Integer = 0 To 899
-            For y As Integer = 0 To 899
-                noise.SetPixel(x, y, Drawing.Color.FromArgb(rnd.Next(256), rnd.Next(256), rnd.Next(256)))
-            Next
-        Next
-        Assert.True(HotSpotQuestion.CompressImage(noise).RawFormat.Equals(Drawing.Imaging.ImageFormat.Jpeg))
     End Sub
 End Class

@@ -228,13 +228,15 @@ Public Class MultiChoiceTests
         acc.SetMatch(0, "II", "<i>II</i>", two)
         acc.Match(0).AddFile("m.png")
         acc.Match(0).SetOverride(4)
+        q.BulletStyle = TTBulletStyle.ALPHA_LOWER
+        q.GroupName = "grp"
         Dim q2 As New MatchingQuestion()
-        q2.AddAnswer("uno")
-        Dim dos = q2.AddAnswer("dos")
         Dim acc2 = MatchingQuestion_Accessor.AttachShadow(q2)
-        acc2.LoadMatches(Roundtrip(Sub(w) acc.SaveMatches(w)))
+        acc2.Load(Roundtrip(Sub(w) acc.Save(w, True)))
+        Assert.Equal(TTBulletStyle.ALPHA_LOWER, q2.BulletStyle)
+        Assert.Equal("grp", q2.GroupName)
         Dim m = acc2.Match(0)
-        Assert.Same(dos, m.Answer)
+        Assert.Same(q2.Answers(1), m.Answer)
         Assert.Equal("<i>II</i>", m.HTML)
         Assert.Equal("<i>II</i>", m.HTMLWithFullImagePaths)
         Assert.Equal(4.0, m.Score)
@@ -260,7 +262,8 @@ Public Class MultiChoiceTests
         Assert.Equal(TTQuestionType.PriorityRanking, acc.TPQuestionType)
         Dim q2 As New PriorityRankingQuestion()
         Dim acc2 = PriorityRankingQuestion_Accessor.AttachShadow(q2)
-        acc2.LoadWeights(Roundtrip(Sub(w) acc.SaveWeights(w)))
+        acc2.Load(Roundtrip(Sub(w) acc.Save(w, True)))
+        Assert.Equal(3, acc2.ResponseLimit)
         Assert.Equal(New Integer() {5, 2, 1}, acc2.iaWeights)
     End Sub
 
@@ -337,33 +340,5 @@ Public Class MultiChoiceTests
         Assert.Equal(25.0, acc.MaxPoints)
         acc.AllOrNothingScoring = True
         Assert.Equal(10.0, acc.MaxPoints)
-    End Sub
-
-    <Fact>
-    Public Sub QuestionsKeepAnswersMatchesSettingsAndWeightsThroughSaveAndLoad()
-        Dim q As New MatchingQuestion()
-        Dim acc = MatchingQuestion_Accessor.AttachShadow(q)
-        q.Text = "Pair them"
-        q.AddAnswer("one")
-        Dim two = q.AddAnswer("two", TTValueType.Correct)
-        acc.SetMatch(0, "II", Nothing, two)
-        q.BulletStyle = TTBulletStyle.ALPHA_LOWER
-        q.GroupName = "grp"
-        Dim q2 As New MatchingQuestion()
-        MatchingQuestion_Accessor.AttachShadow(q2).Load(Roundtrip(Sub(w) acc.Save(w, True)))
-        Assert.Equal("Pair them", q2.Text)
-        Assert.Equal(New String() {"one", "two"}, q2.Answers.Select(Function(x) x.Text).ToArray())
-        Assert.Same(q2.Answers(1), q2.Match(0).Answer)
-        Assert.Equal(TTBulletStyle.ALPHA_LOWER, q2.BulletStyle)
-        Assert.Equal("grp", q2.GroupName)
-        Dim r As New PriorityRankingQuestion()
-        r.SetAnswers(New String() {"x", "y", "z"})
-        r.ResponseLimit = 2
-        r.ResponseWeight(1) = 7
-        Dim r2 As New PriorityRankingQuestion()
-        PriorityRankingQuestion_Accessor.AttachShadow(r2).Load(Roundtrip(Sub(w) PriorityRankingQuestion_Accessor.AttachShadow(r).Save(w, True)))
-        Assert.Equal(2, r2.ResponseLimit)
-        Assert.Equal(New Integer() {2, 7}, r2.iaWeights)
-        Assert.Equal(3, r2.AnswerCount)
     End Sub
 End Class

@@ -315,29 +315,4 @@ Public Class ParticipantTests
         Assert.Contains("Feedback from Device ID D7", TTUserFeedback_Accessor.DisplayFeedbackWithDeviceIdRTF("D7", TTUserFeedback.FeedbackDisplay.NAME, time, "ok"))
         Assert.Equal("Question from Device ID D1", TTUserFeedback_Accessor.DisplayQuestion(TTUserFeedback.FeedbackDisplay.DEVICE_ID, "D1"))
     End Sub
-
-    <Fact>
-    Public Sub MessagesAndParticipantListTravelInTheSessionFile()
-        Dim session As New TTSession()
-        Dim s As TTSession_Accessor = TTSession_Accessor.AttachShadow(session)
-        Dim p As TTParticipant = Person(TTParticipantList_Accessor.AttachShadow(session.ParticipantList), "D1", "Ann")
-        p.VotingWeight = 2.5
-        s.AddFeedback(New TTMessage(XMLTags_Feedback, "D1", "Too fast") With {.Time = New DateTime(2026, 1, 2, 9, 0, 0, DateTimeKind.Utc)})
-        s.AddFeedback(New TTMessage("ExitedSession", "D2", "left") With {.RecipientDeviceID = "D3"})
-        Dim copy As New TTSession()
-        Assert.True(TTSession_Accessor.AttachShadow(copy).Load(s.Save(), Nothing))
-        Dim msgs As List(Of TTMessage) = copy.UserFeedBack.ToList()
-        Assert.Equal(2, msgs.Count)
-        Assert.Equal(XMLTags_Feedback, msgs(0).MessageType)
-        Assert.Equal("Too fast", msgs(0).Message)
-        Assert.Equal(New DateTime(2026, 1, 2, 9, 0, 0, DateTimeKind.Utc), msgs(0).Time)
-        Assert.Equal("ExitedSession", msgs(1).MessageType)
-        Assert.Equal("D3", msgs(1).RecipientDeviceID)
-        Dim loaded As TTParticipant = copy.ParticipantList.Participants("D1")
-        Assert.Equal("Ann", loaded.FirstName)
-        Assert.Equal(2.5, loaded.VotingWeight)
-        Assert.Equal(1.0, New TTParticipant().VotingWeight)
-    End Sub
-
-    Private Const XMLTags_Feedback As String = "UserFeedback"
 End Class

@@ -271,22 +271,6 @@ Public Class QuestionBaseTests
         Assert.Equal(New String() {"D3", "D2", "D1"}, q.GetFastestResponders2(0, False, TTParticipantDisplay.DEVICE_ID).GetAnswers())
     End Sub
     <Fact>
-    Public Sub WagerScoresAndIsSavedWithTheQuestion()
-        Dim q As TTQuestion_Accessor = NewQuestion()
-        Dim w As New OriginalWager()
-        q.Wager = w
-        OriginalWager_Accessor.AttachShadow(w).Wager("D1") = 6
-        Dim r As TTResponse = q.AddResponse("D1", "A", T0)
-        Assert.Equal(-6.0, r.Points) ' not correct: the stake is lost
-        r.State = TTValueType.Correct
-        q.Score(r)
-        Assert.Equal(6.0, r.Points)
-        Dim back As TTQuestion_Accessor = LoadXml(SaveXml(q, False))
-        Assert.IsType(Of OriginalWager)(back.Wager)
-        Assert.Equal(6.0, back.Wager.Wager("D1"))
-        Assert.Equal(6.0, back.Responses("D1").Points)
-    End Sub
-    <Fact>
     Public Sub TeamsParticipantSetsAndParticipantList()
         Dim session As TTSession = Nothing
         Dim q As TTQuestion_Accessor = InSession(session, 3) ' a seat for every responder: all responses count

@@ -339,6 +339,7 @@ Public Class SessionTests
         Dim ann As TTParticipant = s.ParticipantList.AddParticipant()
         ann.DeviceID = "D1"
         ann.FirstName = "Ann"
+        ann.VotingWeight = 2.5
         s.Question(0).AddResponse("D1", "1", T0)
         s.Question(1).AddResponse("D2", "2", T0)
         s.AddResponder("D2", "Bob", "Berg", "u2", "bob@example.org")
@@ -354,7 +355,7 @@ Public Class SessionTests
         rank.Items.Add(New TTRankingItem() With {.ID = Guid.NewGuid(), .Name = "Item", .X = 1.5})
         s.AddRankingData(rank)
         s.AddAttendance().Name = "Monday"
-        s.AddFeedback(New TTMessage("UserFeedback", "D1", "too fast"))
+        s.AddFeedback(New TTMessage("UserFeedback", "D1", "too fast") With {.Time = T0, .RecipientDeviceID = "D3"})
         Dim started As TTEvents.ITTEvent = TTEvents.TTSessionEvent.Create(TTEvents.TTSessionEvent.SessionEventType.SLIDESHOW_STARTED, Nothing, T0)
         s.AddEvent(started)
         Dim joined As TTEvents.ITTEvent = TTEvents.TTParticipantEvent.Create(TTEvents.TTParticipantEvent.ParticipantEventType.JOINED_SESSION, "D1", Nothing, T0)
@@ -378,6 +379,7 @@ Public Class SessionTests
         Assert.Equal(3.0, l.Question(0).Responses("D1").Points)
         Assert.Equal("2", l.Question(1).Responses("D2").Response)
         Assert.Equal("Ann", CType(l, ITTQuestionList_Accessor).Participant("D1").FirstName)
+        Assert.Equal(2.5, CType(l, ITTQuestionList_Accessor).Participant("D1").VotingWeight)
         Assert.Equal("Bob", l.Responder("D2").FirstName)
         Assert.Equal("bob@example.org", l.Responder("D2").Email)
         Assert.True(l.Version("A").ContainsQuestion(l.Question(0)))
@@ -388,6 +390,8 @@ Public Class SessionTests
         Assert.Equal(1.5, l.FetchRankingData(rank.ID).Items(0).X)
         Assert.Equal("Monday", l.Attendance(0).Name)
         Assert.Equal("too fast", l.UserFeedBack.Single().Message)
+        Assert.Equal(T0, l.UserFeedBack.Single().Time)
+        Assert.Equal("D3", l.UserFeedBack.Single().RecipientDeviceID)
         Assert.Equal(TTEvents.TTSessionEvent.SessionEventType.SLIDESHOW_STARTED, l.TTSessionEvents.Single().EventType)
         Assert.Equal(T0, l.TTSessionEvents.Single().TimeStamp)
         Assert.Equal("D1", l.TTParticipantEvents.Single().DeviceID)

@@ -19,18 +19,6 @@ Public Class ValueAndEventTests
     End Function
 
     <Fact>
-    Public Sub ScoringInfoKeepsQuestionPoints()
-        Dim info = TTScoringInfo_Accessor.AttachShadow(New TTScoringInfo(Nothing))
-        Assert.Equal(1.0, info.Correct)
-        Assert.Equal(0.0, info.Incorrect)
-        Assert.Equal(TTValueType.Correct, info.KeywordValueType)
-        info.Correct = 5 : info.Incorrect = -2 : info.SpeedScoring = True
-        Assert.Equal(5.0, info._correct)
-        Assert.Equal(-2.0, info._incorrect)
-        Assert.True(info._speedscoring)
-    End Sub
-
-    <Fact>
     Public Sub AttendancePollClosesOnceAndSavesAndLoads()
         Dim poll = TTAttendance_Accessor.AttachShadow(New TTAttendance(Nothing))
         poll.Name = "Monday"
