@@ -107,7 +107,7 @@ Public Class M2MQuestion
         r.Invalid = Not valid
         If valid Then
             Dim period As Integer = PeriodOf(timeStamp)
-            r.AddChange(period, CInt(response))
+            r.AddChange(CInt(response), period)
             PeriodCount = Math.Max(PeriodCount, period + 1)
         End If
         Return r
@@ -235,7 +235,7 @@ Public Class M2MQuestion
             End If
             For Each entry As XElement In e.Elements(XMLTags.kEntry)
                 Dim parts As String() = entry.Value.Split(":"c)
-                r.AddChange(XmlConvert.ToInt32(parts(0)), XmlConvert.ToInt32(parts(1)))
+                r.AddChange(XmlConvert.ToInt32(parts(1)), XmlConvert.ToInt32(parts(0)))
             Next
         Next
     End Sub

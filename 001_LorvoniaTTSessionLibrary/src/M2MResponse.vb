@@ -29,7 +29,7 @@ Public Class M2MResponse
     ''' Records that the value became response at period. A change in the last change's period
     ''' replaces it; changes must come in period order.
     ''' </summary>
-    Public Sub AddChange(ByVal period As Integer, ByVal response As Integer)
+    Public Sub AddChange(ByVal response As Integer, ByVal period As Integer)
         If _head Is Nothing Then
             _head = New M2MChange(period, response)
             _last = _head
@@ -37,7 +37,7 @@ Public Class M2MResponse
         ElseIf period = _last.Period Then
             _last.Response = response
         Else
-            _last.CreateNext(period, response)
+            _last.CreateNext(response, period)
             _last = _last.NextChange
         End If
     End Sub
@@ -77,7 +77,7 @@ Public Class M2MResponse
         Private _next As M2MResponse.M2MChange
         Private _prev As M2MResponse.M2MChange
         ''' <summary>Links a new change after this one.</summary>
-        Public Sub CreateNext(ByVal period As Integer, ByVal response As Integer)
+        Public Sub CreateNext(ByVal response As Integer, ByVal period As Integer)
             Dim n As New M2MChange(period, response)
             n._next = _next
             If _next IsNot Nothing Then _next.SetPrev(n)
