@@ -25,8 +25,9 @@ Public Class SessionMergeByQuestionAndParticipant
     ''' <summary>
     ''' Puts each source responder into the merged session: onto the responder idLookup holds for
     ''' the same person, else as a new responder under its device ID, or under a free one when
-    ''' usedDeviceIds already holds that ID. Participants join the merged participant with the
-    ''' same user ID, else the one holding their (merged) device.
+    ''' usedDeviceIds or an earlier session's roster (takenDeviceIds) already holds that ID.
+    ''' Participants join the merged participant with the same user ID, else the one holding their
+    ''' (merged) device.
     ''' </summary>
     Public Sub MergeParticipants(ByVal idLookup As System.Collections.Generic.SortedList(Of String, TTResponder), ByVal usedDeviceIds As System.Collections.Generic.SortedList(Of String, TTResponder))
         For i As Integer = 0 To _sourceSessions.Count - 1
@@ -38,7 +39,7 @@ Public Class SessionMergeByQuestionAndParticipant
                 If idLookup.TryGetValue(key, target) Then
                     MergeResponder(i, r, target.DeviceID, polls)
                 Else
-                    Dim id As String = If(usedDeviceIds.ContainsKey(r.DeviceID), FindFreeDeviceID(s, r.DeviceID), r.DeviceID)
+                    Dim id As String = If(usedDeviceIds.ContainsKey(r.DeviceID) OrElse takenDeviceIds.ContainsKey(r.DeviceID), FindFreeDeviceID(s, r.DeviceID), r.DeviceID)
                     target = MergeResponder(i, r, id, polls)
                     idLookup.Add(key, target)
                     usedDeviceIds(id) = target

@@ -196,9 +196,13 @@ Public Class SessionMergeTests
         Dim nat As TTParticipant = b.ParticipantList.AddParticipant()
         nat.DeviceID = "102"
         nat.UserID = "nat"
+        a.ParticipantList.AddParticipant().DeviceID = "105"
+        b.Question(0).AddResponse("105", "2", Date.Now)
+        b.ParticipantList.AddParticipant().DeviceID = "105"
         For Each m As SessionMerge_Accessor In {SessionMergeByParticipants_Accessor.AttachShadow(New SessionMergeByParticipants({a, b})), SessionMergeByQuestionAndParticipant_Accessor.AttachShadow(New SessionMergeByQuestionAndParticipant({a, b}))}
             Dim merged As TTSession = Merge(m)
-            Assert.Equal({"102", "102-1"}, merged.Participants.Select(Function(p) p.DeviceID))
+            Assert.Equal({"102", "105", "102-1", "105-1"}, merged.Participants.Select(Function(p) p.DeviceID))
+            Assert.Equal("2", Answer(merged, merged.Questions.Count - 1, "105-1"))
             Assert.True(merged.ParticipantList.IsValid)
         Next
     End Sub
