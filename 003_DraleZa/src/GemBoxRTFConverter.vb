@@ -339,7 +339,7 @@ Public Module GemBoxRTFConverter
                 End If
 
                 '// Writes question
-                HtmlShredder(matchingQuest.HTMLWithFullImagePaths, url, pathFile)
+                HtmlShredder(matchingQuest.HTMLWithFullImagePaths.Insert(PositionInsertCardinal(matchingQuest.HTMLWithFullImagePaths), index & ". "), url, pathFile)
 
                 ' Add answer in HTML
                 Dim answerBullets As List(Of String) = bullletInput(TTBulletStyle.ALPHA_LOWER)
@@ -1116,10 +1116,11 @@ Public Module GemBoxRTFConverter
 
             Dim rgx As New Regex(pattern, RegexOptions.IgnoreCase)
             ' CR and LF are removed because "." in these patterns does not cross line breaks.
-            Dim results As MatchCollection = rgx.Matches(html.Replace(vbCr, "").Replace(vbLf, ""))
+            Dim flatHtml As String = html.Replace(vbCr, "").Replace(vbLf, "")
+            Dim results As MatchCollection = rgx.Matches(flatHtml)
 
             If results.Count > 0 Then
-                Dim htmlTable As String = html.Substring(results(0).Index, html.Length - results(0).Index).Replace(vbCr, "").Replace(vbLf, "")
+                Dim htmlTable As String = flatHtml.Substring(results(0).Index, flatHtml.Length - results(0).Index)
 
                 Dim regexTD As String = "<(td|TD)[^>]+>"
                 Dim rgxTD As New Regex(regexTD, RegexOptions.IgnoreCase)
@@ -1132,7 +1133,7 @@ Public Module GemBoxRTFConverter
 
                 ' The "</div>" closes the wrapper opened before the table, so the leading text
                 ' converts as a complete block.
-                writteHTMLOnRTFFile(String.Concat(html.Substring(0, results(0).Index), "</div>"), url, pathFile)
+                writteHTMLOnRTFFile(String.Concat(flatHtml.Substring(0, results(0).Index), "</div>"), url, pathFile)
 
                 Dim regexRow As String = "<TR>(.*?)<\/TR>"
                 Dim rgxrow As New Regex(regexRow, RegexOptions.IgnoreCase)
@@ -1145,13 +1146,13 @@ Public Module GemBoxRTFConverter
 
                 'write any html which remained after the table
                 Dim index As Integer = results(results.Count - 1).Index + results(results.Count - 1).Length
-                Dim count As Integer = html.Length - results(results.Count - 1).Index - results(results.Count - 1).Length
+                Dim count As Integer = flatHtml.Length - results(results.Count - 1).Index - results(results.Count - 1).Length
 
-                If index >= html.Length - 1 Then
+                If index >= flatHtml.Length - 1 Then
                     Exit Sub
                 End If
 
-                Dim remainder As String = html.Substring(index, count)
+                Dim remainder As String = flatHtml.Substring(index, count)
                 ' The "<div>" reopens a block for the text that followed the table.
                 writteHTMLOnRTFFile(String.Concat("<div>", remainder), url, pathFile)
 
@@ -1178,7 +1179,7 @@ Public Module GemBoxRTFConverter
             End If
 
             If resultsP(0).Index > 0 Then
-                writteHTMLOnRTFFile(String.Concat(html.Substring(0, resultsP(0).Index), "</div>"), url, pathFile)
+                writteHTMLOnRTFFile(String.Concat(cleanHtml.Substring(0, resultsP(0).Index), "</div>"), url, pathFile)
             End If
 
             For Each element In resultsP
@@ -1187,10 +1188,10 @@ Public Module GemBoxRTFConverter
 
             'write any html which remained after the paragraphs
             Dim index As Integer = resultsP(resultsP.Count - 1).Index + resultsP(resultsP.Count - 1).Length
-            Dim count As Integer = html.Length - resultsP(resultsP.Count - 1).Index - resultsP(resultsP.Count - 1).Length
+            Dim count As Integer = cleanHtml.Length - resultsP(resultsP.Count - 1).Index - resultsP(resultsP.Count - 1).Length
 
-            If index < html.Length Then
-                Dim remainder As String = html.Substring(index, count)
+            If index < cleanHtml.Length Then
+                Dim remainder As String = cleanHtml.Substring(index, count)
                 writteHTMLOnRTFFile(String.Concat("<div>", remainder), url, pathFile)
 
             End If
@@ -1230,6 +1231,7 @@ Public Module GemBoxRTFConverter
                 writeStream = New FileStream(filename, FileMode.Create, FileAccess.Write)
                 memStream.WriteTo(writeStream)
             End If
+            writeStream.Close()
         Catch ex As Exception
             MessageBox.Show(Common.DisplayString(My.Resources.Localization.ExportNoOKRTF, "Unknown"), My.Resources.Localization.Export)
         End Try

@@ -46,6 +46,7 @@ Public Class DraleZaTests
         Assert.Contains("ANS: Paris", rtf)
         Assert.Contains("ANS: 3.14", rtf)
         Assert.Matches("1\. ANS: b[^a-z].*2\. ANS: a[^a-z]", rtf.Replace(vbCr, "").Replace(vbLf, " "))
+        Assert.Matches("1\.\s+Match the pairs", Regex.Replace(rtf, "\\[a-z0-9]+ ?|[{}]", ""))
         Assert.Contains("NARRBEGIN:Story", rtf)
         Assert.Contains(messages, Function(m) m.Contains("quiz"))
     End Sub
@@ -62,6 +63,9 @@ Public Class DraleZaTests
             q.NarrativeGUID = story.GUID
             q.AddAnswer("wrong", TTValueType.Incorrect) : q.AddAnswer("right", TTValueType.Correct)
         Next
+        Dim es As EssayQuestion = CType(s.AddQuestion(TTQuestionType.Essay), EssayQuestion)
+        es.Text = "Long essay"
+        es.HTML = "<div>Lead" & vbCrLf & String.Concat(Enumerable.Range(1, 20).Select(Function(i) "<P>Line " & i & "</P>" & vbCrLf)) & "Tail</div>"
         Dim rtfFile As String = Path.Combine(dir, "rules.rtf")
         GemBoxRTFConverter.StartRTFExport(s, rtfFile)
         Dim plain As String = Regex.Replace(File.ReadAllText(rtfFile), "\\[a-z0-9]+ ?|[{}]", "")
@@ -72,6 +76,8 @@ Public Class DraleZaTests
         Assert.Contains("3. This question could not be exported.", plain)
         Assert.Matches("4\.\s+Q NUMERIC\s", plain)
         Assert.Contains("ANS: 2", plain)
+        Assert.Single(Regex.Matches(plain, "Line 20\b"))
+        Assert.Matches(New Regex("1\.\s+Lead.*Line 1\b.*Line 20\s+Tail", RegexOptions.Singleline), plain)
     End Sub
 End Class
 
