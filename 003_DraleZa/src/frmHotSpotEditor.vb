@@ -63,14 +63,13 @@ Public Class frmHotSpotEditor
         ofd.RestoreDirectory = True
         ofd.CheckFileExists = True
         If ofd.ShowDialog(parent) = DialogResult.OK Then
-            Dim fi As New IO.FileInfo(ofd.FileName)
             Try
-                ' The size limit is tested against the chosen file's length, and only when the
-                ' compressed result is JPEG.
+                ' The size limit is tested against the encoded length of the compressed image, and
+                ' only when the compressed result is JPEG.
                 returnImage = Lorvonia.TTSessionLibrary.HotSpotQuestion.CompressImage(New Bitmap(ofd.FileName))
                 ' If we have to resave it as JPEG, and the file size is still exceeding limit, then display error message
                 If returnImage.RawFormat.Equals(System.Drawing.Imaging.ImageFormat.Jpeg) AndAlso _
-                    fi.Length > Lorvonia.TTSessionLibrary.HotSpotQuestion.MAX_HOTSPOT_IMAGE_SIZE Then
+                    EncodedJpegLength(returnImage) > Lorvonia.TTSessionLibrary.HotSpotQuestion.MAX_HOTSPOT_IMAGE_SIZE Then
                     TTMsgBox.ShowForm(My.Resources.Localization.HotSpotImageFailure_Size, MsgBoxStyle.OkOnly, "", Nothing, "OK")
                     returnImage = Nothing
                 End If
@@ -81,6 +80,13 @@ Public Class frmHotSpotEditor
             End Try
         End If
         Return returnImage
+    End Function
+
+    Private Shared Function EncodedJpegLength(img As Image) As Long
+        Using ms As New IO.MemoryStream()
+            img.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Return ms.Length
+        End Using
     End Function
 
     Private Sub btnAddSpot_Click(sender As Object, e As EventArgs) Handles btnAddSpot.Click
