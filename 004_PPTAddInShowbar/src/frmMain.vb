@@ -40,7 +40,9 @@ Friend Class frmMain
             ' The copy starts at the leftmost and topmost monitor edges, which are negative when a
             ' monitor sits left of or above the primary, so that corner lands at bitmap pixel
             ' (0,0).
-            Graphics.FromImage(mybitmap).CopyFromScreen(minX, minY, 0, 0, CopySize, CopyPixelOperation.SourceCopy)
+            Using g As Graphics = Graphics.FromImage(mybitmap)
+                g.CopyFromScreen(minX, minY, 0, 0, CopySize, CopyPixelOperation.SourceCopy)
+            End Using
             Return mybitmap
 
         Catch ex As Exception
