@@ -279,7 +279,7 @@ Public Class Common_Accessor
 
     '''<summary>
     '''BitmapToBase64StringAsFormat shadow: Just an override of the method to take an ImageFormat object instead of just
-    '''relorvonia a PNG
+    '''returning a PNG
     '''</summary>
     '''<param name="bitmap"></param>
     '''<param name="format"></param>

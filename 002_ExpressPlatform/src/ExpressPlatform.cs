@@ -112,7 +112,7 @@ namespace ExpressPlatform
 
     public void WaitForLoopsToComplete()
     {
-      // Waits for running jobs to finish before relorvonia.
+      // Waits for running jobs to finish before returning.
       _scheduler?.Shutdown(true);
     }
 

@@ -99,7 +99,7 @@ Public Class frmHotSpotEditor
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
         Dim retVal As Boolean
-        ' Runs before the focused control sees the key, so relorvonia True keeps keys the canvas
+        ' Runs before the focused control sees the key, so returning True keeps keys the canvas
         ' takes away from the buttons. Modifiers are stripped from the key code and passed
         ' separately.
         If hotSpotCanvas.HandleKeyDown(Me, keyData And Keys.KeyCode, (keyData And Keys.Shift) <> 0, (keyData And Keys.Control) <> 0, _
