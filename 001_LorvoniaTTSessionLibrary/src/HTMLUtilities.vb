@@ -182,8 +182,7 @@ Public Class HTMLUtilities
         End Sub
 
         Private Sub EndProperty(ByVal key As StringBuilder, ByVal value As StringBuilder, ByRef stage As ReadStage)
-            Dim v As String = value.ToString()
-            SetAttribute(key.ToString(), v)
+            SetAttribute(key.ToString(), value.ToString())
             key.Clear() : value.Clear()
             stage = ReadStage.PROPERTY_NAME
         End Sub

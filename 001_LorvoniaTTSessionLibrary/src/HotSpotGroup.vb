@@ -34,8 +34,7 @@ Public Class HotSpotGroup
         For Each e As XElement In shapes.Elements()
             If e.Name.LocalName = XMLTags.kRectangle Then
                 Dim r As New HotSpotRectangle()
-                Dim sr As XmlReader = XMLMethods.ElementReader(e)
-                r.Load(sr)
+                r.Load(XMLMethods.ElementReader(e))
                 _shapes.Add(r)
             End If
         Next

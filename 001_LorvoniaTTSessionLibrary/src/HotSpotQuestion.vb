@@ -143,8 +143,7 @@ Public Class HotSpotQuestion
         If areas IsNot Nothing Then
             For Each g As XElement In areas.Elements(XMLTags.kGroup)
                 Dim group As New HotSpotGroup()
-                Dim gr As XmlReader = XMLMethods.ElementReader(g)
-                group.Load(gr)
+                group.Load(XMLMethods.ElementReader(g))
                 _areas.Add(group)
             Next
         End If

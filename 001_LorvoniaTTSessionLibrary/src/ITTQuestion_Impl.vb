@@ -57,7 +57,7 @@ Public Class ITTQuestion_Impl
       Dim x As Object() = New Object(-1) {}
       ' DirectCast does no conversion, so the hidden getter's return type must match the cast
       ' type exactly, or the cast throws.
-      Return DirectCast(m_privateObject.Invoke("get_Text", CType(o, System.Type()), x), String)
+      Return DirectCast(m_privateObject.Invoke("get_Text", o, x), String)
     End Get
     <Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("set_Text@1")> _
     Set(value As String)
@@ -67,7 +67,7 @@ Public Class ITTQuestion_Impl
       Dim x As Object() = New Object(0) {}
       o(0) = GetType(String)
       x(0) = value
-      m_privateObject.Invoke("set_Text", CType(o, System.Type()), x)
+      m_privateObject.Invoke("set_Text", o, x)
     End Set
   End Property
 
@@ -78,7 +78,7 @@ Public Class ITTQuestion_Impl
     Get
       Dim o As System.Type() = New System.Type(-1) {}
       Dim x As Object() = New Object(-1) {}
-      Return DirectCast(m_privateObject.Invoke("get_HTML", CType(o, System.Type()), x), String)
+      Return DirectCast(m_privateObject.Invoke("get_HTML", o, x), String)
     End Get
     <Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("set_HTML@1")> _
     Set(value As String)
@@ -86,7 +86,7 @@ Public Class ITTQuestion_Impl
       Dim x As Object() = New Object(0) {}
       o(0) = GetType(String)
       x(0) = value
-      m_privateObject.Invoke("set_HTML", CType(o, System.Type()), x)
+      m_privateObject.Invoke("set_HTML", o, x)
     End Set
   End Property
 
@@ -97,7 +97,7 @@ Public Class ITTQuestion_Impl
     Get
       Dim o As System.Type() = New System.Type(-1) {}
       Dim x As Object() = New Object(-1) {}
-      Return DirectCast(m_privateObject.Invoke("get_HTMLRationale", CType(o, System.Type()), x), String)
+      Return DirectCast(m_privateObject.Invoke("get_HTMLRationale", o, x), String)
     End Get
     <Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("set_HTMLRationale@1")> _
     Set(value As String)
@@ -105,7 +105,7 @@ Public Class ITTQuestion_Impl
       Dim x As Object() = New Object(0) {}
       o(0) = GetType(String)
       x(0) = value
-      m_privateObject.Invoke("set_HTMLRationale", CType(o, System.Type()), x)
+      m_privateObject.Invoke("set_HTMLRationale", o, x)
     End Set
   End Property
 
@@ -116,7 +116,7 @@ Public Class ITTQuestion_Impl
     Get
       Dim o As System.Type() = New System.Type(-1) {}
       Dim x As Object() = New Object(-1) {}
-      Return DirectCast(m_privateObject.Invoke("get_HTMLWithFullImagePaths", CType(o, System.Type()), x), String)
+      Return DirectCast(m_privateObject.Invoke("get_HTMLWithFullImagePaths", o, x), String)
     End Get
   End Property
 
@@ -127,7 +127,7 @@ Public Class ITTQuestion_Impl
     Get
       Dim o As System.Type() = New System.Type(-1) {}
       Dim x As Object() = New Object(-1) {}
-      Return DirectCast(m_privateObject.Invoke("get_HTMLRationaleWithFullImagePaths", CType(o, System.Type()), x), String)
+      Return DirectCast(m_privateObject.Invoke("get_HTMLRationaleWithFullImagePaths", o, x), String)
     End Get
   End Property
 
@@ -140,7 +140,7 @@ Public Class ITTQuestion_Impl
       Dim x As Object() = New Object(-1) {}
       ' The getter returns a boxed Guid. DirectCast unboxes it, so the hidden property must
       ' return Guid itself and not a string form.
-      Return DirectCast(m_privateObject.Invoke("get_NarrativeGUID", CType(o, System.Type()), x), System.Guid)
+      Return DirectCast(m_privateObject.Invoke("get_NarrativeGUID", o, x), System.Guid)
     End Get
     <Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("set_NarrativeGUID@1")> _
     Set(value As System.Guid)
@@ -149,7 +149,7 @@ Public Class ITTQuestion_Impl
       o(0) = GetType(System.Guid)
       ' The Guid is boxed into the object array. The hidden setter receives that boxed value.
       x(0) = value
-      m_privateObject.Invoke("set_NarrativeGUID", CType(o, System.Type()), x)
+      m_privateObject.Invoke("set_NarrativeGUID", o, x)
     End Set
   End Property
 
@@ -160,7 +160,7 @@ Public Class ITTQuestion_Impl
     Get
       Dim o As System.Type() = New System.Type(-1) {}
       Dim x As Object() = New Object(-1) {}
-      Return DirectCast(m_privateObject.Invoke("get_TPQuestionType", CType(o, System.Type()), x), TTQuestionType)
+      Return DirectCast(m_privateObject.Invoke("get_TPQuestionType", o, x), TTQuestionType)
     End Get
   End Property
 
@@ -171,7 +171,7 @@ Public Class ITTQuestion_Impl
     Get
       Dim o As System.Type() = New System.Type(-1) {}
       Dim x As Object() = New Object(-1) {}
-      Return DirectCast(m_privateObject.Invoke("get_Key", CType(o, System.Type()), x), String)
+      Return DirectCast(m_privateObject.Invoke("get_Key", o, x), String)
     End Get
     <Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("set_Key@1")> _
     Set(value As String)
@@ -179,7 +179,7 @@ Public Class ITTQuestion_Impl
       Dim x As Object() = New Object(0) {}
       o(0) = GetType(String)
       x(0) = value
-      m_privateObject.Invoke("set_Key", CType(o, System.Type()), x)
+      m_privateObject.Invoke("set_Key", o, x)
     End Set
   End Property
 
@@ -191,7 +191,7 @@ Public Class ITTQuestion_Impl
       Dim o As System.Type() = New System.Type(-1) {}
       Dim x As Object() = New Object(-1) {}
       ' Unboxes a Boolean. The hidden getter must return Boolean exactly.
-      Return DirectCast(m_privateObject.Invoke("get_IsPictureQuestion", CType(o, System.Type()), x), Boolean)
+      Return DirectCast(m_privateObject.Invoke("get_IsPictureQuestion", o, x), Boolean)
     End Get
     <Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("set_IsPictureQuestion@1")> _
     Set(value As Boolean)
@@ -200,7 +200,7 @@ Public Class ITTQuestion_Impl
       o(0) = GetType(Boolean)
       ' The Boolean is boxed here. The Type entry above keeps the bind on the Boolean setter.
       x(0) = value
-      m_privateObject.Invoke("set_IsPictureQuestion", CType(o, System.Type()), x)
+      m_privateObject.Invoke("set_IsPictureQuestion", o, x)
     End Set
   End Property
 
@@ -211,7 +211,7 @@ Public Class ITTQuestion_Impl
     Get
       Dim o As System.Type() = New System.Type(-1) {}
       Dim x As Object() = New Object(-1) {}
-      Return DirectCast(m_privateObject.Invoke("get_ScoringInfo", CType(o, System.Type()), x), TTScoringInfo)
+      Return DirectCast(m_privateObject.Invoke("get_ScoringInfo", o, x), TTScoringInfo)
     End Get
   End Property
 
@@ -222,7 +222,7 @@ Public Class ITTQuestion_Impl
     Get
       Dim o As System.Type() = New System.Type(-1) {}
       Dim x As Object() = New Object(-1) {}
-      Return DirectCast(m_privateObject.Invoke("get_Parent", CType(o, System.Type()), x), ITTQuestionList)
+      Return DirectCast(m_privateObject.Invoke("get_Parent", o, x), ITTQuestionList)
     End Get
   End Property
 
@@ -233,7 +233,7 @@ Public Class ITTQuestion_Impl
     Get
       Dim o As System.Type() = New System.Type(-1) {}
       Dim x As Object() = New Object(-1) {}
-      Return DirectCast(m_privateObject.Invoke("get_Base", CType(o, System.Type()), x), TTQuestion)
+      Return DirectCast(m_privateObject.Invoke("get_Base", o, x), TTQuestion)
     End Get
   End Property
 
@@ -244,7 +244,7 @@ Public Class ITTQuestion_Impl
     Get
       Dim o As System.Type() = New System.Type(-1) {}
       Dim x As Object() = New Object(-1) {}
-      Return DirectCast(m_privateObject.Invoke("get_IsVersion", CType(o, System.Type()), x), Boolean)
+      Return DirectCast(m_privateObject.Invoke("get_IsVersion", o, x), Boolean)
     End Get
   End Property
 
@@ -257,7 +257,7 @@ Public Class ITTQuestion_Impl
       Dim x As Object() = New Object(-1) {}
       ' Unboxes an Integer. A hidden count of another numeric type would make this cast throw,
       ' not convert.
-      Return DirectCast(m_privateObject.Invoke("get_ResponseCount", CType(o, System.Type()), x), Integer)
+      Return DirectCast(m_privateObject.Invoke("get_ResponseCount", o, x), Integer)
     End Get
   End Property
 
@@ -270,7 +270,7 @@ Public Class ITTQuestion_Impl
       Dim x As Object() = New Object(-1) {}
       ' Returned as the hidden property hands it back, typed only as an enumerable of
       ' TTResponse.
-      Return DirectCast(m_privateObject.Invoke("get_Responses", CType(o, System.Type()), x), System.Collections.Generic.IEnumerable(Of TTResponse))
+      Return DirectCast(m_privateObject.Invoke("get_Responses", o, x), System.Collections.Generic.IEnumerable(Of TTResponse))
     End Get
   End Property
 
@@ -290,7 +290,7 @@ Public Class ITTQuestion_Impl
       ' against String in the other indexer, decides which hidden overload runs.
       o(0) = GetType(Integer)
       x(0) = responseIndex
-      Return DirectCast(m_privateObject.Invoke("get_Responses", CType(o, System.Type()), x), TTResponse)
+      Return DirectCast(m_privateObject.Invoke("get_Responses", o, x), TTResponse)
     End Get
   End Property
 
@@ -306,7 +306,7 @@ Public Class ITTQuestion_Impl
       ' the String overload.
       o(0) = GetType(System.String)
       x(0) = deviceID
-      Return DirectCast(m_privateObject.Invoke("get_Responses", CType(o, System.Type()), x), TTResponse)
+      Return DirectCast(m_privateObject.Invoke("get_Responses", o, x), TTResponse)
     End Get
   End Property
 
@@ -324,7 +324,7 @@ Public Class ITTQuestion_Impl
     x(0) = sDeviceID
     ' The device ID goes through as given. The String type in o fixes the overload even when
     ' sDeviceID is Nothing.
-    Return DirectCast(m_privateObject.Invoke("get_ResponseHistoryEntries", CType(o, System.Type()), x), System.Collections.Generic.IEnumerable(Of ResponseEntry))
+    Return DirectCast(m_privateObject.Invoke("get_ResponseHistoryEntries", o, x), System.Collections.Generic.IEnumerable(Of ResponseEntry))
   End Function
   Private ReadOnly Property ResponseHistoryEntriesByDevice(ByVal sDeviceID As String) As System.Collections.Generic.IEnumerable(Of ResponseEntry) Implements ITTQuestion_Accessor.ResponseHistoryEntries
     Get
@@ -343,7 +343,7 @@ Public Class ITTQuestion_Impl
     Dim x As Object() = New Object(0) {}
     o(0) = GetType(Boolean)
     x(0) = showCorrectAnswer
-    Return DirectCast(m_privateObject.Invoke("GetQuestionHTML", CType(o, System.Type()), x), String)
+    Return DirectCast(m_privateObject.Invoke("GetQuestionHTML", o, x), String)
   End Function
 
 
@@ -353,7 +353,7 @@ Public Class ITTQuestion_Impl
     Dim x As Object() = New Object(0) {}
     o(0) = GetType(Boolean)
     x(0) = showCorrectAnswer
-    Return DirectCast(m_privateObject.Invoke("GetPresentationHTML", CType(o, System.Type()), x), String)
+    Return DirectCast(m_privateObject.Invoke("GetPresentationHTML", o, x), String)
   End Function
 
 
@@ -363,7 +363,7 @@ Public Class ITTQuestion_Impl
     Dim x As Object() = New Object(0) {}
     o(0) = GetType(Boolean)
     x(0) = showCorrectAnswer
-    Return DirectCast(m_privateObject.Invoke("GetResponseWareQuestionHTML", CType(o, System.Type()), x), String)
+    Return DirectCast(m_privateObject.Invoke("GetResponseWareQuestionHTML", o, x), String)
   End Function
 
 
@@ -382,7 +382,7 @@ Public Class ITTQuestion_Impl
     x(0) = deviceID
     x(1) = response
     x(2) = timeStamp
-    Return DirectCast(m_privateObject.Invoke("AddResponse", CType(o, System.Type()), x), TTResponse)
+    Return DirectCast(m_privateObject.Invoke("AddResponse", o, x), TTResponse)
   End Function
 
 
@@ -392,7 +392,7 @@ Public Class ITTQuestion_Impl
     Dim x As Object() = New Object(-1) {}
     ' Calls the parameterless hidden method. The result must be a boxed Integer for DirectCast
     ' to succeed.
-    Return DirectCast(m_privateObject.Invoke("TotalCorrect", CType(o, System.Type()), x), Integer)
+    Return DirectCast(m_privateObject.Invoke("TotalCorrect", o, x), Integer)
   End Function
 
 
@@ -402,7 +402,7 @@ Public Class ITTQuestion_Impl
     Dim x As Object() = New Object(-1) {}
     ' The hidden method must return Double exactly, since DirectCast will not widen an Integer
     ' or a Single.
-    Return DirectCast(m_privateObject.Invoke("PercentCorrect", CType(o, System.Type()), x), Double)
+    Return DirectCast(m_privateObject.Invoke("PercentCorrect", o, x), Double)
   End Function
 
 
@@ -410,7 +410,7 @@ Public Class ITTQuestion_Impl
   Public Overridable Function GetResults() As TTResults Implements ITTQuestion_Accessor.GetResults
     Dim o As System.Type() = New System.Type(-1) {}
     Dim x As Object() = New Object(-1) {}
-    Return DirectCast(m_privateObject.Invoke("GetResults", CType(o, System.Type()), x), TTResults)
+    Return DirectCast(m_privateObject.Invoke("GetResults", o, x), TTResults)
   End Function
 
 
@@ -426,7 +426,7 @@ Public Class ITTQuestion_Impl
     ' the ICollection overload whatever collection is passed, and also when oList is Nothing.
     o(0) = GetType(System.Collections.Generic.ICollection(Of TTParticipant))
     x(0) = oList
-    Return DirectCast(m_privateObject.Invoke("GetResults", CType(o, System.Type()), x), TTResults)
+    Return DirectCast(m_privateObject.Invoke("GetResults", o, x), TTResults)
   End Function
 
 
@@ -434,7 +434,7 @@ Public Class ITTQuestion_Impl
   Public Overridable Sub Remove() Implements ITTQuestion_Accessor.Remove
     Dim o As System.Type() = New System.Type(-1) {}
     Dim x As Object() = New Object(-1) {}
-    m_privateObject.Invoke("Remove", CType(o, System.Type()), x)
+    m_privateObject.Invoke("Remove", o, x)
   End Sub
 
 
@@ -442,7 +442,7 @@ Public Class ITTQuestion_Impl
   Public Overridable Sub Score() Implements ITTQuestion_Accessor.Score
     Dim o As System.Type() = New System.Type(-1) {}
     Dim x As Object() = New Object(-1) {}
-    m_privateObject.Invoke("Score", CType(o, System.Type()), x)
+    m_privateObject.Invoke("Score", o, x)
   End Sub
 
 
@@ -454,7 +454,7 @@ Public Class ITTQuestion_Impl
     ' above goes to the other one.
     o(0) = GetType(TTResponse)
     x(0) = response
-    m_privateObject.Invoke("Score", CType(o, System.Type()), x)
+    m_privateObject.Invoke("Score", o, x)
   End Sub
 
 
@@ -472,7 +472,7 @@ Public Class ITTQuestion_Impl
       ' The handler delegate itself is handed over. Removing it later must pass the same
       ' delegate for the hidden object to find it.
       x(0) = value
-      m_privateObject.Invoke("add_PropertyChanged", CType(o, System.Type()), x)
+      m_privateObject.Invoke("add_PropertyChanged", o, x)
     End AddHandler
 
     <Microsoft.VisualStudio.TestTools.UnitTesting.ShadowingAttribute("remove_PropertyChanged@1")> _
@@ -481,7 +481,7 @@ Public Class ITTQuestion_Impl
       Dim x As Object() = New Object(0) {}
       o(0) = GetType(PropertyChangedEventHandler)
       x(0) = value
-      m_privateObject.Invoke("remove_PropertyChanged", CType(o, System.Type()), x)
+      m_privateObject.Invoke("remove_PropertyChanged", o, x)
     End RemoveHandler
 
     RaiseEvent(ByVal sender As Object, ByVal e As PropertyChangedEventArgs)

@@ -273,7 +273,7 @@ Public Class MatchingQuestion
     ''' <summary>A lock for the responses, taken by AddResponse.</summary>
     Public oResponseLock As System.Threading.Semaphore
 
-    ''' <summary>The whole question; the matches are written by SaveChildren after the answers.</summary>
+    ''' <summary>After the base's sections (answers included): the &lt;Matches&gt;.</summary>
     Public Overrides Sub SaveChildren(ByRef xWriter As XmlWriter, ByVal bQuestionList As Boolean)
         MyBase.SaveChildren(xWriter, bQuestionList)
         SaveMatches(xWriter)

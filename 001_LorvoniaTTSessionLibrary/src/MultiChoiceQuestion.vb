@@ -524,8 +524,6 @@ Public Class MultiChoiceQuestion
         If _answers.Remove(lookupAnswer) Then NotifyPropertyChanged("Answers")
     End Sub
 
-    ''' <summary>The whole question, with its answers written by SaveChildren.</summary>
-
     ''' <summary>After the base's sections: the &lt;MultiChoice&gt; settings and the &lt;Answers&gt;.</summary>
     Public Overrides Sub SaveChildren(ByRef xWriter As XmlWriter, ByVal bQuestionList As Boolean)
         MyBase.SaveChildren(xWriter, bQuestionList)

@@ -33,8 +33,7 @@ Public Class OriginalWager
         _points.Clear()
         Dim wagers As XElement = x.Element(XMLTags.kWagers)
         If wagers IsNot Nothing Then
-            Dim r As XmlReader = XMLMethods.ElementReader(wagers)
-            LoadWagers(r)
+            LoadWagers(XMLMethods.ElementReader(wagers))
         End If
     End Sub
     ''' <summary>Reads a Wagers element (reader on its start tag): each device's stake and points.</summary>

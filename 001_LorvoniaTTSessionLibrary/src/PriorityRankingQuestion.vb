@@ -95,7 +95,7 @@ Public Class PriorityRankingQuestion
     Public Shared MaxWeight As Integer
     ''' <summary>The lowest weight a rank may have.</summary>
     Public Shared MinWeight As Integer
-    ''' <summary>The whole question; the weights are written by SaveChildren after the answers.</summary>
+    ''' <summary>After the base's sections (answers included): the &lt;ResponseWeights&gt;.</summary>
     Public Overrides Sub SaveChildren(ByRef xWriter As XmlWriter, ByVal bQuestionList As Boolean)
         MyBase.SaveChildren(xWriter, bQuestionList)
         SaveWeights(xWriter)

@@ -776,10 +776,10 @@ Public Class TTQuestion
     Public Overridable Function GetResults(ByVal oList As ICollection(Of TTParticipant)) As TTResults Implements ITTQuestion.GetResults
         Dim results As New TTResults()
         results.Title = Text
-        Dim set1 As List(Of TTResponse) = GetRestrictedResponseSet(oList)
+        Dim given As List(Of TTResponse) = GetRestrictedResponseSet(oList)
         Dim counts As New Dictionary(Of String, TTResult)
         Dim order As New List(Of String)
-        For Each r As TTResponse In set1.Where(Function(x) Not x.Invalid)
+        For Each r As TTResponse In given.Where(Function(x) Not x.Invalid)
             Dim value As String = If(r.Response, "")
             Dim res As TTResult = Nothing
             If Not counts.TryGetValue(value, res) Then
@@ -793,10 +793,10 @@ Public Class TTQuestion
         For Each value As String In order
             results.AddResult(value, counts(value))
         Next
-        results.Responses = set1.Count
-        results.Responders = set1.Where(Function(r) r.Responder IsNot Nothing).Select(Function(r) r.Responder).Distinct().Count()
+        results.Responses = given.Count
+        results.Responders = given.Where(Function(r) r.Responder IsNot Nothing).Select(Function(r) r.Responder).Distinct().Count()
         results.Participants = GetParticipantListCount(oList)
-        results.TotalCorrect = set1.Where(Function(r) Not r.Invalid AndAlso r.State = TTValueType.Correct).Count()
+        results.TotalCorrect = given.Where(Function(r) Not r.Invalid AndAlso r.State = TTValueType.Correct).Count()
         Return results
     End Function
 
