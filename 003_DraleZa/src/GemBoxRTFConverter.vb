@@ -20,7 +20,7 @@ Public Module GemBoxRTFConverter
 
     'Create new static dictionary that maps from symbolic text used to codes recognized by microsoft word
     '(notice that the greek letters have to be escaped using \'a
-    '(turns out that characters above the value of FF could not be encoded The BareTextBox replaces those
+    '(turns out that characters above the value of FF could not be encoded The RichTextBox replaces those
     'characters with  \uXXX? where XXX is the value of the character. That char cannot be used directly
     'in the RTF file as it is not supported by Word. Therefore, we need to map them to symbols recognized by MS Word
 
@@ -793,8 +793,8 @@ Public Module GemBoxRTFConverter
             Dim narrative As TTNarrative = questionListParent.Narratives.Where(Function(s) s.GUID = quest.NarrativeGUID).FirstOrDefault
             Dim narrTitle As String = narrative.title
 
-            Dim narrMetadata As String = narrative.HTMLNarrativeWithFullImagePaths(WorkingQuestionListPath)
-            Dim narrHTML = String.Format("<div> {0} </div>", narrMetadata)
+            Dim narrContent As String = narrative.HTMLNarrativeWithFullImagePaths(WorkingQuestionListPath)
+            Dim narrHTML = String.Format("<div> {0} </div>", narrContent)
 
             'writte that string to the rtf file
             writteHTMLOnRTFFile(String.Format("<div>NARRBEGIN:{0}</div>", narrTitle), url, pathFile)
@@ -821,8 +821,7 @@ Public Module GemBoxRTFConverter
         Dim results As MatchCollection = rgx.Matches(hTMLWithFullImagePaths)
 
         If results.Count > 0 Then
-            Dim position As Integer = results(0).Length
-            Return position
+            Return results(0).Length
         End If
         Return 0
     End Function
@@ -994,15 +993,15 @@ Public Module GemBoxRTFConverter
         ''----------- Now we need to find any ocurrences of symbolDictionary substrings and replace them wit the symbol
 
         Dim plainTextBefore As String = ""
-        Dim pattern As String = ""
+        Dim replacement As String = ""
         For Each symb In symbolDictionary
 
             plainTextBefore = String.Format("plain\ltrch\f0\fs24\ltrch\f1\fs22\cf1\ulnone\ulc1 \{0}?", symb.Key)
             ' The preceding backslash of "\plain" is kept in the output, so this text becomes the
             ' control words "\f2\fs22\cf1" followed by a group holding the mapped character.
-            pattern = "f2\fs22\cf1{" & symb.Value & "}"
+            replacement = "f2\fs22\cf1{" & symb.Value & "}"
 
-            output = output.Replace(plainTextBefore, pattern)
+            output = output.Replace(plainTextBefore, replacement)
         Next
         Return output
 
@@ -1059,21 +1058,21 @@ Public Module GemBoxRTFConverter
         For Each standard As TTStandard In q.Standards.Where(Function(s) s.Source = source)
 
             If standard.Source = "statestandard" AndAlso standard.State <> Common.g_oSettings.UserState Then Continue For
-            Dim sbstr As String = ""
+            Dim sourceLabel As String = ""
             Dim standText As String
 
             Select Case source
                 Case "learningobjective"
-                    sbstr = "OBJ"
+                    sourceLabel = "OBJ"
                 Case "miscellaneous"
-                    sbstr = "MSC"
+                    sourceLabel = "MSC"
                 Case Else
-                    sbstr = standard.Source.Substring(0, 3).ToUpper()
+                    sourceLabel = standard.Source.Substring(0, 3).ToUpper()
             End Select
             standText = IIf(source = "statestandard", standard.State & ": " & standard.Text, standard.Text)
 
-            If Not (qMetadata.Contains(sbstr)) Then
-                qMetadata += String.Format(" {0}: {1} ", sbstr, standText)
+            If Not (qMetadata.Contains(sourceLabel)) Then
+                qMetadata += String.Format(" {0}: {1} ", sourceLabel, standText)
             Else
                 qMetadata += String.Format(" | {0}", standText)
             End If
@@ -1096,8 +1095,7 @@ Public Module GemBoxRTFConverter
 
 
         If question.HTMLRationale IsNot Nothing And question.HTMLRationale <> "" Then
-            Dim rationaleHTML As String = question.HTMLRationaleWithFullImagePaths
-            Return rationaleHTML
+            Return question.HTMLRationaleWithFullImagePaths
         End If
         Return ""
     End Function
@@ -1152,9 +1150,9 @@ Public Module GemBoxRTFConverter
                     Exit Sub
                 End If
 
-                Dim remainder As String = flatHtml.Substring(index, count)
+                Dim trailingHtml As String = flatHtml.Substring(index, count)
                 ' The "<div>" reopens a block for the text that followed the table.
-                writteHTMLOnRTFFile(String.Concat("<div>", remainder), url, pathFile)
+                writteHTMLOnRTFFile(String.Concat("<div>", trailingHtml), url, pathFile)
 
             Else ' everything else in not a table
 
@@ -1191,8 +1189,8 @@ Public Module GemBoxRTFConverter
             Dim count As Integer = cleanHtml.Length - resultsP(resultsP.Count - 1).Index - resultsP(resultsP.Count - 1).Length
 
             If index < cleanHtml.Length Then
-                Dim remainder As String = cleanHtml.Substring(index, count)
-                writteHTMLOnRTFFile(String.Concat("<div>", remainder), url, pathFile)
+                Dim trailingHtml As String = cleanHtml.Substring(index, count)
+                writteHTMLOnRTFFile(String.Concat("<div>", trailingHtml), url, pathFile)
 
             End If
 
