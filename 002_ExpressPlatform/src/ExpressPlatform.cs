@@ -81,8 +81,8 @@ namespace ExpressPlatform
         // The fixed instance name makes GetScheduler return the already registered scheduler of
         // that name in this process. Scheduling the same job identity a second time throws a
         // SchedulerException, which the catch below logs.
-        StdSchedulerFactory spd = new StdSchedulerFactory(new NameValueCollection { ["quartz.scheduler.instanceName"] = ModuleName, ["quartz.scheduler.instanceId"] = ModuleName });
-        _scheduler = spd.GetScheduler();
+        StdSchedulerFactory schedulerFactory = new StdSchedulerFactory(new NameValueCollection { ["quartz.scheduler.instanceName"] = ModuleName, ["quartz.scheduler.instanceId"] = ModuleName });
+        _scheduler = schedulerFactory.GetScheduler();
         _scheduler.Start();
         IJobDetail jodDetail = JobBuilder.Create<EdiExpressJob>().WithIdentity(ModuleName, ModuleName).Build();
         jodDetail.JobDataMap.Put("CancellationToken", cancellationToken);
