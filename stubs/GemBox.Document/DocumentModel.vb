@@ -38,11 +38,11 @@ Namespace GemBox.Document
                     If text.Trim() <> "" OrElse current.Count > 0 Then current.Add(New Run With {.Text = text, .Bold = bold > 0, .Italic = italic > 0, .Underline = underline > 0})
                     Continue For
                 End If
-                Dim closing As Integer = If(m.Groups(1).Value = "/", -1, 1)
+                Dim depthChange As Integer = If(m.Groups(1).Value = "/", -1, 1)
                 Select Case m.Groups(2).Value.ToLowerInvariant()
-                    Case "b", "strong" : bold = Math.Max(0, bold + closing)
-                    Case "i", "em" : italic = Math.Max(0, italic + closing)
-                    Case "u" : underline = Math.Max(0, underline + closing)
+                    Case "b", "strong" : bold = Math.Max(0, bold + depthChange)
+                    Case "i", "em" : italic = Math.Max(0, italic + depthChange)
+                    Case "u" : underline = Math.Max(0, underline + depthChange)
                     Case "p", "div", "br", "li", "tr", "h1", "h2", "h3", "h4", "h5", "h6", "table", "ul", "ol"
                         If Not doc.EndParagraph(current) Then Return doc
                 End Select

@@ -125,7 +125,7 @@ Public Class MultiChoiceTests
     Public Sub AnswerLimitsAndBadPositionsAreRefused()
         Dim q As MultiChoiceQuestion = Nothing
         Dim acc = NewMC(q)
-        For i As Integer = 1 To 10
+        For i As Integer = 1 To MultiChoiceQuestion.MaxAnswers
             acc.AddAnswer("a" & i)
         Next
         Assert.Same(acc.Answers(9), acc.AnswerLookup(0))
