@@ -170,7 +170,6 @@ Public Class TTResults
     Private _lowest As TTResult
     Private _results As List(Of TTResult)
 
-    ''' <summary>Adds a result at the end under the given key (its name too when it has none).</summary>
     ''' <summary>Results from (name, count) rows in their order, the first top ones (all when top &lt;= 0).</summary>
     Friend Shared Function FromRows(ByVal rows As IEnumerable(Of KeyValuePair(Of String, Double)), ByVal top As Integer) As TTResults
         Dim results As New TTResults()
@@ -183,6 +182,7 @@ Public Class TTResults
         Return results
     End Function
 
+    ''' <summary>Adds a result at the end under the given key (its name too when it has none).</summary>
     Public Sub AddResult(ByVal sKey As String, ByVal oResult As TTResult)
         InsertResult(sKey, oResult, _results.Count)
     End Sub

@@ -641,7 +641,7 @@ Public Class TTSession
         _questionsLookup.Remove(q.GUID.ToString())
     End Sub
 
-    ''' <summary>A new question object of the class that serves the type (CONTRACT: the question factory).</summary>
+    ''' <summary>A new question object of the class that serves the type (the question factory).</summary>
     Private Shared Function NewQuestion(ByVal questionType As TTQuestionType) As TTQuestion
         Select Case questionType
             Case TTQuestionType.SingleResponse, TTQuestionType.MultiResponse

@@ -427,8 +427,7 @@ Public Class TTSessionMetaData
         instructorSeatList.Clear()
         For Each e As XElement In x.Elements(XMLTags.kGradeEntries).Elements(XMLTags.kGradeEntry)
             Dim g As New TTGradeEntry()
-            Dim r As XmlReader = XMLMethods.ElementReader(e)
-            g.Load(r)
+            g.Load(XMLMethods.ElementReader(e))
             g.SetParent(Me)
             _gradeEntries.Add(g)
         Next

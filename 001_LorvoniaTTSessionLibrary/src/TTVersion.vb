@@ -174,19 +174,19 @@ Public Class TTVersion
     End Property
     Public ReadOnly Property TTQuestion() As IEnumerable(Of ITTQuestion) Implements ITTQuestionList.Questions
         Get
-            Return _questions.Select(Function(q) DirectCast(CObj(q), ITTQuestion)).ToList()
+            Return _questions.Cast(Of ITTQuestion)().ToList()
         End Get
     End Property
     Public ReadOnly Property TTQuestion(ByVal index As Integer) As ITTQuestion Implements ITTQuestionList.Question
         Get
-            Return DirectCast(CObj(_questions(index)), ITTQuestion)
+            Return _questions(index)
         End Get
     End Property
     ''' <summary>The versioned question whose session question has this GUID (Nothing if none).</summary>
     Public ReadOnly Property TTQuestion(ByVal key As String) As ITTQuestion Implements ITTQuestionList.Question
         Get
             Dim vq As TTVersionedQuestion = _questions.FirstOrDefault(Function(q) q.Base IsNot Nothing AndAlso String.Equals(q.Base.GUID.ToString(), key, StringComparison.OrdinalIgnoreCase))
-            Return If(vq Is Nothing, Nothing, DirectCast(CObj(vq), ITTQuestion))
+            Return vq
         End Get
     End Property
     Public ReadOnly Property VersionName() As String Implements ITTQuestionList.Text
@@ -238,7 +238,7 @@ Public Class TTVersion
 
     Public Function ContainsQuestion(ByVal question As ITTQuestion) As Boolean Implements ITTQuestionList.ContainsQuestion
         If question Is Nothing Then Return False
-        Return _questions.Any(Function(q) CObj(q) Is question OrElse CObj(q.Base) Is question)
+        Return _questions.Any(Function(q) q Is question OrElse q.Base Is question)
     End Function
 
     ''' <summary>The session's participant-list demographics (the version has the same participants).</summary>
